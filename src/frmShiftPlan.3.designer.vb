@@ -1,0 +1,4 @@
+Partial Class frmShiftPlan
+    Inherits System.Windows.Forms.Form
+
+End Class
