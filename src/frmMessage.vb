@@ -1,4 +1,4 @@
-Public Class frmMessage
+﻿Public Class frmMessage
 
 #Region " Types "
     ''' <summary>
@@ -223,10 +223,10 @@ Public Class frmMessage
             .DrawString(messageBody, messagebodyFont, Brushes.Black, bodyPos)
             ' Both icons are drawn at 48x48 and centred with the size of image 0; the right one
             ' mirrors the left from the grid's right edge.
-            .DrawImage(imgIcon.Images(messageType), ((minIconSize.Width - imgIcon.Images(0).Width) / 2),
-                       (((messageGrid.cellStartY(1) + messageGrid.cellStartY(2)) - imgIcon.Images(0).Height) / 2), 48, 48)
-            .DrawImage(imgIcon.Images(messageType), (messageGrid.GetGridRight - ((minIconSize.Width + imgIcon.Images(0).Width) / 2)),
-                       (((messageGrid.cellStartY(1) + messageGrid.cellStartY(2)) - imgIcon.Images(0).Height) / 2), 48, 48)
+            .DrawImage(imgIcon.Images(messageType), CSng((minIconSize.Width - imgIcon.Images(0).Width) / 2),
+                       CSng(((messageGrid.cellStartY(1) + messageGrid.cellStartY(2)) - imgIcon.Images(0).Height) / 2), 48, 48)
+            .DrawImage(imgIcon.Images(messageType), CSng(messageGrid.GetGridRight - ((minIconSize.Width + imgIcon.Images(0).Width) / 2)),
+                       CSng(((messageGrid.cellStartY(1) + messageGrid.cellStartY(2)) - imgIcon.Images(0).Height) / 2), 48, 48)
 
             .DrawRectangle(New Pen(Color.Gray), 0, 0, messageGrid.GetGridRight - 1, messageGrid.GetGridBottom - 1)
 

@@ -15,7 +15,6 @@ Partial Public Class frmShiftPlan
 
 #Region " DECLARES "
     'declares
-    Public Property dataLoading As Boolean
 
     Public Property cellText() As String
         Get

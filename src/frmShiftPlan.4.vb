@@ -1,7 +1,6 @@
 Partial Public Class frmShiftPlan
     Inherits System.Windows.Forms.Form
 
-    Public Property dataLoading As Boolean
 
     '------------------------ popup - window
     '------------------------ popup - window

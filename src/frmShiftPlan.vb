@@ -27,6 +27,12 @@ Partial Public Class frmShiftPlan
     Private showPrimes_delta As Boolean = True
     Private counter As Integer = 0
 
+    Public Enum displayMode_ShiftsEnum
+        displayMode_All
+        displayMode_Operational
+        displayMode_RestTime
+    End Enum
+
     'Public variables
     Public displayModeShifts As displayMode_ShiftsEnum = displayMode_ShiftsEnum.displayMode_All
     Private _cellText As String = ""
