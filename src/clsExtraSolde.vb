@@ -38,6 +38,12 @@ Partial Public Class clsExtraSolde
     Property prime_1TSA As Integer
     Property projectLink As String
 
+    Sub New()
+        ' -9999: no amount of the head of department; 01.01.1900: no entry date ("n/a")
+        hodAmount = -9999
+        entryDate = New Date(1900, 1, 1)
+    End Sub
+
     ''' <summary>
     ''' Any exception while reading sets hasError. An unknown attribute, type or approval value is
     ''' only logged, and that field keeps the value it had before loading.
