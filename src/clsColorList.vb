@@ -175,7 +175,7 @@ Public Class clsColorList
     Public Function getColors(ByVal queryname As String, _
                                      ByRef outforecolor As System.Drawing.Color, _
                                      ByRef outbackColor As System.Drawing.Color, _
-                                     ByRef outlineColor As Color) As Boolean
+                                     Optional ByRef outlineColor As Color = Nothing) As Boolean
         For i As Integer = 0 To Me.colors.Count - 1
             If UCase(Me.colors(i).name) = UCase(queryname) Then
                 Me.colors(i).getColors(outforecolor, outbackColor, outlineColor)

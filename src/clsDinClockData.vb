@@ -341,7 +341,7 @@ Public Class clsDinClockData
                     End Select
                 Next
             Else
-                Dim xDoc As XmlDocument = crypter.readXMLfile(fileName)
+                Dim xDoc As XmlDocument = crypter.readXMLfile(fileName, key)
 
                 For Each cnode As XmlNode In xDoc.SelectNodes("*")
                     Select Case cnode.Name

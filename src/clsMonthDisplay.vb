@@ -607,6 +607,222 @@ Partial Public Class clsMonthDisplay
 
     End Sub
     ''' <summary>
+    ''' Draws the whole month: row 0 the month title, row 1 the header, rows 2 to 32 the days with
+    ''' the weekday, the date and the congé area. Specials shown in the congé plan take the left
+    ''' columns first, one column per agent, then the congés passing the filter follow in list
+    ''' order, one column each. Wishes sit at the right end of their day, column 0 rightmost.
+    ''' Congés before and after the month are only counted.
+    ''' </summary>
+    Private Sub displayMonthBackground(ByRef g As Graphics)
+        Const rowoffset As Integer = 2
+        Dim monthStart As Date = New Date(displayedMonth.Year, displayedMonth.Month, 1)
+        Dim monthEnd As Date
+        Dim dayDate As Date
+        Dim startDay, endDay, colIndex, amount As Integer
+        Dim congeStartX, x, y As Single
+        Dim foreColor, backColor, lineColor As Color
+        Dim tempsf As SizeF
+        Dim cellRect As RectangleF
+        Dim isShown As Boolean
+        Dim headerText As String
+
+        daysInMonth = Date.DaysInMonth(monthStart.Year, monthStart.Month)
+        monthEnd = monthStart.AddDays(daysInMonth - 1)
+        setCongeIndices()
+        beforeConges = 0
+        afterConges = 0
+        monthConges = 0
+
+        g.Clear(Color.White)
+
+        ' *** sizes ***
+        dateFont = New Font(dateFont.FontFamily, getMaxFontHeight(g, dateFont, dayHeight, space), FontStyle.Regular)
+        weekdayFontSizeF = New SizeF(0, 0)
+        For i As Integer = 0 To weekDayStr.GetUpperBound(0)
+            tempsf = g.MeasureString(weekDayStr(i), dateFont)
+            If tempsf.Width > weekdayFontSizeF.Width Then weekdayFontSizeF = tempsf
+        Next
+        dateFontSizeF = g.MeasureString("00", dateFont)
+        congeNameFontSizeF = g.MeasureString("WWW", congeNameFont)
+        congeStartX = space + weekdayFontSizeF.Width + space + dateFontSizeF.Width + space
+        congeSizeF = New SizeF(backGroundBuffer.Width - congeStartX - space, dayHeight)
+
+        ' *** title and header ***
+        printTextInRectangleF(g, monthStr(monthStart.Month - 1) & " " & monthStart.Year, New Font(dateFont, FontStyle.Bold), Brushes.Black, _
+                              New RectangleF(0, 0, backGroundBuffer.Width, dayHeight))
+        headerText = ""
+        If displayedUserindex <> -1 Then headerText = mysett.agents.agents(displayedUserindex).getFullName()
+        Select Case displayedCongeType
+            Case clsMonthDisplay_CongeDisplay.conge_Display_Pending
+                headerText &= " (pending)"
+            Case clsMonthDisplay_CongeDisplay.conge_Display_Ongoing
+                headerText &= " (ongoing)"
+            Case clsMonthDisplay_CongeDisplay.conge_Display_Approved
+                headerText &= " (approved)"
+            Case clsMonthDisplay_CongeDisplay.conge_Display_Declined
+                headerText &= " (declined)"
+        End Select
+        printTextInRectangleF(g, headerText, dateFont, Brushes.Black, New RectangleF(congeStartX, dayHeight, congeSizeF.Width, dayHeight))
+
+        ' *** day rows with the colours of settings ***
+        For d As Integer = 0 To daysInMonth - 1
+            dayDate = monthStart.AddDays(d)
+            y = (d + rowoffset) * dayHeight
+            foreColor = Color.Black
+            backColor = Color.White
+            Select Case getDaytype(dayDate)
+                Case clsShiftPlanDay.dayTypeEnum.dayType_Freeday
+                    mysett.generalsettings.colors.getColors("con_freeday", foreColor, backColor, Nothing)
+                Case clsShiftPlanDay.dayTypeEnum.dayType_Saturday, clsShiftPlanDay.dayTypeEnum.dayType_Sunday
+                    mysett.generalsettings.colors.getColors("con_weekend", foreColor, backColor, Nothing)
+                Case Else
+                    If shownHolidays.isDateInHoliday(dayDate) Then
+                        mysett.generalsettings.colors.getColors("con_holiday", foreColor, backColor, Nothing)
+                    Else
+                        mysett.generalsettings.colors.getColors("con_workday", foreColor, backColor, Nothing)
+                    End If
+            End Select
+            Using backBrush As New SolidBrush(backColor), textBrush As New SolidBrush(foreColor)
+                g.FillRectangle(backBrush, 0, y, backGroundBuffer.Width, dayHeight)
+                g.DrawString(weekDayStr((dayDate.DayOfWeek + 6) Mod 7), dateFont, textBrush, space, y)
+                g.DrawString(dayDate.ToString("dd"), dateFont, textBrush, space + weekdayFontSizeF.Width + space, y)
+            End Using
+            g.DrawLine(Pens.LightGray, 0, y, backGroundBuffer.Width, y)
+        Next
+        y = (daysInMonth + rowoffset) * dayHeight
+        g.DrawLine(Pens.LightGray, 0, y, backGroundBuffer.Width, y)
+        g.DrawLine(Pens.Gray, congeStartX - space, rowoffset * dayHeight, congeStartX - space, y)
+
+        ' *** special occurrences: one column per agent ***
+        If Not IsNothing(shownSpecialOccurrences) Then
+            For i As Integer = 0 To shownSpecialOccurrences.specialOccurrences.Count - 1
+                With shownSpecialOccurrences.specialOccurrences(i)
+                    If .shownInCongePlan And Not .killed And doPeriodsInterfere(.startDate, .endDate, monthStart, monthEnd) Then
+                        startDay = If(.startDate < monthStart, 0, .startDate.Day - 1)
+                        endDay = If(.endDate > monthEnd, daysInMonth - 1, .endDate.Day - 1)
+                        amount = Math.Max(1, .agentList.Count)
+                        Try
+                            colIndex = getCongeSOColIndex(startDay, endDay, amount)
+                            For c As Integer = colIndex To colIndex + amount - 1
+                                setSOColIndex(startDay, endDay, c, i)
+                            Next
+                        Catch ex As IndexOutOfRangeException
+                            MyLog.NewError("clsMonthDisplay.displayMonthBackground: no free column for special occurrence " & .name)
+                            Continue For
+                        End Try
+                        foreColor = Color.Black
+                        backColor = Color.LightGray
+                        lineColor = Color.Black
+                        .getColors(foreColor, backColor, lineColor)
+                        Using backBrush As New SolidBrush(backColor), textBrush As New SolidBrush(foreColor), linePen As New Pen(lineColor)
+                            For c As Integer = 0 To amount - 1
+                                x = congeStartX + (colIndex + c) * (congeWidth + congeSpace)
+                                cellRect = New RectangleF(x, (startDay + rowoffset) * dayHeight + 1, congeWidth, (endDay - startDay + 1) * dayHeight - 2)
+                                g.FillRectangle(backBrush, cellRect)
+                                g.DrawRectangle(linePen, cellRect.X, cellRect.Y, cellRect.Width, cellRect.Height)
+                                If c < .agentList.Count And congeNameFontSizeF.Height <= dayHeight Then
+                                    For d As Integer = startDay To endDay
+                                        printTextInRectangleF(g, .agentList(c), congeNameFont, textBrush, New RectangleF(x, (d + rowoffset) * dayHeight, congeWidth, dayHeight))
+                                    Next
+                                End If
+                            Next
+                        End Using
+                    End If
+                End With
+            Next
+        End If
+
+        ' *** congés: one column each, in list order ***
+        For i As Integer = 0 To shownCongeWish.conges.conge.Count - 1
+            With shownCongeWish.conges.conge(i)
+                Select Case displayedCongeType
+                    Case clsMonthDisplay_CongeDisplay.conge_Display_Pending
+                        isShown = (.hodApproval = clsConge.clsCongeHodApproval.Conge_HodApp_Pending)
+                    Case clsMonthDisplay_CongeDisplay.conge_Display_Ongoing
+                        isShown = (.hodApproval = clsConge.clsCongeHodApproval.Conge_HodApp_Ongoing)
+                    Case clsMonthDisplay_CongeDisplay.conge_Display_Approved
+                        isShown = (.hodApproval = clsConge.clsCongeHodApproval.Conge_HodApp_Approved)
+                    Case clsMonthDisplay_CongeDisplay.conge_Display_Declined
+                        isShown = (.hodApproval = clsConge.clsCongeHodApproval.Conge_HodApp_Declined)
+                    Case Else
+                        isShown = True
+                End Select
+                If Not isShown Then Continue For
+
+                If .endDate < monthStart Then
+                    beforeConges += 1
+                    Continue For
+                End If
+                If .startDate > monthEnd Then
+                    afterConges += 1
+                    Continue For
+                End If
+                monthConges += 1
+
+                startDay = If(.startDate < monthStart, 0, .startDate.Day - 1)
+                endDay = If(.endDate > monthEnd, daysInMonth - 1, .endDate.Day - 1)
+                Try
+                    colIndex = getCongeSOColIndex(startDay, endDay)
+                    setCongeColIndex(startDay, endDay, colIndex, i)
+                Catch ex As IndexOutOfRangeException
+                    MyLog.NewError("clsMonthDisplay.displayMonthBackground: no free column for congé of " & .agent)
+                    Continue For
+                End Try
+
+                Select Case .hodApproval
+                    Case clsConge.clsCongeHodApproval.Conge_HodApp_Ongoing
+                        backColor = Color.LightSkyBlue
+                    Case clsConge.clsCongeHodApproval.Conge_HodApp_Approved
+                        backColor = Color.LightGreen
+                    Case clsConge.clsCongeHodApproval.Conge_HodApp_Declined
+                        backColor = Color.LightCoral
+                    Case Else
+                        backColor = Color.Khaki
+                End Select
+                ' The displayed agent's congés get a thick frame, CET congés a purple one.
+                lineColor = If(.isCetConge, Color.Purple, Color.Gray)
+                x = congeStartX + colIndex * (congeWidth + congeSpace)
+                cellRect = New RectangleF(x, (startDay + rowoffset) * dayHeight + 1, congeWidth, (endDay - startDay + 1) * dayHeight - 2)
+                Using backBrush As New SolidBrush(backColor), linePen As New Pen(lineColor, 1)
+                    If displayedUserindex <> -1 AndAlso .agent = mysett.agents.agents(displayedUserindex).abbreviation Then
+                        linePen.Width = 3
+                    End If
+                    g.FillRectangle(backBrush, cellRect)
+                    g.DrawRectangle(linePen, cellRect.X, cellRect.Y, cellRect.Width, cellRect.Height)
+                End Using
+                If congeNameFontSizeF.Height <= dayHeight Then
+                    For d As Integer = startDay To endDay
+                        printTextInRectangleF(g, .agent, congeNameFont, Brushes.Black, New RectangleF(x, (d + rowoffset) * dayHeight, congeWidth, dayHeight))
+                    Next
+                End If
+            End With
+        Next
+
+        ' *** wishes: at the right end of the day ***
+        For i As Integer = 0 To shownCongeWish.wishes.wish.Count - 1
+            With shownCongeWish.wishes.wish(i)
+                If isdayInPeriod(.wishDate, monthStart, monthEnd) Then
+                    startDay = .wishDate.Day - 1
+                    colIndex = getWishColIndex(startDay)
+                    dayCol_WishIndex(startDay, colIndex) = i
+                    foreColor = Color.Black
+                    backColor = Color.LightPink
+                    mysett.generalsettings.colors.getColors("shi_tabl_wish", foreColor, backColor, Nothing)
+                    x = backGroundBuffer.Width - space - (colIndex + 1) * (congeWidth + congeSpace)
+                    cellRect = New RectangleF(x, (startDay + rowoffset) * dayHeight + 1, congeWidth, dayHeight - 2)
+                    Using backBrush As New SolidBrush(backColor), textBrush As New SolidBrush(foreColor)
+                        g.FillRectangle(backBrush, cellRect)
+                        g.DrawRectangle(If(.isDoctorVisit, Pens.Red, Pens.Gray), cellRect.X, cellRect.Y, cellRect.Width, cellRect.Height)
+                        If congeNameFontSizeF.Height <= dayHeight Then
+                            printTextInRectangleF(g, .agent, congeNameFont, textBrush, New RectangleF(x, (startDay + rowoffset) * dayHeight, congeWidth, dayHeight))
+                        End If
+                    End Using
+                End If
+            End With
+        Next
+
+    End Sub
+    ''' <summary>
     ''' Draws only the highlight for highlightRow onto the transparent foreground, which sits over
     ''' the background image. At 20 px per row, day row 0 is framed at y = 41.
     ''' </summary>
@@ -951,6 +1167,118 @@ Partial Public Class clsMonthDisplay
     End Sub
 
     ''' <summary>
+    ''' Works out the day and the column under the mouse for the right-click menu: the date with
+    ''' its too-far and too-early checks, the wish limits of the displayed agent, and the congé,
+    ''' special or wish under the mouse, which the information labels then describe. Outside the
+    ''' day rows oob is set and right-clicks open no menu.
+    ''' </summary>
+    Private Sub handler_picDisplay_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Const rowoffset As Integer = 2
+        Dim row, col As Integer
+        Dim congeStartX As Single
+        Dim agentAbbr As String
+        Dim info As String = ""
+
+        If dayHeight <= 0 Then Exit Sub
+        congeStartX = space + weekdayFontSizeF.Width + space + dateFontSizeF.Width + space
+        row = Math.Floor(e.Y / dayHeight) - rowoffset
+
+        mouseHoverCongeIndex = -1
+        mouseHoverSOIndex = -1
+        mouseHoverWishIndex = -1
+        oob = (row < 0 Or row >= daysInMonth)
+
+        If oob Then
+            highlightRow = -1
+        Else
+            highlightRow = row
+            selectedDate = New Date(displayedMonth.Year, displayedMonth.Month, 1).AddDays(row)
+            selectedDateTooFar = isCongeDateTooFar(selectedDate)
+            selectedDateTooEarly = (selectedDate < earliestPossibleCongeDay)
+
+            ' Wishes are counted from the right end, congés and specials from congeStartX. A wish
+            ' drawn over a congé column wins.
+            col = Math.Floor((backGroundBuffer.Width - space - e.X) / (congeWidth + congeSpace))
+            If col >= 0 And col <= dayCol_WishIndex.GetUpperBound(1) Then mouseHoverWishIndex = dayCol_WishIndex(row, col)
+            col = Math.Floor((e.X - congeStartX) / (congeWidth + congeSpace))
+            If mouseHoverWishIndex = -1 And e.X >= congeStartX And col <= dayCol_CongeIndex.GetUpperBound(1) Then
+                mouseHoverCongeIndex = dayCol_CongeIndex(row, col)
+                mouseHoverSOIndex = dayCol_SOIndex(row, col)
+            End If
+
+            If displayedUserindex <> -1 Then
+                agentAbbr = mysett.agents.agents(displayedUserindex).abbreviation
+                ' On an empty spot the displayed agent's own wish of that day is the one acted on.
+                If mouseHoverWishIndex = -1 And mouseHoverCongeIndex = -1 And mouseHoverSOIndex = -1 Then
+                    mouseHoverWishIndex = shownCongeWish.wishes.getUserWishIndexForDay(agentAbbr, selectedDate)
+                End If
+                ' A limit of -1 means no limit, and the flag then keeps its previous value.
+                With mysett.congeWishLimiter
+                    If .max_agentwishes_per_year > -1 Then
+                        toomany_agentwishes_per_year = (shownCongeWish.wishes.getAgentWishesForYear(agentAbbr, selectedDate).Count >= .max_agentwishes_per_year)
+                    End If
+                    If .max_agentwishes_per_month > -1 Then
+                        toomany_agentwishes_per_month = (shownCongeWish.wishes.getAgentWishesForMonth(agentAbbr, selectedDate).Count >= .max_agentwishes_per_month)
+                    End If
+                    If .max_totalwishes_per_month > -1 Then
+                        toomany_totalwishes_per_month = (shownCongeWish.wishes.getAllWishesForMonthCount(selectedDate) >= .max_totalwishes_per_month)
+                    End If
+                End With
+            End If
+        End If
+
+        ' The foreground is redrawn only when the row changes. Leaving the day rows clears it.
+        If highlightRow <> old_highlightRow Then
+            old_highlightRow = highlightRow
+            If highlightRow = -1 Then
+                picDisplay.Image = Nothing
+            Else
+                reDrawMonthForegroundImage()
+            End If
+        End If
+
+        ' *** information labels ***
+        With frmCongeWish
+            .lblTitle.Text = "Title:"
+            .lblPeriod.Text = "Period:"
+            .lblComment.Text = "Comment:"
+            If Not oob Then .lblPeriod.Text = "Period: " & selectedDate.ToString(dateFormat)
+            If mouseHoverCongeIndex <> -1 Then
+                With shownCongeWish.conges.conge(mouseHoverCongeIndex)
+                    frmCongeWish.lblTitle.Text = "Congé: " & .agent & " (" & .getHodApprovalString(True) & If(.isCetConge, ", CET", "") & ")"
+                    frmCongeWish.lblPeriod.Text = "Period: " & .startDate.ToString(dateFormat) & " - " & .endDate.ToString(dateFormat) & _
+                                                  " (" & .lenght & " days), entered: " & .entryDate.ToString(dateFormat)
+                    frmCongeWish.lblComment.Text = "Comment: " & .comment
+                End With
+            ElseIf mouseHoverSOIndex <> -1 Then
+                With shownSpecialOccurrences.specialOccurrences(mouseHoverSOIndex)
+                    frmCongeWish.lblTitle.Text = "Special occurrence: " & .name & " (" & .soType & ")"
+                    frmCongeWish.lblPeriod.Text = "Period: " & .startDate.ToString(dateFormat) & " - " & .endDate.ToString(dateFormat)
+                    frmCongeWish.lblComment.Text = "Agents: " & .getAgentString()
+                End With
+            ElseIf mouseHoverWishIndex <> -1 Then
+                With shownCongeWish.wishes.wish(mouseHoverWishIndex)
+                    frmCongeWish.lblTitle.Text = "Wish: " & .agent & If(.isDoctorVisit, " (doctor visit)", "")
+                    frmCongeWish.lblPeriod.Text = "Period: " & .wishDate.ToString(dateFormat) & If(.pasdelist.Count > 0, ", pas de: " & .pasDeOutputString(), "")
+                    frmCongeWish.lblComment.Text = "Comment: " & .comment
+                End With
+            End If
+
+            ' Master users skip the date checks, see arrangeDropDownMenu.
+            If Not oob Then
+                If Not isMasterUser And selectedDateTooEarly Then info = "Too early for a new congé"
+                If Not isMasterUser And selectedDateTooFar Then info = "Too far ahead for a new congé"
+                If toomany_agentwishes_per_year Or toomany_agentwishes_per_month Or toomany_totalwishes_per_month Then
+                    info &= If(info = "", "", vbCrLf) & "Wish limit reached"
+                End If
+            End If
+            .lblCongeInfo.Text = info
+            .lblCongeInfo.Visible = (info <> "")
+        End With
+
+    End Sub
+
+    ''' <summary>
     ''' Only the right button opens the menu. With no displayed user, the clicked indices keep their
     ''' previous values and arrangeDropDownMenu leaves the menu as it was.
     ''' </summary>
@@ -1057,9 +1385,9 @@ Partial Public Class clsMonthDisplay
         dayWouldOverflowCongeConto = False
 
         congeRequestedWorkdays = countIntervalWorkDays(newCongeStart, newCongeEnd)
-        ' Strictly greater fails. With agentCongeLeft at 40, up to 5 workdays are accepted and 6
-        ' are refused.
-        If congeRequestedWorkdays > frmCongeWish.agentCongeLeft / 8 Then
+        ' Strictly greater fails. With 40 hours left, up to 5 workdays are accepted and 6
+        ' are refused. The balance is that of the displayed agent, who gets the new congé.
+        If congeRequestedWorkdays > getAgentCongeLeftHours(mysett.agents.agents(displayedUserindex).abbreviation, frmCongeWish.myMonth1.displayedMonth.Year) / 8 Then
             dayWouldOverflowCongeConto = True
         End If
 

@@ -64,6 +64,16 @@ Partial Public Class clsShiftSelector
 #End Region
 
 #Region "Initialization"
+    Private Sub New()
+        MyForm = New Form
+        shiftButtons = New List(Of Button)
+        shiftActive = New List(Of Boolean)
+        formWidth = 460
+        borderSize = MyForm.Size - MyForm.ClientSize
+        noCommentString = "- no comment -"
+        AddHandler MyForm.Resize, AddressOf handler_MyForm_Resize
+    End Sub
+
     ''' <summary>
     ''' in_agentshifts may be empty. createFormContents and formClosing read its Count directly, so
     ''' it must be a list.

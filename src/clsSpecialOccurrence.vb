@@ -266,7 +266,7 @@ Public Class clsSpecialOccurrence
     ''' Mid from position 4 keeps the leading space, which CInt ignores: "RGB 10,20,30" gives 10,
     ''' 20, 30. Bad numbers or values outside 0..255 throw, which gives black and False.
     ''' </summary>
-    Public Function getColors(ByRef outforecolor As Color, ByRef outbackcolor As Color, ByRef outlinecolor As Color) As Boolean
+    Public Function getColors(ByRef outforecolor As Color, ByRef outbackcolor As Color, Optional ByRef outlinecolor As Color = Nothing) As Boolean
         If colorString Like "RGB *,*,*" Then
             Dim rgbstr() As String = Mid(colorString, 4).Split(",")
             Try

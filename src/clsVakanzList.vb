@@ -5,6 +5,9 @@ Partial Public Class clsVakanzList
     Public Property endOfLastHoliday As Date
     Public Property startOfFirstHoliday As Date
 
+    Sub New()
+        Vakanz = New List(Of clsVakanz)
+    End Sub
     ''' <summary>
     ''' hasError is set here only when reading the file throws. A single holiday that fails to load
     ''' does not make loadfromXMLfile return False.

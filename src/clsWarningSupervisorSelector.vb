@@ -22,6 +22,11 @@ Partial Public Class clsWarningSupervisorSelector
     Public Property out_WarningSupervisors As List(Of String)
     Public Property entryWasCancelled As Boolean
 
+    Private Sub New()
+        MyForm = New Form
+        warningsupervisors = New List(Of String)
+    End Sub
+
     Public Sub New(ByRef agentList As clsAgentList, ByRef currentDay As clsShiftPlanDay, ByVal position As System.Drawing.Point)
         Me.New()
 
@@ -50,7 +55,8 @@ Partial Public Class clsWarningSupervisorSelector
     End Sub
 
     Private Sub loadExistingWarningSupervisorList()
-        out_WarningSupervisors = in_currentDay.warningsupervisors.warningSupervisor
+        ' A copy, so that Cancel leaves the day's list as it was.
+        out_WarningSupervisors = New List(Of String)(in_currentDay.warningsupervisors.warningSupervisor)
         redoWarningSupervisorList()
     End Sub
 

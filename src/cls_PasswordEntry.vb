@@ -125,4 +125,85 @@ Partial Public Class cls_PasswordEntry
         passwordBitmap = Nothing
         MyForm.Close()
     End Sub
+
+    ''' <summary>
+    ''' Builds the dialog: the Clear and Ok buttons on top, the entered text below them and the
+    ''' 512 x 512 character grid at the bottom. The form is sized to fit the grid.
+    ''' </summary>
+    Private Sub CreateFormContents()
+        tlpMain = New TableLayoutPanel
+        tlpTop = New TableLayoutPanel
+        btnClear = New Button
+        btnOk = New Button
+        tbPassword = New TextBox
+        picDisplay = New PictureBox
+        displaytimer = New Timer
+
+        With btnClear
+            .Text = "Clear"
+            .Font = New Font("Tahoma", 12, FontStyle.Bold)
+            .Dock = DockStyle.Fill
+        End With
+        With btnOk
+            .Text = "Ok"
+            .Font = New Font("Tahoma", 12, FontStyle.Bold)
+            .Dock = DockStyle.Fill
+            .Enabled = False
+        End With
+        With tlpTop
+            .ColumnCount = 2
+            .RowCount = 1
+            .ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50))
+            .ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50))
+            .RowStyles.Add(New RowStyle(SizeType.Percent, 100))
+            .Controls.Add(btnClear, 0, 0)
+            .Controls.Add(btnOk, 1, 0)
+            .Dock = DockStyle.Fill
+            .Margin = New Padding(0)
+        End With
+        With tbPassword
+            .ReadOnly = True
+            .UseSystemPasswordChar = True
+            .Dock = DockStyle.Fill
+        End With
+        With picDisplay
+            .Size = New Size(512, 512)
+            .Margin = New Padding(0)
+            .Cursor = Cursors.WaitCursor
+        End With
+        With tlpMain
+            .ColumnCount = 1
+            .RowCount = 3
+            .ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 512))
+            .RowStyles.Add(New RowStyle(SizeType.Absolute, 40))
+            .RowStyles.Add(New RowStyle(SizeType.Absolute, 26))
+            .RowStyles.Add(New RowStyle(SizeType.Absolute, 512))
+            .Controls.Add(tlpTop, 0, 0)
+            .Controls.Add(tbPassword, 0, 1)
+            .Controls.Add(picDisplay, 0, 2)
+            .Dock = DockStyle.Fill
+        End With
+
+        displaytimer.Interval = 100
+
+        AddHandler btnClear.Click, AddressOf killpassword
+        AddHandler btnOk.Click, AddressOf okPassword
+        AddHandler tbPassword.TextChanged, AddressOf handler_tbPassowrd_TextChanged
+        AddHandler picDisplay.MouseEnter, AddressOf picureMouseEnter
+        AddHandler picDisplay.MouseMove, AddressOf pictureMouseMove
+        AddHandler displaytimer.Tick, AddressOf refreshTimerDisplay
+        AddHandler MyForm.FormClosing, AddressOf formClosing
+
+        With MyForm
+            .Text = "Password"
+            .FormBorderStyle = FormBorderStyle.FixedDialog
+            .MaximizeBox = False
+            .MinimizeBox = False
+            .StartPosition = FormStartPosition.CenterScreen
+            .Controls.Add(tlpMain)
+            ' The border is what the window adds around its client area.
+            borderSize = .Size - .ClientSize
+            .Size = New Size(512 + 6 + borderSize.Width, 40 + 26 + 512 + 6 + borderSize.Height)
+        End With
+    End Sub
 End Class

@@ -251,11 +251,11 @@ Public Class frmCongeWishTools
 
                 'inside conges
                 For i1 As Integer = 0 To congeFoundIndexList.Count - 1
-                    ' The indices were gathered on temp_myCongeList but are read here from
-                    ' myCongeList. This relies on myCongeList keeping the same order. It also
-                    ' relies on no deletion having run, which holds because radKill and radBackup
-                    ' share one panel and only one can be checked.
-                    tempList.conges.conge.Add(myCongeList.conges.conge(congeFoundIndexList(i1)))
+                    ' The indices were gathered on temp_myCongeList and are read from it, since
+                    ' saving has re-sorted myCongeList. This relies on no deletion having run,
+                    ' which holds because radKill and radBackup share one panel and only one can
+                    ' be checked.
+                    tempList.conges.conge.Add(temp_myCongeList.conges.conge(congeFoundIndexList(i1)))
                 Next
 
                 For i1 As Integer = 0 To wishFoundIndexList.Count - 1

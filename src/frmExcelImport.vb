@@ -340,6 +340,7 @@ Public Class frmExcelImport
         Next 'i agents
         ' The plan is redrawn once, after all agent columns are read.
         displayShiftPlan(currentlyShownShiftPlan)
+        frmShiftPlan.changesNotSaved = True
     End Sub
 
 

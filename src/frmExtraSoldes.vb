@@ -574,7 +574,7 @@ Public Class frmExtraSoldes
         changeUser()
     End Sub
 
-    Private Sub frmExtraSoldes_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmExtraSoldes_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' check if some changes were made - save them if the user wants?
         changesSavedCheck()
     End Sub
@@ -606,6 +606,30 @@ Public Class frmExtraSoldes
         cbExtraSoldeFilterAgent.SelectedIndex = userIndex
         ' do filtering 
         displayExtraSoldesList(shown_ExtraSoldesList)
+    End Sub
+    ''' <summary>
+    ''' Sets _filterStart and _filterEnd from the formats of the date filter help: yyyy, MM.yyyy,
+    ''' dd.MM.yyyy or dd.MM.yyyy - dd.MM.yyyy. The end is the last moment of its day, as new entries
+    ''' keep their time of day. Other text is logged and leaves both dates as they were.
+    ''' </summary>
+    Private Sub setDateFilter(newFilter As String)
+        Dim parts() As String = Split(newFilter, " - ")
+        Dim startDay, endDay As Date
+        Dim ci As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        Dim st As Globalization.DateTimeStyles = Globalization.DateTimeStyles.AllowWhiteSpaces
+        If parts.Length = 2 AndAlso Date.TryParseExact(parts(0), "dd.MM.yyyy", ci, st, startDay) AndAlso Date.TryParseExact(parts(1), "dd.MM.yyyy", ci, st, endDay) Then
+        ElseIf Date.TryParseExact(newFilter, "dd.MM.yyyy", ci, st, startDay) Then
+            endDay = startDay
+        ElseIf Date.TryParseExact(newFilter, "MM.yyyy", ci, st, startDay) Then
+            endDay = startDay.AddMonths(1).AddDays(-1)
+        ElseIf Date.TryParseExact(newFilter, "yyyy", ci, st, startDay) Then
+            endDay = startDay.AddYears(1).AddDays(-1)
+        Else
+            MyLog.NewError("frmExtraSoldes.setDateFilter: filter not understood: " & newFilter)
+            Return
+        End If
+        _filterStart = startDay
+        _filterEnd = endDay.AddDays(1).AddTicks(-1)
     End Sub
     Private Sub btnExtraSoldeFilterNoAgent_Click(sender As Object, e As EventArgs) Handles btnExtraSoldeFilterNoAgent.Click
         ' removes current selected agent in the extra solde filter
@@ -656,7 +680,7 @@ Public Class frmExtraSoldes
     Private Sub btnExcelExport_Click(sender As Object, e As EventArgs) Handles btnExcelExport.Click
         Dim excelFile As String
         ' Only the entries that pass the current filters are exported.
-        excelFile = createExtraSoldeExcelFile(displayedExtraSolde, tbFilter.Text)
+        excelFile = createExtraSoldeExcelFile(displayedExtraSolde, tbFilter.Text, shown_ExtraSoldesList)
         If excelFile <> "" Then
             Dim myPath As String = IO.Path.GetDirectoryName(excelFile)
             myMessage = New frmMessage("i", "File created. Open folder?", _

@@ -54,6 +54,25 @@
 #Region " Constructor "
 
     ''' <summary>
+    ''' Builds the form and the fixed layout values; the message itself is laid out by the
+    ''' other constructor.
+    ''' </summary>
+    Public Sub New()
+
+        InitializeComponent()
+
+        messageButtons = New List(Of String)
+        messagetitleFont = New Font("Tahoma", 12, FontStyle.Bold)
+        messagebodyFont = New Font("Tahoma", 9.75, FontStyle.Regular)
+        buttonFont = New Font("Tahoma", 9.75, FontStyle.Regular)
+        buttonMinWidth = 80
+        buttonHeight = 28
+        buttonCellHeight = 40
+        minIconSize = New Size(64, 64)
+
+    End Sub
+
+    ''' <summary>
     ''' Shows itself modally before returning, so the caller reads answer and answerIndex once New
     ''' completes. Any mtype other than "!", "e", "i", "q"/"Q" or "d"/"D" leaves messageType at
     ''' Attention (0) and the three colours unset.

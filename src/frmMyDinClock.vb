@@ -125,6 +125,29 @@ Public Class frmMyDinClock
 
     End Sub
 
+    ''' <summary>
+    ''' Reads the six formats of the filter help: a year, a month or a day, or a period of two of the
+    ''' same kind joined by " - ". startDate becomes the first day and endDate the last day. Other
+    ''' text gives False and leaves both dates as they were.
+    ''' </summary>
+    Private Function setStartAndEndDate(filterText As String) As Boolean
+        Dim parts() As String = Split(filterText, " - ")
+        If parts.Length > 2 Then Return False
+        Dim ci As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        Dim st As Globalization.DateTimeStyles = Globalization.DateTimeStyles.AllowWhiteSpaces
+        Dim firstDay, lastDay As Date
+        For Each fmt As String In {"yyyy", "MM.yyyy", "dd.MM.yyyy"}
+            If Date.TryParseExact(parts(0), fmt, ci, st, firstDay) AndAlso Date.TryParseExact(parts(parts.Length - 1), fmt, ci, st, lastDay) Then
+                If fmt = "yyyy" Then lastDay = lastDay.AddYears(1).AddDays(-1)
+                If fmt = "MM.yyyy" Then lastDay = lastDay.AddMonths(1).AddDays(-1)
+                startDate = firstDay
+                endDate = lastDay
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub refreshDisplay()
         'Prime Saldo
         Dim totalPrimes As New clsPrimes.clsPrimesDetail

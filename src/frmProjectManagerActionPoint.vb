@@ -45,6 +45,8 @@ Public Class frmProjectManagerActionPoint
             ' reset must stay after them for a fresh load to read as unchanged.
             dataChanged = False
         End With
+        ' A Cancel of an earlier action point must not drop this one.
+        cancelled = False
         ' This blocks until the form closes, so callers read cancelled and dataChanged only after
         ' it returns.
         ShowDialog()

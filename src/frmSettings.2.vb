@@ -119,9 +119,6 @@ Partial Public Class frmSettings
             .agents = New clsAgentList(shown_AgentList)
             .shiftplanagentorder = New clsShiftPlanAgentOrder(shown_shiftPlanAgentOrder)
             .dailyrequirements = New clsDailyRequirementsList(shown_DailyRequirementsList)
-            ' The settings file is written here, before the leave-wish limits below are assigned
-            ' to mysett.
-            showSaveMessage(.saveToFile(""))
             With .congeWishLimiter
                 ' CInt throws on empty or non-numeric text, so all five limit boxes must hold
                 ' whole numbers when saving.
@@ -131,7 +128,11 @@ Partial Public Class frmSettings
                 mysett.congeWishLimiter.max_agentconge_granted = CInt(Me.tb_max_agentconge_granted.Text)
                 mysett.congeWishLimiter.max_agentconge_possible = CInt(Me.tb_max_agentconge_possible.Text)
             End With
+            ' The settings file is written after the leave-wish limits are assigned to mysett.
+            showSaveMessage(.saveToFile(""))
         End With
+        ' The agent boxes of the other forms (login among them) list the saved agents.
+        modDisplay.displayAgentList(mysett.agents)
 
         ' Each plan's marked agents get their old leave balance set in every sub-plan of that
         ' plan. The value comes from getAgentCongeHours for the year of the plan's validityStart.

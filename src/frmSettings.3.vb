@@ -105,8 +105,10 @@ Partial Public Class frmSettings
     Private Sub dgvOfficeTypes_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvOfficeTypes.CellDoubleClick
         If e.ColumnIndex = 9 Then
             Dim frm As New frmColorsSelect(dgvOfficeTypes.Rows(e.RowIndex).Cells(9).Style.ForeColor, dgvOfficeTypes.Rows(e.RowIndex).Cells(9).Style.BackColor)
-            dgvOfficeTypes.Rows(e.RowIndex).Cells(9).Style.BackColor = frm.bColor
-            dgvOfficeTypes.Rows(e.RowIndex).Cells(9).Style.ForeColor = frm.fColor
+            If Not frm.cancel Then
+                dgvOfficeTypes.Rows(e.RowIndex).Cells(9).Style.BackColor = frm.bColor
+                dgvOfficeTypes.Rows(e.RowIndex).Cells(9).Style.ForeColor = frm.fColor
+            End If
         End If
         ' Any double-click marks the office as changed, not only one in the colour column.
         office_ChangesNotSaved = True
@@ -173,15 +175,14 @@ Partial Public Class frmSettings
             .isOperational = cbOfficeOperational.Checked
             .isWorkingOffice = cbOfficeWorking.Checked
 
-            ' Grid row i is read as mysett.shifttypes.shifttype(i), while displayOffice fills rows
-            ' from shown_ShiftTypeList. Both lists must have the same order and count, or flags
-            ' end up on the wrong shift.
-            For i = 0 To mysett.shifttypes.shifttype.Count - 1
+            ' Grid row i is read as shown_ShiftTypeList.shifttype(i), the list displayOffice fills
+            ' the rows from.
+            For i = 0 To shown_ShiftTypeList.shifttype.Count - 1
                 If dgvOfficeTypes.Rows(i).Cells(0).Value Then
                     Dim shft As New clsPossibleShiftType
                     With shft
                         .hasError = False
-                        .name = mysett.shifttypes.shifttype(i).abbreviation
+                        .name = shown_ShiftTypeList.shifttype(i).abbreviation
                         ' Same column-to-index mapping as displayOffice: column 2+day holds index
                         ' day+1, except day 6, which holds index 0.
                         For day = 0 To 6
@@ -373,14 +374,16 @@ Partial Public Class frmSettings
                 ' Yes removes the whole requirement line and No sets its amount back to 1. Either
                 ' way the grid is rebuilt, because row indices may have shifted.
                 If myMessage.answer = "Yes" Then
-                    mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement.RemoveAt(selected_Requirement)
+                    shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement.RemoveAt(selected_Requirement)
                 Else
-                    With mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement)
+                    With shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement)
                         .amount = 1
                     End With
                 End If
 
-                displayDailyRequirements(mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements))
+                displayDailyRequirements(shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements))
+            Else
+                shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).amount = nVotesInt
             End If
         End If
 
@@ -422,17 +425,17 @@ Partial Public Class frmSettings
         cbRequirementOffice.SelectedIndex = -1
         cbRequirementShift.SelectedIndex = -1
 
-        With mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement)
+        With shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement)
             .requirementoption.RemoveAt(selected_RequirementOption)
             ' If the user answers No, the line stays with zero options.
             If .requirementoption.Count = 0 Then
                 myMessage = New frmMessage("q", "No options left.", "There are no options left." & vbCrLf & vbCrLf & "Do you want to delete the line?", {"Yes", "No"})
                 If myMessage.answer = "Yes" Then
-                    mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement.RemoveAt(selected_Requirement)
+                    shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement.RemoveAt(selected_Requirement)
                 End If
             End If
         End With
-        displayDailyRequirements(mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements))
+        displayDailyRequirements(shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements))
         Call madeSettingsChanges(True)
     End Sub
 
@@ -444,13 +447,13 @@ Partial Public Class frmSettings
         Dim col = dgvRequirements.SelectedCells(0).ColumnIndex
 
         Dim reqOption As New clsDailyRequirementOption(officeString, shiftString)
-        If col > mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption.Count - 1 Then
-            mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption.Add(reqOption)
+        If col > shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption.Count - 1 Then
+            shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption.Add(reqOption)
             ' An appended option is written to the column right after the last option (option n
             ' shows in column n+1), so no blank column opens up between options.
-            col = mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption.Count - 1
+            col = shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption.Count - 1
         Else
-            mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption(col) = reqOption
+            shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(selected_Requirement).requirementoption(col) = reqOption
         End If
 
         dgvRequirements.Rows(dgvRequirements.SelectedCells(0).RowIndex).Cells(col + 1).Value = reqString
@@ -464,17 +467,17 @@ Partial Public Class frmSettings
         Dim reqString = getDisplayStringFromForm(officeString, shiftString)
 
         ' Taken before Add, so it equals the index of the line being added.
-        Dim rowIndex = mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement.Count
+        Dim rowIndex = shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement.Count
 
-        mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement.Add(New clsDailyRequirement)
-        With mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements).requirement(rowIndex)
+        shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement.Add(New clsDailyRequirement)
+        With shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements).requirement(rowIndex)
             ' A new line starts with amount 1 and a single option taken from the combo boxes.
             .amount = 1
             Call .requirementoption.Add(New clsDailyRequirementOption(officeString, shiftString))
 
         End With
 
-        displayDailyRequirements(mysett.dailyrequirements.dailyrequirements(selected_DailyRequirements))
+        displayDailyRequirements(shown_DailyRequirementsList.dailyrequirements(selected_DailyRequirements))
 
         Call madeSettingsChanges(True)
     End Sub

@@ -228,9 +228,9 @@ Partial Public Class frmSettings
                         workPeriod.isTrainee = CBool(dgvAgentHistory.Rows(i).Cells(4).Value)
                         workPeriod.hasHoraireMobile = CBool(dgvAgentHistory.Rows(i).Cells(5).Value)
                         workPeriod.isShownOnShiftPlan = CBool(dgvAgentHistory.Rows(i).Cells(6).Value)
-                        workPeriod.isWarningSupervisor = CBool(dgvAgentHistory.Rows(i).Cells(7).Value)
+                        If whoami = "MET" Then workPeriod.isWarningSupervisor = CBool(dgvAgentHistory.Rows(i).Cells(7).Value)
                         'Possible OfficeType
-                        For j = 8 To dgvAgentHistory.Columns.Count - 1
+                        For j = dgvAgentPeriodsFixedColumnCount To dgvAgentHistory.Columns.Count - 1
                             If CBool(dgvAgentHistory.Rows(i).Cells(j).Value) Then
                                 officeTypeIndex = dgv_AgentOfficeColIndex_OfficeIndex(j)
                                 officeTypeAbbreviation = shown_OfficeTypeList.officetype(officeTypeIndex).abbreviation

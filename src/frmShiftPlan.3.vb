@@ -102,8 +102,8 @@ Partial Public Class frmShiftPlan
                 ' For example, "1234_05_North" gives "North".
                 Dim newName As String = Mid(e.Node.Name, 9)
                 ' Clicking the plan already shown does nothing, so it is not reloaded and undo is
-                ' kept.
-                If displayedShiftPlanName <> newName Then
+                ' kept; a plan closed by closeShiftPlan is loaded again.
+                If displayedShiftPlanName <> newName Or Not dgvShiftPlan.Visible Then
                     displayedShiftPlanName = newName
                     ' This runs before the new plan replaces currentlyShownShiftPlan, so the save
                     ' check still sees the plan being left.
@@ -496,6 +496,29 @@ Partial Public Class frmShiftPlan
         Catch ex As Exception
             MyLog.NewError("handler sub: dgvShiftPlan_CellMouseClick" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
         End Try
+    End Sub
+
+    Private Sub handler_tsi_daybefore(ByVal sender As Object, ByVal e As EventArgs)
+        'copy the warning supervisors of the day before to the clicked day
+        With currentlyShownShiftPlan.days
+            .days(currentSelectedDayIndex).warningsupervisors = New clsWarningSupervisors(.days(currentSelectedDayIndex - 1).warningsupervisors)
+        End With
+        Call warningSupervisorsChanged()
+    End Sub
+
+    Private Sub handler_tsi_select(ByVal sender As Object, ByVal e As EventArgs)
+        Dim wsSelector As New clsWarningSupervisorSelector(mysett.agents, currentlyShownShiftPlan.days.days(currentSelectedDayIndex), Windows.Forms.Cursor.Position)
+        If Not wsSelector.entryWasCancelled Then
+            currentlyShownShiftPlan.days.days(currentSelectedDayIndex).warningsupervisors = New clsWarningSupervisors(wsSelector.out_WarningSupervisors)
+            Call warningSupervisorsChanged()
+        End If
+    End Sub
+
+    Private Sub warningSupervisorsChanged()
+        displayWarningSupervisors(currentlyShownShiftPlan, currentSelectedDayIndex)
+        displayRequirementComments(currentlyShownShiftPlan, currentSelectedDayIndex)
+        changesNotSaved = True
+        dgvShiftPlan.Invalidate()
     End Sub
 
     Private Sub dgvShiftPlan_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvShiftPlan.CellPainting

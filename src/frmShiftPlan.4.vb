@@ -83,7 +83,7 @@ Partial Public Class frmShiftPlan
         End Try
     End Sub
 
-    Private Sub btnHoursSelectRows_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHoursSelectRows.Click
+    Private Sub btnHoursSelectRows_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHoursSelectRows.Click, mnuDisplaySelectRows.Click
         frmSelectColumns.ShowDialog()
     End Sub
 
@@ -393,15 +393,15 @@ Partial Public Class frmShiftPlan
             Exit Sub
         End If
 
-        ' Keeps the dgvData hover and paint handlers idle while the plan and grids are rebuilt.
-        dataLoading = True
-
         '-- removing old shifts
         If oldash.Count > 0 Then
             ' Old and new must refer to the same date and agent; otherwise the change is dropped.
             If oldash(0).shiftDate <> newash(0).shiftDate Then Exit Sub
             If oldash(0).agentAbbr <> newash(0).agentAbbr Then Exit Sub
         End If
+
+        ' Keeps the dgvData hover and paint handlers idle while the plan and grids are rebuilt.
+        dataLoading = True
 
         With currentlyShownShiftPlan.days
             '-- getting the shiftplan - day
@@ -457,6 +457,112 @@ Partial Public Class frmShiftPlan
 
     Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShiftplan_New.Click
         createNewShiftPlan()
+    End Sub
+
+    '----------------------------------------- display
+    Private Sub mnuDisplayShifts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisplayShifts_All.Click, mnuDisplayShifts_Operational.Click, mnuDisplayShifts_RestHours.Click
+        If sender Is mnuDisplayShifts_Operational Then
+            displayModeShifts = displayMode_ShiftsEnum.displayMode_Operational
+        ElseIf sender Is mnuDisplayShifts_RestHours Then
+            displayModeShifts = displayMode_ShiftsEnum.displayMode_RestTime
+        Else
+            displayModeShifts = displayMode_ShiftsEnum.displayMode_All
+        End If
+        displayShiftPlan(currentlyShownShiftPlan)
+    End Sub
+
+    Private Sub mnuDisplayPreceding_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisplayPreceding.Click
+        displayLastShiftPlan = Not displayLastShiftPlan
+        ' displayShiftPlan only shows these, so they are hidden here first.
+        lblNoPrecedingPlan.Visible = False
+        dgvLastShiftplan.Visible = False
+        displayShiftPlan(currentlyShownShiftPlan)
+    End Sub
+
+    Private Sub mnuDisplayHourInformtion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisplayHourInformtion.Click
+        displayAgentHours = Not displayAgentHours
+        pnlData.Visible = Not (loginIndex = -1) And displayAgentHours
+    End Sub
+
+    Private Sub mnuShowAgentsPrimesInformationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowAgentsPrimesInformationToolStripMenuItem.Click
+        displayPrimes = Not displayPrimes
+        pnlPrimes.Visible = Not (loginIndex = -1) And displayPrimes
+    End Sub
+
+    Private Sub mnuShowShiftCounter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowShiftCounter.Click
+        displayShiftCounter = Not displayShiftCounter
+        pnlShiftCounter.Visible = Not (loginIndex = -1) And displayShiftCounter
+    End Sub
+
+    Private Sub btnShiftCounterSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShiftCounterSettings.Click
+        frmShiftStatisticsSettings.ShowDialog()
+    End Sub
+
+    '----------------------------------------- lock / hide
+    Private Sub mnuLocked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLocked.Click
+        currentlyShownShiftPlan.isLocked = Not currentlyShownShiftPlan.isLocked
+        displayShiftPlanMenu(currentlyShownShiftPlan)
+        doShiftPlanMenuDisplay()
+        changesNotSaved = True
+    End Sub
+
+    Private Sub mnuVisible_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisible.Click
+        currentlyShownShiftPlan.isHidden = Not currentlyShownShiftPlan.isHidden
+        displayShiftPlanMenu(currentlyShownShiftPlan)
+        changesNotSaved = True
+    End Sub
+
+    '----------------------------------------- import, comments, tools
+    Private Sub mnuImportSO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImport_SO.Click
+        If IsNothing(currentlyShownShiftPlan) Then
+            myMessage = New frmMessage("e", "No shiftplan loaded", "You have to load a shiftplan first in order to import special occurrences")
+            Exit Sub
+        End If
+
+        If isShiftplanManager() = True Then
+            If currentlyShownShiftPlan.isLocked = True Then
+                myMessage = New frmMessage("i", "Shiftplan locked", "This shiftplan is locked for editing. Please unlock before doing any changes.")
+                Exit Sub
+            End If
+        End If
+
+        killSpecialOccurrences(currentlyShownShiftPlan)
+        reimportSpecialOccurrences(currentlyShownShiftPlan)
+        displayShiftPlan(currentlyShownShiftPlan)
+        changesNotSaved = True
+    End Sub
+
+    Private Sub mnuComments_Comments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuComments_Comments.Click
+        Dim t As New clsCommentSelector(currentlyShownShiftPlan.comments, "")
+        currentlyShownShiftPlan.comments = t.comments
+        changesNotSaved = True
+    End Sub
+
+    Private Sub mnuTools_Conge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_Conge.Click
+        frmWelcome.openCongePlan()
+    End Sub
+
+    Private Sub mnuTools_ExtraSolde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_ExtraSolde.Click
+        frmExtraSoldes.ShowDialog()
+        If frmExtraSoldes.didChanges Then
+            displayShiftPlan(currentlyShownShiftPlan)
+        End If
+    End Sub
+
+    Private Sub mnuTools_WorkingWishes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools_WorkingWishes.Click
+        frmWorkingWishesMaster.ShowDialog()
+    End Sub
+
+    Private Sub MeetingManagerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MeetingManagerToolStripMenuItem.Click
+        frmMeetings.ShowDialog()
+    End Sub
+
+    Private Sub mnuTest_Test1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTest_Test1.Click
+        frmAutoShiftPlan.ShowDialog()
+    End Sub
+
+    Private Sub mnuTest_Test2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTest_Test2.Click
+        frmWeekendPlanner.ShowDialog()
     End Sub
 
 End Class

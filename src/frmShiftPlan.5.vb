@@ -175,10 +175,11 @@ Partial Public Class frmShiftPlan
             End With
 
             displayShiftPlan(currentlyShownShiftPlan)
+            changesNotSaved = True
         End If
     End Sub
 
-    Private Sub mnuShiftplan_Save_Click(sender As Object, e As EventArgs) Handles mnuShiftplan_Save.Click
+    Private Sub mnuShiftplan_Save_Click(sender As Object, e As EventArgs) Handles mnuShiftplan_Save.Click, btnSave.Click
         If IsNothing(currentlyShownShiftPlan) Then
             myMessage = New frmMessage("e", "No shiftplan loaded", "You have to load a shiftplan first in order to save data")
             Exit Sub
@@ -358,7 +359,7 @@ Partial Public Class frmShiftPlan
 
         ' The workbook is written from currentlyShownShiftPlan, while the subject and recipient
         ' use sp and the login agent.
-        excelCreationCheck = createExcelShiftPlan(currentlyShownShiftPlan, mysett.agents.agents(loginIndex).abbreviation, excelFileName, showAllData)
+        excelCreationCheck = createExcelShiftPlan(currentlyShownShiftPlan, mysett.agents.agents(loginIndex).abbreviation, IIf(emailExcelfile, tempFolder & "\", "") & excelFileName, showAllData)
         If excelCreationCheck = False Then
             myMessage = New frmMessage("i", "Excel Creation error", "Unable to create excel file, and to send email.")
             Exit Sub

@@ -51,7 +51,7 @@ Partial Public Class frmShiftPlan
     ''' Each entry is a whole list of agent shifts, not a single shift.
     ''' </summary>
     Private undoShifts As List(Of List(Of clsAgentShift))
-    Private changesNotSaved As Boolean
+    Friend changesNotSaved As Boolean
 
     Public undoCurrentIndex As Integer = 0
 

@@ -52,7 +52,7 @@ Module modConstants
         pwFileName = Application.StartupPath & "\data" & "\" & whoami & "\exClass.dll"
         extraShiftWorkFileName = Application.StartupPath & "\data" & "\" & whoami & "\extraShiftWork.xml"
         dinClockDataFileName = Application.StartupPath & "\data" & "\" & whoami & "\dyncat.dll"
-        logfilename = Application.StartupPath & "\Data\" & whoami & "\drvSpec.txt"
+        logfilename = Application.StartupPath & "\data\" & whoami & "\drvSpec.txt"
 
     End Sub
     Public myPassList As New clsPasswordList
@@ -275,7 +275,7 @@ Module modConstants
     Public horMob_LunchMinDuration As Integer = 30
     Public dinKey() As Byte = New Byte(31) {} 'Set the 32-byte data key here
     Public pdfPrinterName As String = "PDFCreator"
-    Public pdfCreatorOutputFileName As String = "C:\PDFCreator Output\document.pdf"
+    Public pdfCreatorOutputFileName As String = My.Settings.pdfCreatorOutputFileName
     Public pdfPrinterIsAvailable As Boolean = False
     Public recreateShiftPlanPDF As List(Of String)
     Public recreateShiftPlanPDF_FileName As String

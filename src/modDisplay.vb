@@ -216,7 +216,7 @@ Module modDisplay
 
 
             ' The updates file is optional. Without it, the text box is left as it is.
-            Dim updatefile As String = Application.StartupPath & "\Data\updates.txt"
+            Dim updatefile As String = Application.StartupPath & "\data\updates.txt"
             If System.IO.File.Exists(updatefile) Then
                 Dim updateText As String = System.IO.File.ReadAllText(updatefile)
                 frmLog.rtbUpdates.Text = updateText

@@ -2024,6 +2024,11 @@ Module modFunctions
         Return True
     End Function
 
+    Public Function isTelmeza() As Boolean
+        If loginIndex = -1 OrElse mysett.agents.agents(loginIndex).abbreviation <> "AGT" Then Return False
+        Return True
+    End Function
+
     'returns true if the user is a shiftplanmanager
     Public Function isShiftplanManager() As Boolean
         If loginIndex = -1 OrElse Not mysett.agents.agents(loginIndex).isShiftplanManager Then Return False

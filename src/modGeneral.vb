@@ -282,7 +282,7 @@ Module modGeneral
             frmExtraSoldes.cbExtraSoldeAgent.SelectedIndex = -1
         End If
         frmExtraSoldes.displayExtraSoldesList(myExtraSoldes)
-        frmAgentSettings.tbAgentTools.TabPages.Item(1).Visible = isPrimesCalculatorAvailable
+        frmAgentSettings.tabPrimes.Visible = isPrimesCalculatorAvailable
 
         With frmLogin
             .btnLogOut.Enabled = Not (loginIndex = -1)
@@ -466,6 +466,7 @@ Module modGeneral
             End If
         End With
         With frmMyDinClock
+            Dim ownItem As String = If(loginIndex = -1, "", mysett.agents.agents(loginIndex).abbreviation & ": " & mysett.agents.agents(loginIndex).getFullName)
             With .cbDinClockAgent
                 .Items.Clear()
                 If (isMasterUser Or isShiftplanManager() Or isCongeManager()) Then  '14.06.2020
@@ -474,9 +475,9 @@ Module modGeneral
                             .Items.Add(mysett.agents.agents(i).abbreviation & ": " & mysett.agents.agents(i).getFullName)
                         End If
                     Next
-                    ' For managers the list leaves out virtual agents, and the selection is set by
-                    ' loginIndex into this list.
-                    .SelectedIndex = loginIndex
+                    ' For managers the list leaves out virtual agents, so the own entry is looked up
+                    ' by its text.
+                    .SelectedIndex = .Items.IndexOf(ownItem)
                 Else
                     ' Non-managers see only their own entry, so index 0 is always that entry.
                     If Not (loginIndex = -1) Then
@@ -487,7 +488,7 @@ Module modGeneral
             End With
 
             If isMasterUser Or isShiftplanManager() Or isCongeManager() Then
-                .cbDinClockAgent.SelectedIndex = loginIndex
+                .cbDinClockAgent.SelectedIndex = .cbDinClockAgent.Items.IndexOf(ownItem)
             Else
                 ' With nobody logged in the list is empty, so no selection is made.
                 If .cbDinClockAgent.Items.Count > 0 Then
@@ -525,7 +526,6 @@ Module modGeneral
         Dim visible_U As Boolean
         With frmShiftPlan
             .mnuShiftplan.Visible = True
-            .displayedShiftPlanName = ""
 
             ' Plan-specific items need a plan on screen. Manager items (visible_CV) need both
             ' manager or master rights and a shown plan.

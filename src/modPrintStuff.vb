@@ -20,7 +20,7 @@ Public sp_ps_highsmall As New clsShiftPlanPrintSettings(clsShiftPlanPrintSetting
 ''' the band, so the caller prints under it. On an exception the error is logged and False is
 ''' returned.
 ''' </summary>
-Public Function printPageHeaderFooter(ByRef myPrinter As cls_XPrinter, ByVal plantypeStr As String, ByVal title As String, ByVal subtitle As String, ByRef limitingBox As cls_XPrinter.Box) As Boolean
+Public Function printPageHeaderFooter(ByRef myPrinter As cls_XPrinter, ByVal title As String, ByVal subtitle As String, ByVal plantypeStr As String, ByRef limitingBox As cls_XPrinter.Box) As Boolean
     Try
 
 

@@ -42,6 +42,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("C:\PDFCreator Output\document.pdf")>  _
+        Public ReadOnly Property pdfCreatorOutputFileName() As String
+            Get
+                Return CType(Me("pdfCreatorOutputFileName"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,0 +1,186 @@
+Imports System.Reflection
+
+''' <summary>
+''' Jobs J20-J28: extra soldes, special occurrences, meetings, projects, working wishes, competence
+''' assessments, extra shift work, Din Clock and statistics, through the forms' own code.
+''' </summary>
+Public Class ScreensTests
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, Flags).Invoke(o, args)
+    End Function
+
+    Private Shared Function Field(o As Object, name As String) As Object
+        Return o.GetType().GetField(name, Flags).GetValue(o)
+    End Function
+
+    ''' <summary>Runs action while a timer closes each modal dialog it opens; gives their titles.</summary>
+    Private Shared Function Dialogs(action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then
+                                       seen.Add(If(TypeOf f Is frmMessage, DirectCast(f, frmMessage).messageTitle, f.Text))
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Shared Sub LoadSampleData()
+        If mysett IsNot Nothing Then Return
+        StartApplicationEMSStuffWithoutLicense()
+        loadConstantsAndData()
+    End Sub
+
+    ' J20: each format of the date filter help sets the period.
+    <Fact>
+    Public Sub ExtraSoldeDateFilterReadsEachHelpFormat()
+        Dim f As New frmExtraSoldes
+        For Each c In {({"2017", "01.01.2017", "31.12.2017"}), ({"04.2018", "01.04.2018", "30.04.2018"}),
+                       ({"12.12.2016", "12.12.2016", "12.12.2016"}), ({"23.05.2016 - 31.01.2019", "23.05.2016", "31.01.2019"})}
+            Run(f, "setDateFilter", c(0))
+            Assert.Equal(c(1), CDate(Field(f, "_filterStart")).ToString("dd.MM.yyyy"))
+            Assert.Equal(CDate(c(2)).AddDays(1).AddTicks(-1), CDate(Field(f, "_filterEnd")))
+        Next
+    End Sub
+
+    ' J20: an entry needs an agent, a comment, an amount other than 0 and must not be too late.
+    <Fact>
+    Public Sub ExtraSoldeEntryRefusesEachGap()
+        loginIndex = -1 : isMasterUser = False
+        Dim f As New frmExtraSoldes
+        Dim check = Function() CBool(Run(f, "areExtraSoldeEntriesOK"))
+        Assert.Equal({"Data entry error"}, Dialogs(Sub() Assert.False(check())))
+        f.cbExtraSoldeAgent.Items.Add("BRU") : f.cbExtraSoldeAgent.SelectedIndex = 0
+        f.tbExtraSoldeAgentComment.Text = " "
+        Assert.Equal({"Data entry error"}, Dialogs(Sub() Assert.False(check())))
+        f.tbExtraSoldeAgentComment.Text = "night call" : f.tbExtraSoldeAmount.Text = "0"
+        Assert.Equal({"Data entry error"}, Dialogs(Sub() Assert.False(check())))
+        f.tbExtraSoldeAmount.Text = "1.5"
+        f.datExtraSolde.Value = Date.Now.AddMonths(-2)
+        Assert.Equal({"Extra solde entry too late"}, Dialogs(Sub() Assert.False(check())))
+        f.datExtraSolde.Value = Date.Now
+        Assert.Empty(Dialogs(Sub() Assert.True(check())))
+    End Sub
+
+    ' J21: a special occurrence needs a name, a type and agents.
+    <Fact>
+    Public Sub SpecialOccurrenceRefusesMissingNameAndType()
+        Dim f As New frmSpecialOccurrences
+        Assert.Equal({"Data error"}, Dialogs(Sub() Assert.False(f.isDataOk())))
+        f.tbSOName.Text = "Seminar"
+        Assert.Equal({"Data error"}, Dialogs(Sub() Assert.False(f.isDataOk())))
+    End Sub
+
+    ' J21: an agent can be in one special occurrence at a time; names are unique.
+    <Fact>
+    Public Sub SpecialOccurrenceListFindsSameNameAndOverlap()
+        LoadSampleData()
+        Dim abbr As String = mysett.agents.agents(1).abbreviation
+        Dim list As New clsSpecialOccurrenceList
+        Dim so As New clsSpecialOccurrence With {.name = "Seminar", .startDate = #3/2/2026#, .endDate = #3/6/2026#}
+        so.agentList.Add(abbr)
+        list.specialOccurrences.Add(so)
+        Dim other As New clsSpecialOccurrence With {.name = "Course", .startDate = #3/6/2026#, .endDate = #3/9/2026#}
+        other.agentList.Add(abbr)
+        Dim names As List(Of String) = Nothing
+        Assert.True(list.soNameExists("Seminar"))
+        Assert.Equal(0, list.doesSOInterfere(other, names))
+        Assert.Equal({mysett.agents.agents(1).getFullName}, names)
+        other.startDate = #3/7/2026#
+        Assert.Equal(-1, list.doesSOInterfere(other, names))
+    End Sub
+
+    ' J22: a meeting needs a location and a number of minutes.
+    <Fact>
+    Public Sub MeetingRefusesNoLocationAndBadMinutes()
+        Dim f As New frmMeetings
+        Assert.Equal({"Data entry error"}, Dialogs(Sub() Assert.False(f.areEntriesOK())))
+        f.cbMeetingsLocation.Items.Add("Room 1") : f.cbMeetingsLocation.SelectedIndex = 0
+        f.cbMeetingType.Text = "Team" : f.tbMeetingMinutes.Text = "ninety"
+        Assert.Equal({"Data entry error"}, Dialogs(Sub() Assert.False(f.areEntriesOK())))
+        f.tbMeetingMinutes.Text = "90"
+        Assert.True(f.areEntriesOK())
+    End Sub
+
+    ' J22: a meeting of the same date and type is already there.
+    <Fact>
+    Public Sub MeetingListFindsSameDateAndType()
+        Dim list As New clsMeetingList
+        list.meetings.Add(New clsMeeting With {.meetingdate = #5/13/2026#, .meetingname = "Team"})
+        Assert.True(list.doesMeetingExist(New clsMeeting With {.meetingdate = #5/13/2026#, .meetingname = "Team"}))
+        Assert.False(list.doesMeetingExist(New clsMeeting With {.meetingdate = #5/13/2026#, .meetingname = "Training"}))
+    End Sub
+
+    ' J23: a project without a name is refused.
+    <Fact>
+    Public Sub ProjectWithoutNameIsRefused()
+        myProjects = New clsProjectList
+        Dim f As New frmProjectManagerOverview
+        Dim titles = Dialogs(Sub() Run(f, "btnProjectCreateNew_Click", f, EventArgs.Empty))
+        Assert.Contains("project name needed", titles)
+        Assert.Empty(myProjects.projects)
+    End Sub
+
+    ' J23: a Cancel in the action point dialog does not drop the next action point.
+    <Fact>
+    Public Sub ActionPointAfterCancelIsKept()
+        Dim f As New frmProjectManagerActionPoint With {.cancelled = True}
+        Dialogs(Sub() f.loadActionPoint(New clsProjectActionPoint With {.name = "Call", .agents = New List(Of String)}))
+        Assert.False(f.cancelled)
+    End Sub
+
+    ' J26: the minutes of extra shift work are checked while typing.
+    <Fact>
+    Public Sub ExtraShiftWorkMinutesAreChecked()
+        Dim f As New frmExtraShiftWork
+        f.tbWorkMinutes.Text = "135"
+        Assert.Equal("= 2h 15min", f.lblMinutes.Text)
+        f.tbWorkMinutes.Text = "0"
+        Assert.Equal(" value cannot be zero", f.lblMinutes.Text)
+        f.tbWorkMinutes.Text = "x"
+        Assert.Equal(" value has error", f.lblMinutes.Text)
+        Assert.False(CBool(Run(f, "isFormDataOK")))
+    End Sub
+
+    ' J27: the six formats of the Din Clock filter help, and other text refused.
+    <Fact>
+    Public Sub DinClockFilterReadsSixFormatsAndRefusesOther()
+        Dim f As New frmMyDinClock
+        For Each c In {({"2023", "01.01.2023", "31.12.2023"}), ({"2023 - 2024", "01.01.2023", "31.12.2024"}),
+                       ({"07.2023", "01.07.2023", "31.07.2023"}), ({"07.2023 - 11.2023", "01.07.2023", "30.11.2023"}),
+                       ({"12.07.2023", "12.07.2023", "12.07.2023"}), ({"01.12.2023 - 20.12.2023", "01.12.2023", "20.12.2023"})}
+            Assert.True(CBool(Run(f, "setStartAndEndDate", c(0))))
+            Assert.Equal(c(1) & c(2), CDate(Field(f, "startDate")).ToString("dd.MM.yyyy") & CDate(Field(f, "endDate")).ToString("dd.MM.yyyy"))
+        Next
+        Assert.False(CBool(Run(f, "setStartAndEndDate", "July 2023")))
+        Assert.False(CBool(Run(f, "setStartAndEndDate", "07.2023 - 12.07.2023")))
+        Assert.Equal("20.12.2023", CDate(Field(f, "endDate")).ToString("dd.MM.yyyy"))
+    End Sub
+
+    ' J27: Din Clock data saved with a key reads back with the same key.
+    <Fact>
+    Public Sub DinClockDataReadsBackWithItsKey()
+        If MyLog Is Nothing Then MyLog = New cls_LogAndError
+        Dim file As String = Path.Combine(Path.GetTempPath(), "dyncat_test.dll")
+        Dim key As Byte() = Enumerable.Range(1, 32).Select(Function(i) CByte(i)).ToArray()
+        Dim data As New clsDinClockData
+        data.dinAgentShift.Add(New clsDinClockDataLine With {.agentAbbr = "BRU", .entryDate = #7/3/2023#, .times = New List(Of Integer)})
+        Assert.True(data.saveToXmlFile(file, key))
+        Dim back As New clsDinClockData(file, key)
+        Assert.False(back.hasError)
+        Assert.Equal("BRU", back.dinAgentShift.Single().agentAbbr)
+    End Sub
+
+End Class

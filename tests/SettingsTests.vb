@@ -1,0 +1,188 @@
+Imports System.IO
+
+''' <summary>
+''' J29 (general settings, frmSettings) and J30 (my settings, frmAgentSettings), driven through the
+''' forms' own buttons on a copy of the sample data.
+''' </summary>
+Public Class SettingsTests
+
+    ' Copies the sample data to a temporary folder and loads it as loadData does, so that saving
+    ' never touches the sample files.
+    Private Shared Function loadSampleCopy() As String
+        Dim who = File.ReadAllText(Path.Combine(Application.StartupPath, "data", "whoami.txt")).Trim()
+        Dim dir = Path.Combine(Path.GetTempPath(), "settingstests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        For Each f In Directory.GetFiles(Path.Combine(Application.StartupPath, "data", who))
+            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        Next
+        whoami = who
+        If MyLog Is Nothing Then MyLog = New cls_LogAndError()
+        createKey()
+        mysett = New clsSettings(Path.Combine(dir, "settings.xml"))
+        myVakanzen = New clsVakanzList(Path.Combine(dir, "holidays.xml"))
+        myPassList = New clsPasswordList(Path.Combine(dir, "exClass.dll"))
+        myShiftPlans = New List(Of clsCompleteShiftPlan)
+        loginIndex = mysett.agents.getAgentIndex(masterUser)
+        Return dir
+    End Function
+
+    ' The start-up steps of StartApplication that fill frmSettings, then the form is shown.
+    Private Shared Function openSettings() As frmSettings
+        Dim frm = Global.Shift_plan.My.MyProject.Forms.frmSettings
+        arrangeForms()
+        frm.displayShiftTypeList(mysett.shifttypes)
+        frm.displayOfficeTypeList(mysett.officetypes)
+        frm.displayAgentList(mysett.agents)
+        frm.displayLikeSettingsList(mysett.likesettings)
+        frm.displayDailyRequirementsList(mysett.dailyrequirements)
+        frm.displayVakanzList(myVakanzen)
+        frm.displayGeneralSettings(mysett.generalsettings)
+        modDisplay.displayAgentList(mysett.agents)
+        frm.displayShiftPlanAgentOrder(mysett.shiftplanagentorder)
+        frm.Show()
+        Return frm
+    End Function
+
+    ' frmMessage shows itself modally; this timer closes each one so the code under test goes on.
+    Private Shared Function closeMessages() As System.Windows.Forms.Timer
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.OfType(Of frmMessage)().ToList()
+                                   f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Sub enterShiftType(frm As frmSettings, abbr As String, startTime As String)
+        frm.tabSettings.SelectedTab = frm.tabShiftTypes
+        frm.tbShiftTypeName.Text = "Test " & abbr
+        frm.tbShiftTypeAbbreviation.Text = abbr
+        frm.tbShiftTypeStart.Text = startTime
+        frm.tbShiftTypeEnd.Text = "22:00"
+        frm.btnShiftTypeAdd.PerformClick()
+    End Sub
+
+    Private Shared Sub saveAndClose(frm As frmSettings)
+        frm.tabSettings.SelectedTab = frm.tabSave
+        frm.btnSaveChanges.PerformClick()
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J29_SavedShiftTypeAndWishLimitAreThereAfterReload()
+        Dim dir = loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        enterShiftType(frm, "TL", "14:00")
+        frm.tabSettings.SelectedTab = frm.tabOther
+        frm.tb_max_agentwishes_per_year.Text = "7"
+        saveAndClose(frm)
+        t.Stop()
+
+        Dim reloaded As New clsSettings(Path.Combine(dir, "settings.xml"))
+        Assert.NotEqual(-1, reloaded.shifttypes.getShiftTypeIndex("TL"))
+        Assert.Equal(7, reloaded.congeWishLimiter.max_agentwishes_per_year)
+    End Sub
+
+    <Fact>
+    Public Sub J29_NewAgentLogsInWithInitialPasswordAfterSave()
+        loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        frm.tabSettings.SelectedTab = frm.TabAgents
+        frm.btnAgentClear.PerformClick()
+        frm.tbAgentName.Text = "Neu"
+        frm.tbAgentForename.Text = "Nina"
+        frm.tbAgentAbbreviation.Text = "NEU"
+        frm.tbAgentDOB.Text = "01.02.1990"
+        frm.btnWorkingPeriodAdd.PerformClick()
+        frm.btnAgentAdd.PerformClick()
+        Dim initialPassword = myMessage.messageBody.Substring(myMessage.messageBody.LastIndexOf(": ") + 2)
+        saveAndClose(frm)
+        t.Stop()
+
+        Assert.Contains("Neu Nina", Global.Shift_plan.My.MyProject.Forms.frmLogin.cbUser.Items.Cast(Of String)())
+        Assert.True(changeLogin(mysett.agents.getAgentIndex("NEU"), initialPassword))
+    End Sub
+
+    <Fact>
+    Public Sub OfficeKeepsAShiftTypeAddedInTheSameSession()
+        loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        enterShiftType(frm, "TX", "14:00")
+        frm.tabSettings.SelectedTab = frm.tabOfficeTypes
+        frm.lbOfficeType.SelectedIndex = 0
+        frm.dgvOfficeTypes.Rows(frm.dgvOfficeTypes.Rows.Count - 1).Cells(0).Value = True
+        frm.btnOfficeTypeChange.PerformClick()
+        frm.Close()
+        t.Stop()
+
+        Assert.NotEqual(-1, frm.shown_OfficeTypeList.officetype(0).possibleShiftTypes.getPossibleShiftIndex("TX"))
+    End Sub
+
+    <Fact>
+    Public Sub AddedDailyRequirementLineIsSaved()
+        Dim dir = loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        frm.tabSettings.SelectedTab = frm.tabRequirements
+        frm.lbRequirements.SelectedIndex = 0
+        Dim lines = mysett.dailyrequirements.dailyrequirements(0).requirement.Count
+        frm.cbRequirementOffice.SelectedIndex = 0
+        frm.cbRequirementShift.SelectedIndex = 0
+        frm.btnRequirementAdd.PerformClick()
+        saveAndClose(frm)
+        t.Stop()
+
+        Dim reloaded As New clsSettings(Path.Combine(dir, "settings.xml"))
+        Assert.Equal(lines + 1, reloaded.dailyrequirements.dailyrequirements(0).requirement.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ShiftTypeWithBadTimeGivesDataErrorAndIsNotAdded()
+        loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        Dim count = frm.lbShiftType.Items.Count
+        enterShiftType(frm, "TB", "7:00")
+        frm.Close()
+        t.Stop()
+
+        Assert.Equal("Data error(s).", myMessage.messageTitle)
+        Assert.Equal(count, frm.lbShiftType.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J30_ResetThenChangedOwnPasswordLogsIn()
+        Dim dir = loadSampleCopy()
+        Dim t = closeMessages()
+        modDisplay.displayAgentList(mysett.agents)
+        Dim agent = If(loginIndex = 0, 1, 0)
+        loginIndex = -1
+        Dim frm = Global.Shift_plan.My.MyProject.Forms.frmAgentSettings
+        frm.Show()
+        ' The master resets the agent's password (master tools), the file is written at once.
+        frm.tbAgentTools.SelectedTab = frm.tab_Mas_Tools
+        frm.TabControl1.SelectedTab = frm.tabResetPassword
+        frm.cbResetPasswordAgent.SelectedIndex = agent
+        frm.tbPasswordReset.Text = "reset-1"
+        frm.btnResetPassword.PerformClick()
+        ' The agent then changes it in My settings.
+        loginIndex = agent
+        frm.tbAgentTools.SelectedTab = frm.tabPassword
+        frm.tbOldPassword.Text = "reset-1"
+        frm.tbNewPassword.Text = "mine-2"
+        frm.tbNewPasswordConfirm.Text = "mine-2"
+        frm.btnConfirm.PerformClick()
+        frm.Close()
+        t.Stop()
+
+        myPassList = New clsPasswordList(Path.Combine(dir, "exClass.dll"))
+        Assert.True(changeLogin(agent, "mine-2"))
+        Assert.False(changeLogin(agent, "reset-1"))
+    End Sub
+
+End Class
