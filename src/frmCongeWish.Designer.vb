@@ -76,8 +76,8 @@ Partial Class frmCongeWish
         Me.tlpShiftPlans.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 400.0!))
         Me.tlpShiftPlans.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 400.0!))
         Me.tlpShiftPlans.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 1022.0!))
-        Me.tlpShiftPlans.Controls.Add(Me.Panel2, 0, 0)
-        Me.tlpShiftPlans.Controls.Add(Me.Panel1, 0, 0)
+        Me.tlpShiftPlans.Controls.Add(Me.Panel2, 2, 0)
+        Me.tlpShiftPlans.Controls.Add(Me.Panel1, 1, 0)
         Me.tlpShiftPlans.Controls.Add(Me.Panel0, 0, 0)
         Me.tlpShiftPlans.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tlpShiftPlans.Location = New System.Drawing.Point(3, 73)

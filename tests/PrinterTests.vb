@@ -80,7 +80,7 @@ Public Class PrinterTests
 
         Assert.True(createPDFshiftplan(sp, "", fileName))
 
-        Dim text As String = Process.Start(New ProcessStartInfo("pdftotext", """" & fileName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        Dim text As String = Process.Start(New ProcessStartInfo("pdftotext", """" & fileName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8}).StandardOutput.ReadToEnd()
         Assert.Contains("Plan de travail", text)
         Assert.Contains("(plan général)", text)
         Assert.Contains("31.03.30", text)

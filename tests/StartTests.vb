@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' Jobs J1-J4: start, log in / log off, the log and the help file, through the program's own code.
 ''' Needs the sample data beside the test assembly (data\whoami.txt, data\MET\..., passwords as in
-''' the README: ZXA "master", BRU "bruno").
+''' the README: ZXA "master", BRU "ben").
 ''' </summary>
 Public Class StartTests
 
@@ -97,7 +97,7 @@ Public Class StartTests
         Assert.True(F.frmLogin.btnLogOut.Enabled)
         Assert.Contains("ZXA", File.ReadAllLines(loggedUsersFileName))
 
-        logIn("BRU", "bruno")
+        logIn("BRU", "ben")
         Assert.Equal("BRU", getCurrentAbbreviation())
         Assert.False(isMasterUser)
         Assert.DoesNotContain("ZXA", File.ReadAllLines(loggedUsersFileName))

@@ -1,0 +1,275 @@
+Imports System.Reflection
+
+''' <summary>
+''' Shift plan screen (J6-J11, J15, J16) through frmShiftPlan's own handlers (the form is not shown),
+''' with the sample plan of December 2026 opened as a click in the tree opens it. Modal dialogs are
+''' answered by a timer, as a user would.
+''' </summary>
+Public Class ShiftPlanTests
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+    Private Const SamplePlan As String = "rel_12.2026_Release"
+
+    Private Shared ReadOnly Property Plan As frmShiftPlan
+        Get
+            Return Global.Shift_plan.My.MyProject.Forms.frmShiftPlan
+        End Get
+    End Property
+
+    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, Flags).Invoke(o, args)
+    End Function
+
+    ' Runs a handler of frmShiftPlan as a click on sender would.
+    Private Shared Sub Click(handler As String, Optional sender As Object = Nothing)
+        Run(Plan, handler, If(sender, Plan), EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub AllControls(c As Control, list As List(Of Control))
+        For Each child As Control In c.Controls
+            list.Add(child)
+            AllControls(child, list)
+        Next
+    End Sub
+
+    Private Shared Function Find(frm As Form, name As String) As Control
+        Dim list As New List(Of Control)
+        AllControls(frm, list)
+        Return list.First(Function(c) c.Name Like name)
+    End Function
+
+    ''' <summary>Runs action while a timer hands each new modal dialog to onDialog (default: close
+    ''' it, or answer "Yes"); gives the dialogs' titles.</summary>
+    Private Shared Function Dialogs(action As Action, Optional onDialog As Func(Of Form, Boolean) = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 150}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal And x.Visible)
+                               If f Is Nothing Then Exit Sub
+                               seen.Add(If(TypeOf f Is frmMessage, DirectCast(f, frmMessage).messageTitle, f.Name))
+                               If onDialog IsNot Nothing AndAlso onDialog(f) Then Exit Sub
+                               Dim yes = f.Controls.Find("btn_Answer_0_Yes", True)
+                               If yes.Length > 0 Then CType(yes(0), Button).PerformClick() Else f.Close()
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>Sample data loaded, logged in as the master, the sample plan opened from the tree.</summary>
+    Private Shared Function OpenPlan(Optional name As String = SamplePlan, Optional node As String = "2026_12_") As clsShiftPlan
+        If mysett Is Nothing Then
+            StartApplicationEMSStuffWithoutLicense()
+            loadConstantsAndData()
+        End If
+        loginIndex = mysett.agents.getAgentIndex("ZXA")
+        isMasterUser = True
+        Plan.changesNotSaved = False
+        Run(Plan, "tvShiftPlans_NodeMouseClick", Plan,
+            New TreeNodeMouseClickEventArgs(New TreeNode With {.Name = node & name}, MouseButtons.Left, 1, 0, 0))
+        Return currentlyShownShiftPlan
+    End Function
+
+    Private Shared Function ShiftOf(sp As clsShiftPlan, day As Integer, agent As String) As clsAgentShift
+        Return sp.days.days(day).getUserShifts(agent)(0)
+    End Function
+
+    ' J6: a typed shift goes into the plan, marks it unsaved; undo and redo swap it back and forth.
+    <Fact>
+    Sub J6_ShiftTypedUndoneAndRedone()
+        Dim sp = OpenPlan()
+        Dim before = ShiftOf(sp, 2, "BRU").shifttype
+        Dim newShift As New clsAgentShift("BRU", "Obs", If(before = "N", "M", "N"), sp.days.days(2).validity)
+        Run(Plan, "insertAgentShift", sp.days.days(2).getUserShifts("BRU"), New List(Of clsAgentShift) From {newShift}, True)
+        Assert.Equal(newShift.shifttype, ShiftOf(sp, 2, "BRU").shifttype)
+        Assert.True(Plan.changesNotSaved)
+        Run(Plan, "executeUndo")
+        Assert.Equal(before, ShiftOf(sp, 2, "BRU").shifttype)
+        Run(Plan, "executeRedo")
+        Assert.Equal(newShift.shifttype, ShiftOf(sp, 2, "BRU").shifttype)
+    End Sub
+
+    ' J7: the shift selector returns the clicked shift with the comment picked in the comment editor.
+    <Fact>
+    Sub J7_ShiftSelectorWithNewComment()
+        Dim sp = OpenPlan()
+        Dim agent = mysett.agents.agents(mysett.agents.getAgentIndex("BRU"))
+        Dim commentAdded As Boolean = False
+        Dim selector As clsShiftSelector = Nothing
+        Dialogs(Sub() selector = New clsShiftSelector(mysett.officetypes, mysett.shifttypes, agent, sp.days.days(2).validity, False,
+                                                      sp.days.days(2).getUserShifts("BRU"), New Point(10, 10), True),
+                Function(f)
+                    If f.Name = "frm_temp_Comments" Then
+                        Find(f, "TextBox1").Text = "Late bus"
+                        Find(f, "txtCommentBody").Text = "Arrives at 7"
+                        CType(Find(f, "btnCommentNew"), Button).PerformClick()
+                        Dim lb = CType(Find(f, "lbComments"), ListBox)
+                        lb.SelectedIndex = lb.Items.Count - 1
+                        CType(Find(f, "btnCommentOK"), Button).PerformClick()
+                        commentAdded = True
+                    ElseIf Not commentAdded Then
+                        CType(Find(f, "btnCommentSelect*"), Button).PerformClick()
+                    Else
+                        CType(Find(f, "shiftType_*"), Button).PerformClick()
+                    End If
+                    Return True
+                End Function)
+        Assert.False(selector.cancelled)
+        Assert.Equal("BRU", selector.outAgentShifts(0).agentAbbr)
+        Assert.Equal("Late bus", selector.outAgentShifts(0).comment)
+        Assert.Contains(sp.comments, Function(c) c.name = "Late bus")
+    End Sub
+
+    ' J8: "Select..." adds the clicked supervisor; "same as day before" copies the list.
+    <Fact>
+    Sub J8_WarningSupervisorsSelectedAndCopied()
+        Dim sp = OpenPlan()
+        currentSelectedDayIndex = 4
+        sp.days.days(4).warningsupervisors = New clsWarningSupervisors()
+        Dialogs(Sub() Click("handler_tsi_select"),
+                Function(f)
+                    CType(Find(f, "btn_Super_0"), Button).PerformClick()
+                    CType(Find(f, "btn_OK"), Button).PerformClick()
+                    Return True
+                End Function)
+        Assert.Equal(1, sp.days.days(4).warningsupervisors.warningSupervisor.Count)
+
+        currentSelectedDayIndex = 5
+        sp.days.days(5).warningsupervisors = New clsWarningSupervisors()
+        Click("handler_tsi_daybefore")
+        Assert.Equal(sp.days.days(4).warningsupervisors.warningSupervisor, sp.days.days(5).warningsupervisors.warningSupervisor)
+        Assert.True(Plan.changesNotSaved)
+    End Sub
+
+    ' J8 rule: Cancel leaves the day's supervisors as they were.
+    <Fact>
+    Sub J8_CancelKeepsTheDaysSupervisors()
+        Dim sp = OpenPlan()
+        currentSelectedDayIndex = 6
+        sp.days.days(6).warningsupervisors = New clsWarningSupervisors()
+        Dialogs(Sub() Click("handler_tsi_select"),
+                Function(f)
+                    CType(Find(f, "btn_Super_0"), Button).PerformClick()
+                    CType(Find(f, "btn_Cancel"), Button).PerformClick()
+                    Return True
+                End Function)
+        Assert.Empty(sp.days.days(6).warningsupervisors.warningSupervisor)
+    End Sub
+
+    ' J9: a new month, all shifts deleted (plan marked unsaved), saved: archive file and backup
+    ' written, and the file read back has no shifts.
+    <Fact>
+    Sub J9_DeleteAllAndSaveWritesArchiveAndBackup()
+        OpenPlan()
+        Dim csp = createNewCompleteShiftPlan(#1/1/2031#)
+        Dim sp As New clsShiftPlan(#1/1/2031#, "rel_01.2031_Test", Nothing)
+        sp.days.days(0).agentshifts.agentshifts.Add(New clsAgentShift("BRU", "Obs", "M", #1/1/2031#))
+        csp.shiftplans.shiftPlans.Add(sp)
+        myShiftPlans.Add(csp)
+        Dim backups = Directory.GetFiles(shiftPlanBackupFolder).Length
+        Try
+            Assert.True(csp.saveToFile(""))
+            OpenPlan("rel_01.2031_Test", "2031_01_")
+            Dialogs(Sub() Click("mnuShiftplan_DeleteAll_Click"))
+            Assert.True(Plan.changesNotSaved)
+            Assert.Contains("Save successful.", Dialogs(Sub() Click("mnuShiftplan_Save_Click")))
+            Assert.False(Plan.changesNotSaved)
+            Assert.True(Directory.GetFiles(shiftPlanBackupFolder).Length > backups)
+            Dim reread As New clsCompleteShiftPlan(csp.currentFileName)
+            Assert.Empty(reread.shiftplans.shiftPlans(0).days.days(0).agentshifts.agentshifts)
+        Finally
+            myShiftPlans.Remove(csp)
+            File.Delete(csp.currentFileName)
+        End Try
+    End Sub
+
+    ' J10: each display mode is set, the panels toggle and the counter settings open.
+    <Fact>
+    Sub J10_DisplayModesPanelsAndSettings()
+        OpenPlan()
+        Click("mnuDisplayShifts_Click", Plan.mnuDisplayShifts_Operational)
+        Assert.Equal(frmShiftPlan.displayMode_ShiftsEnum.displayMode_Operational, Plan.displayModeShifts)
+        Click("mnuDisplayShifts_Click", Plan.mnuDisplayShifts_RestHours)
+        Assert.Equal(frmShiftPlan.displayMode_ShiftsEnum.displayMode_RestTime, Plan.displayModeShifts)
+        Click("mnuDisplayShifts_Click", Plan.mnuDisplayShifts_All)
+        Assert.Equal(frmShiftPlan.displayMode_ShiftsEnum.displayMode_All, Plan.displayModeShifts)
+
+        Dim counter = displayShiftCounter
+        Click("mnuShowShiftCounter_Click")
+        Assert.NotEqual(counter, displayShiftCounter)
+        Click("mnuShowShiftCounter_Click")
+        Assert.Equal({"frmShiftStatisticsSettings", "frmSelectColumns"},
+                     Dialogs(Sub()
+                                 Click("btnShiftCounterSettings_Click")
+                                 Click("btnHoursSelectRows_Click")
+                             End Sub).ToArray())
+    End Sub
+
+    ' J11: lock and hide switch the plan's state and menu text and mark it unsaved.
+    <Fact>
+    Sub J11_LockAndHide()
+        Dim sp = OpenPlan()
+        Dim locked = sp.isLocked, hidden = sp.isHidden
+        Click("mnuLocked_Click")
+        Assert.NotEqual(locked, sp.isLocked)
+        Assert.Equal(If(sp.isLocked, "Shift plan is locked for editing", "Shift plan is NOT locked"), Plan.mnuLocked.Text)
+        Click("mnuVisible_Click")
+        Assert.NotEqual(hidden, sp.isHidden)
+        Assert.Equal(If(sp.isHidden, "Shift plan is NOT visible", "Shift plan is visible"), Plan.mnuVisible.Text)
+        Assert.True(Plan.changesNotSaved)
+    End Sub
+
+    ' J15: the congé of ALB (28.12) and the special occurrence of CAR (14.12) come back on import.
+    <Fact>
+    Sub J15_ImportCongesAndSpecialOccurrences()
+        Dim sp = OpenPlan()
+        For Each a In {("ALB", 27), ("CAR", 13)}
+            sp.days.days(a.Item2).killAllShiftsForUser(a.Item1)
+            sp.days.days(a.Item2).agentshifts.agentshifts.Add(New clsAgentShift(a.Item1, "Obs", "M", sp.days.days(a.Item2).validity))
+        Next
+        Click("mnuImportConge_Click")
+        Assert.Equal("Con", ShiftOf(sp, 27, "ALB").officetype)
+        Click("mnuImportSO_Click")
+        Assert.Equal("Training Bureau", ShiftOf(sp, 13, "CAR").specialOccurrenceLink)
+        Assert.True(Plan.changesNotSaved)
+    End Sub
+
+    ' J16: the Tools and Test items open their screens.
+    <Fact>
+    Sub J16_ToolsAndTestItemsOpenTheirScreens()
+        OpenPlan()
+        Dim seen = Dialogs(Sub()
+                               Click("mnuTest_Test1_Click")
+                               Click("mnuTest_Test2_Click")
+                               Click("MeetingManagerToolStripMenuItem_Click")
+                               Click("mnuTools_ExtraSolde_Click")
+                               Click("mnuTools_WorkingWishes_Click")
+                           End Sub)
+        Assert.Equal({"frmAutoShiftPlan", "frmWeekendPlanner", "frmMeetings", "frmExtraSoldes", "frmWorkingWishesMaster"}, seen.ToArray())
+    End Sub
+
+    ' Rule (J6): a change refused for another date must not leave dataLoading set, which would stop
+    ' every grid handler.
+    <Fact>
+    Sub RefusedShiftChangeLeavesGridHandlersOn()
+        Dim sp = OpenPlan()
+        Run(Plan, "insertAgentShift", sp.days.days(1).getUserShifts("BRU"),
+            New List(Of clsAgentShift) From {New clsAgentShift("BRU", "Obs", "M", sp.days.days(2).validity)}, True)
+        Assert.False(Plan.dataLoading)
+    End Sub
+
+    ' Rule (J6/J7): the three-argument colour look-ups of the grid give the named colours.
+    <Fact>
+    Sub ColourLookupWithoutLineColour()
+        OpenPlan()
+        Dim fore, back As Color
+        Assert.True(mysett.generalsettings.colors.getColors("shi_tabl_wish", fore, back))
+        Dim c = mysett.generalsettings.colors.colors.First(Function(x) UCase(x.name) = "SHI_TABL_WISH")
+        Assert.Equal(c.backcolor, back)
+    End Sub
+
+End Class
