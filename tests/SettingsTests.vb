@@ -21,6 +21,8 @@ Public Class SettingsTests
         mysett = New clsSettings(Path.Combine(dir, "settings.xml"))
         myVakanzen = New clsVakanzList(Path.Combine(dir, "holidays.xml"))
         myPassList = New clsPasswordList(Path.Combine(dir, "exClass.dll"))
+        myCongeList = New clsCongeWishList(Path.Combine(dir, "congewish.xml"))
+        myExtraSoldes = New clsExtraSoldeList(Path.Combine(dir, "extrasoldes.xml"))
         myShiftPlans = New List(Of clsCompleteShiftPlan)
         loginIndex = mysett.agents.getAgentIndex(masterUser)
         Return dir
@@ -29,7 +31,7 @@ Public Class SettingsTests
     ' The start-up steps of StartApplication that fill frmSettings, then the form is shown.
     Private Shared Function openSettings() As frmSettings
         Dim frm = Global.Shift_plan.My.MyProject.Forms.frmSettings
-        arrangeForms()
+        Assert.True(arrangeForms())
         frm.displayShiftTypeList(mysett.shifttypes)
         frm.displayOfficeTypeList(mysett.officetypes)
         frm.displayAgentList(mysett.agents)

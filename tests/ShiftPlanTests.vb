@@ -32,10 +32,11 @@ Public Class ShiftPlanTests
         Next
     End Sub
 
+    ' A control of the dialog by its name pattern or its text.
     Private Shared Function Find(frm As Form, name As String) As Control
         Dim list As New List(Of Control)
         AllControls(frm, list)
-        Return list.First(Function(c) c.Name Like name)
+        Return list.First(Function(c) c.Name Like name OrElse c.Text = name)
     End Function
 
     ''' <summary>Runs action while a timer hands each new modal dialog to onDialog (default: close
@@ -66,6 +67,8 @@ Public Class ShiftPlanTests
             StartApplicationEMSStuffWithoutLicense()
             loadConstantsAndData()
         End If
+        If myShiftPlans Is Nothing OrElse getShiftPlan(SamplePlan, 0) Is Nothing Then loadShiftPlansFromArchive(shiftPlanArchiveFolder)
+        If internLog Is Nothing Then internLog = New List(Of String)
         loginIndex = mysett.agents.getAgentIndex("ZXA")
         isMasterUser = True
         Plan.changesNotSaved = False
@@ -112,7 +115,7 @@ Public Class ShiftPlanTests
                         CType(Find(f, "btnCommentOK"), Button).PerformClick()
                         commentAdded = True
                     ElseIf Not commentAdded Then
-                        CType(Find(f, "btnCommentSelect*"), Button).PerformClick()
+                        CType(Find(f, "Change..."), Button).PerformClick()
                     Else
                         CType(Find(f, "shiftType_*"), Button).PerformClick()
                     End If
