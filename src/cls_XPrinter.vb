@@ -284,7 +284,7 @@ Public Class cls_XPrinter
     Public Sub ShowPrintPreview()
         Dim dlg As New PrintPreviewDialog
         dlg.Document = myDocument
-        dlg.WindowState = FormWindowState.Maximized
+        dlg.Bounds = Screen.PrimaryScreen.WorkingArea
         dlg.ShowDialog()
     End Sub
 

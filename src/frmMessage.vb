@@ -210,7 +210,7 @@
         ' Reads back the index and text encoded in the button name when it was created.
         answerIndex = Mid(sender.Name, 12, 1)
         answer = Mid(sender.Name, 14)
-        Call Hide()
+        Me.DialogResult = DialogResult.OK ' ends ShowDialog; under Mono Hide() leaves the forms below disabled
     End Sub
 
     Private Sub handler_btnAnswer_MouseEnter(sender As Button, e As EventArgs)

@@ -195,7 +195,7 @@ Module modGeneral
         If agentAbbreviation = "Off" Then
             log("Logged off")
             killLoggedUser(getUserAbbreviation())
-            frmLogin.Hide()
+            frmLogin.DialogResult = DialogResult.OK
             isMasterUser = False
             loginIndex = -1
             displayLogin()
@@ -208,7 +208,7 @@ Module modGeneral
             If changeLogin(agentIndex, password) Then
                 Dim tempAgentAbbreviation As String = getAgentAbbreviation(agentIndex)
                 log("Logged in as user: " & tempAgentAbbreviation)
-                If feedback Then frmLogin.Hide()
+                If feedback Then frmLogin.DialogResult = DialogResult.OK
                 ' The previous user has to be captured and removed from the logged-users list
                 ' before loginIndex is overwritten. Afterwards the old index is gone.
                 If loginIndex = -1 Then
