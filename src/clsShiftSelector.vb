@@ -68,7 +68,7 @@ Partial Public Class clsShiftSelector
         MyForm = New Form
         shiftButtons = New List(Of Button)
         shiftActive = New List(Of Boolean)
-        formWidth = 460
+        formWidth = 520
         borderSize = MyForm.Size - MyForm.ClientSize
         noCommentString = "- no comment -"
         AddHandler MyForm.Resize, AddressOf handler_MyForm_Resize

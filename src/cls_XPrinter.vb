@@ -546,19 +546,19 @@ Public Class cls_XPrinter
 
     ''' <summary>
     ''' Prints text inside the box, the margin (mm, may be negative) kept from its edges. Text
-    ''' wider than the box wraps.
+    ''' wider than the box wraps; a single word is not broken.
     ''' </summary>
     Public Sub PrintTextInBox(ByVal b As Box, ByVal text As String, Optional ByVal margin As Single = 0.5,
                               Optional ByVal horizontal As xPrint_HorizontalAlignment = xPrint_HorizontalAlignment.xP_HA_LEFT,
                               Optional ByVal vertical As xPrint_VerticalAlignment = xPrint_VerticalAlignment.xP_VA_CENTER)
         Dim inner As Box = CreateBox(b.X1 + margin, b.Y1 + margin, b.X2 - margin, b.Y2 - margin)
         Dim width As Single = inner.X2 - inner.X1
-        Dim size As SizeF = measure(text, printFont, width)
+        Dim size As SizeF = measure(text, printFont, If(text.Contains(" "), width, 0))
         Dim pos As PointF = alignIn(inner, size, horizontal, vertical)
         ' The lines are aligned across the box; text that fits is kept on its lines, since a
         ' printer may measure it a little wider.
         Dim lineAlign As StringAlignment = CType(horizontal, StringAlignment)
-        Dim fits As Boolean = (size.Width <= width)
+        Dim fits As Boolean = (size.Width <= width) OrElse Not text.Contains(" ")
         Dim f As Font = printFont
         Dim c As Color = fontColor
         addCall(Sub(g As Graphics)

@@ -45,7 +45,7 @@ Public Class frmAvailabilityHours
         lblTitle.Text = mysett.agents.agents(agentIndex).getFullName() & vbNewLine & _
             WeekDay_Str(Weekday(inDate, FirstDayOfWeek.Monday) - 1) & ", " & inDate.ToString("dd.MM.yyyy")
 
-        ' This blocks until OK or Cancel hides the form. Hour edits go straight into the caller's
+        ' This blocks until OK or Cancel ends the dialog. Hour edits go straight into the caller's
         ' list, even on cancel.
         Me.ShowDialog()
     End Sub
@@ -131,12 +131,12 @@ Public Class frmAvailabilityHours
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK ' ends ShowDialog; under Mono Hide() leaves the forms below disabled
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As System.EventArgs) Handles btnCancel.Click
         cancelled = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub cbDoctorVisit_CheckedChanged(sender As Object, e As System.EventArgs) Handles cbDoctorVisit.CheckedChanged

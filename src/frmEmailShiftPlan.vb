@@ -29,24 +29,25 @@ Public Class frmEmailShiftPlan
     ''' <summary>
     ''' Copies a checkbox back into the list item. The column numbers 1 (PDF), 4 (XLSX) and 8 (send)
     ''' must match the layout written in displayAllAgentsInList. Row index -1 is the header row and
-    ''' is ignored.
+    ''' is ignored. The checked state is read as EditedFormattedValue: the click has toggled the cell
+    ''' by now, but its Value changes only when the edit is committed.
     ''' </summary>
     Private Sub dgvEMail_CellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvEMail.CellMouseUp
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso e.RowIndex <> -1 Then
             Select Case e.ColumnIndex
                 Case 1
-                    agentemaillist.agentEmailList.Item(e.RowIndex).createPDF = dgvEMail.Rows(e.RowIndex).Cells(1).Value
+                    agentemaillist.agentEmailList.Item(e.RowIndex).createPDF = dgvEMail.Rows(e.RowIndex).Cells(1).EditedFormattedValue
                 Case 4
-                    agentemaillist.agentEmailList.Item(e.RowIndex).createXLSX = dgvEMail.Rows(e.RowIndex).Cells(4).Value
+                    agentemaillist.agentEmailList.Item(e.RowIndex).createXLSX = dgvEMail.Rows(e.RowIndex).Cells(4).EditedFormattedValue
                 Case 8
-                    agentemaillist.agentEmailList.Item(e.RowIndex).sendEmail = dgvEMail.Rows(e.RowIndex).Cells(8).Value
+                    agentemaillist.agentEmailList.Item(e.RowIndex).sendEmail = dgvEMail.Rows(e.RowIndex).Cells(8).EditedFormattedValue
             End Select
         End If
     End Sub
 
     ''' <summary>
-    ''' Commits a checkbox toggle as soon as the cell turns dirty, so the CellMouseUp handler reads
-    ''' the new checked state from Cell.Value rather than the value from before the click.
+    ''' Commits a checkbox toggle as soon as the cell turns dirty, so Cell.Value holds the new checked
+    ''' state rather than the value from before the click.
     ''' </summary>
     Private Sub dgvEMail_CurrentCellDirtyStateChanged(sender As Object, e As System.EventArgs) Handles dgvEMail.CurrentCellDirtyStateChanged
         If dgvEMail.IsCurrentCellDirty = True Then
@@ -324,7 +325,7 @@ Public Class frmEmailShiftPlan
         displayFileCompleteness()
 
 
-        myMessage = New frmMessage("i", "Files created", "The PDF files can be found in the folder: " & pdfOutputFolder & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
+        myMessage = New frmMessage("i", "Files created", "The PDF files can be found in the folder: " & shiftPlanFolderName & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
 
         If myMessage.answer = "Yes" Then
             Process.Start(shiftPlanFolderName)
@@ -348,7 +349,7 @@ Public Class frmEmailShiftPlan
         displayFileCompleteness()
 
 
-        myMessage = New frmMessage("i", "Files created", "The Excel file can be found in the folder: " & pdfOutputFolder & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
+        myMessage = New frmMessage("i", "Files created", "The Excel file can be found in the folder: " & shiftPlanFolderName & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
 
         If myMessage.answer = "Yes" Then
             Process.Start(shiftPlanFolderName)

@@ -505,6 +505,10 @@ Partial Public Class frmSettings
         End Try
     End Function
     Private Sub tabOfficeTypes_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabOfficeTypes.Enter
+        ' Under Mono, Enter comes again when the focus goes from the tab control back into the page
+        ' (e.g. after a cell edit in the grid); only the first one after Leave enters the tab.
+        If officeTabEntered Then Exit Sub
+        officeTabEntered = True
         Me.lbOfficeType.SelectedIndex = -1
         Me.clearOfficeData()
         ' Clearing the fields raises their TextChanged handlers, which set the flag. It is reset
@@ -513,8 +517,10 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub tabOfficeTypes_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabOfficeTypes.Leave
+        officeTabEntered = False
         madeOfficeSaveCheck()
     End Sub
+    Private officeTabEntered As Boolean = False
     Private Sub clearOfficeData()
         Me.tbOfficeTypeName.Text = ""
         Me.tbOfficeTypeAbbreviation.Text = ""

@@ -152,6 +152,7 @@ Partial Public Class frmSettings
         ' as an exception from it rather than as Nothing here.
         If Not IsNothing(newOffice) Then
             shown_OfficeTypeList.officetype.Add(newOffice)
+            office_ChangesNotSaved = False
             Call displayOfficeTypeList(shown_OfficeTypeList)
             Call madeSettingsChanges(True)
         End If
@@ -484,11 +485,12 @@ Partial Public Class frmSettings
 
     Private Function getDisplayStringFromForm(ByRef officeString As String, ByRef shiftString As String) As String
         ' Both combo boxes need a selection, because an index of -1 fails in these lookups. The
-        ' shift index is read from the selected office's possible shift list, not from the global
+        ' office combo lists shown_OfficeTypeList, so the office is read there. The shift index
+        ' is read from the selected office's possible shift list, not from the global
         ' shift type list. For example, abbreviation A with shift N returns "A[N]", the same form
         ' as option cells.
-        officeString = mysett.officetypes.officetype(cbRequirementOffice.SelectedIndex).abbreviation
-        shiftString = mysett.officetypes.officetype(cbRequirementOffice.SelectedIndex).possibleShiftTypes.possibleShiftTypes(cbRequirementShift.SelectedIndex).name
+        officeString = shown_OfficeTypeList.officetype(cbRequirementOffice.SelectedIndex).abbreviation
+        shiftString = shown_OfficeTypeList.officetype(cbRequirementOffice.SelectedIndex).possibleShiftTypes.possibleShiftTypes(cbRequirementShift.SelectedIndex).name
         Return officeString & "[" & shiftString & "]"
     End Function
 
@@ -496,7 +498,7 @@ Partial Public Class frmSettings
         Dim selectedOffice = cbRequirementOffice.SelectedIndex
         ' When the office is cleared, the shift combo keeps its previous entries.
         If selectedOffice <> -1 Then
-            displayShiftTypes(mysett.officetypes.officetype(selectedOffice), cbRequirementShift)
+            displayShiftTypes(shown_OfficeTypeList.officetype(selectedOffice), cbRequirementShift)
 
         End If
     End Sub

@@ -792,10 +792,10 @@ Module modInputOutput
                                 ' are minutes shown as hours. "##.##" has no mandatory digit, so 0
                                 ' prints as an empty number and 0.5 as ".5".
                                 .Range("D" & k + writeLine).Value = (exList(k).amount / 8).ToString("##.##") & "d"
-                                .Range("E" & k + writeLine).Value = (exList(k).hodAmount / 8).ToString("##.##") & "d"
+                                If exList(k).hodAmount <> -9999 Then .Range("E" & k + writeLine).Value = (exList(k).hodAmount / 8).ToString("##.##") & "d"
                             Else
                                 .Range("D" & k + writeLine).Value = (exList(k).amount / 60).ToString("##.##") & "h"
-                                .Range("E" & k + writeLine).Value = (exList(k).hodAmount / 60).ToString("##.##") & "h"
+                                If exList(k).hodAmount <> -9999 Then .Range("E" & k + writeLine).Value = (exList(k).hodAmount / 60).ToString("##.##") & "h"
                             End If
                             If exList(k).prime_1TNU > 0 Then .Range("F" & k + writeLine).Value = (exList(k).prime_1TNU / 60).ToString("##.##")
                             If exList(k).prime_1TSA > 0 Then .Range("G" & k + writeLine).Value = (exList(k).prime_1TSA / 60).ToString("##.##")

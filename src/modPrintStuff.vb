@@ -171,7 +171,7 @@ Public Function printShiftPlan(ByRef sp As clsShiftPlan, ByRef agentAbbr As Stri
         currentShownShiftPlanAgentList = mysett.getAgentOrderOnShiftPlan_Abbr(sp, False)
         ' Stays -1 for the overview and the general plan, so no column is merged or outlined in
         ' red for them.
-        shiftToMerge_listIndex = getStringListIndex(currentShownShiftPlanAgentList, agentAbbr)
+        shiftToMerge_listIndex = getStringListIndex(mysett.getAgentOrderOnShiftPlan_Abbr(sp), agentAbbr)
 
         'handle the printer settings
 

@@ -91,6 +91,7 @@ Public Class ExcelTests
             shown.extraSolde.Add(New clsExtraSolde With {.agent = agent.abbreviation, .xDate = #3/2/2030#, .agentComment = c, .amount = 90, .hodAmount = 60,
                                  .extraType = clsExtraSolde.clsExtraSoldeType.extraSoldeType_HOURS, .hodApproval = clsExtraSolde.clsExtraSoldeHodApproval.extraSolde_HodApp_Accepted})
         Next
+        shown.extraSolde(1).hodAmount = -9999 ' still pending: no HoD amount
         Dim savedSoldes = myExtraSoldes
         myExtraSoldes = New clsExtraSoldeList ' the saved list no longer matches the shown one
         Dim fileName As String
@@ -106,6 +107,7 @@ Public Class ExcelTests
             Assert.Equal(agent.getFullName(), ws.Cell("A5").GetString())
             Assert.Equal("second", ws.Cell("C5").GetString())
             Assert.Equal((1.5).ToString("##.##") & "h", ws.Cell("D5").GetString())
+            Assert.Equal("", ws.Cell("E5").GetString())
             Assert.Equal("Accepted", ws.Cell("J5").GetString())
             Assert.Equal("Created:", ws.Cell("B7").GetString())
         End Using

@@ -51,7 +51,7 @@ Public Class ScreensTests
                        ({"12.12.2016", "12.12.2016", "12.12.2016"}), ({"23.05.2016 - 31.01.2019", "23.05.2016", "31.01.2019"})}
             Run(f, "setDateFilter", c(0))
             Assert.Equal(c(1), CDate(Field(f, "_filterStart")).ToString("dd.MM.yyyy"))
-            Assert.Equal(CDate(c(2)).AddDays(1).AddTicks(-1), CDate(Field(f, "_filterEnd")))
+            Assert.Equal(c(2) & " 23:59:59.9999999", CDate(Field(f, "_filterEnd")).ToString("dd.MM.yyyy HH:mm:ss.fffffff"))
         Next
     End Sub
 
@@ -139,6 +139,35 @@ Public Class ScreensTests
         Dim f As New frmProjectManagerActionPoint With {.cancelled = True}
         Dialogs(Sub() f.loadActionPoint(New clsProjectActionPoint With {.name = "Call", .agents = New List(Of String)}))
         Assert.False(f.cancelled)
+    End Sub
+
+    ' J24: a ticked end-of-year shift is kept as the agent's working wish.
+    <Fact>
+    Public Sub WorkingWishTickedIsStored()
+        LoadSampleData()
+        Dim f As New frmWorkingWishes
+        f.reArrangeForm(2026, "BRU")
+        Dim boxes = DirectCast(Field(f, "checkBoxList"), List(Of CheckBox))
+        boxes(0).Checked = True
+        Run(f, "btnOk_Click", f, EventArgs.Empty)
+        Dim f2 As New frmWorkingWishes
+        f2.reArrangeForm(2026, "BRU")
+        f2.displayAgentWishes("BRU")
+        Assert.True(DirectCast(Field(f2, "checkBoxList"), List(Of CheckBox))(0).Checked)
+    End Sub
+
+    ' J28: every display type of the statistics fills a row per agent of the plans.
+    <Fact>
+    Public Sub StatisticsFillsEachDisplayType()
+        LoadSampleData()
+        Dim f As New frmStatistics
+        f.cbDisplayType.Items.AddRange({"raw", "count", "ratio", "conge", "sick", "wishes"})
+        f.datStartDate.Value = #12/1/2026# : f.datEndDate.Value = #12/31/2026#
+        For i As Integer = 0 To 5
+            f.cbDisplayType.SelectedIndex = i
+            Run(f, "btnCalculate_Click", f, EventArgs.Empty)
+            Assert.True(f.dgvPrimes.Rows.Count >= 4, "display " & i)
+        Next
     End Sub
 
     ' J26: the minutes of extra shift work are checked while typing.

@@ -101,7 +101,7 @@ Public Class ShiftPlanTests
     Sub J7_ShiftSelectorWithNewComment()
         Dim sp = OpenPlan()
         Dim agent = mysett.agents.agents(mysett.agents.getAgentIndex("BRU"))
-        Dim commentAdded As Boolean = False
+        Dim commentEditorOpened As Boolean = False
         Dim selector As clsShiftSelector = Nothing
         Dialogs(Sub() selector = New clsShiftSelector(mysett.officetypes, mysett.shifttypes, agent, sp.days.days(2).validity, False,
                                                       sp.days.days(2).getUserShifts("BRU"), New Point(10, 10), True),
@@ -113,9 +113,10 @@ Public Class ShiftPlanTests
                         Dim lb = CType(Find(f, "lbComments"), ListBox)
                         lb.SelectedIndex = lb.Items.Count - 1
                         CType(Find(f, "btnCommentOK"), Button).PerformClick()
-                        commentAdded = True
-                    ElseIf Not commentAdded Then
-                        CType(Find(f, "Change..."), Button).PerformClick()
+                    ElseIf Not commentEditorOpened Then
+                        ' Posted, so that this tick ends before the comment editor's dialog runs.
+                        f.BeginInvoke(New Action(AddressOf CType(Find(f, "Change..."), Button).PerformClick))
+                        commentEditorOpened = True
                     Else
                         CType(Find(f, "shiftType_*"), Button).PerformClick()
                     End If

@@ -22,6 +22,7 @@ Public Class StartTests
         Else
             createFileNames()
         End If
+        If internLog Is Nothing Then internLog = New List(Of String)
         modDisplay.displayAgentList(mysett.agents)
         readLoggedUsers()
     End Sub
