@@ -157,11 +157,11 @@ Public Class frmExcelImport
 
         lbDates.Items.Clear()
         For i = dateStartRow To dateEndRow
+            curDate = getDateFromExcelRange(xlWorkSheet, col, i)
             If curDate < currentlyShownShiftPlan.validityStart Or curDate > currentlyShownShiftPlan.validityEnd Then
                 isDateOutOfBounds = True
             End If
 
-            curDate = getDateFromExcelRange(xlWorkSheet, col, i)
             lbDates.Items.Add(curDate.ToString("dd.MM.yyyy"))
         Next
         lblDateWarning.Visible = isDateOutOfBounds

@@ -180,7 +180,7 @@ Public Class ExcelTests
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each frm As Form In Application.OpenForms
-                                   If TypeOf frm Is frmMessage Then t.Stop() : CType(frm.Controls.Find("btn_Answer_0_Yes", True)(0), Button).PerformClick()
+                                   If TypeOf frm Is frmMessage Then t.Stop() : CType(frm.Controls.Find("btn_Answer_0_Yes", True)(0), Button).PerformClick() : Exit For
                                Next
                            End Sub
         t.Start()
