@@ -13,7 +13,7 @@ Public Class frmSelectColumns
             mysett.agents.agents(loginIndex).agentVisibileRows = taking
         End If
         displayShiftPlanAllAgentSoldes(currentlyShownShiftPlan)
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK ' ends ShowDialog; under Mono Hide() leaves the forms below disabled
 
     End Sub
 

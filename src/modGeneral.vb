@@ -513,7 +513,7 @@ Module modGeneral
             frmWorkingWishes.reArrangeForm(currentYear, mysett.agents.agents(loginIndex).abbreviation)
             frmWorkingWishes.displayAgentWishes(mysett.agents.agents(loginIndex).abbreviation)
         Else
-            frmWorkingWishes.Hide()
+            frmWorkingWishes.DialogResult = DialogResult.Cancel ' ends its ShowDialog; under Mono Hide() leaves the forms below disabled
         End If
 
     End Sub
