@@ -182,7 +182,8 @@ Public Class clsShiftPlan
         Me.New()
         version = 1
         name = newName
-        _validity = indate
+        validityStart = indate
+        validityEnd = New Date(indate.Year, indate.Month, DateTime.DaysInMonth(indate.Year, indate.Month))
         fillDatelist()
         If IsNothing(beforeShiftplan) Then
             ' Without a preceding plan, every agent active and shown in the period gets a fresh

@@ -451,6 +451,10 @@ Public Class frmAgentSettings
 
         Dim ls As Integer
 
+        ' Back to the start value first, so an agent without opinions does not get the previous agent's.
+        For inx As Integer = 0 To traAgentLike.Count - 1
+            traAgentLike(inx).Value = 4
+        Next
         For inx As Integer = 0 To als.likeSetting.Count - 1
             ls = mysett.likesettings.getLikeSettingIndex(als.likeSetting(inx).code)
             ' Opinions are matched by code, not position. Codes missing from the current like

@@ -187,4 +187,24 @@ Public Class SettingsTests
         Assert.False(changeLogin(agent, "reset-1"))
     End Sub
 
+    <Fact>
+    Public Sub AgentWithoutOpinionsSavesTheStartValuesNotThePreviousAgents()
+        loadSampleCopy()
+        Dim withLikes = mysett.agents.agents.FindIndex(Function(a) a.agentlikeSettings.likeSetting.Any(Function(l) l.opinion <> 4))
+        Dim without = mysett.agents.agents.FindIndex(Function(a) a.agentlikeSettings.likeSetting.Count = 0)
+        Dim frm = Global.Shift_plan.My.MyProject.Forms.frmAgentSettings
+        frm.createAgentLikes()
+        frm.Show()
+        frm.tbAgentTools.SelectedTab = frm.tabLikes
+        ' Two log-ins in one session (displayLogin shows each agent's opinions), then the second saves.
+        frm.displayAgentLikes(mysett.agents.agents(withLikes).agentlikeSettings)
+        frm.displayAgentLikes(mysett.agents.agents(without).agentlikeSettings)
+        loginIndex = without
+        frm.btnSaveOpinions.PerformClick()
+        frm.Close()
+
+        Assert.NotEmpty(mysett.agents.agents(without).agentlikeSettings.likeSetting)
+        Assert.All(mysett.agents.agents(without).agentlikeSettings.likeSetting, Sub(l) Assert.Equal(4, l.opinion))
+    End Sub
+
 End Class
