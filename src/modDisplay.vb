@@ -2080,6 +2080,7 @@ Module modDisplay
                 If displayLastShiftPlan Then frmShiftPlan.lblNoPrecedingPlan.Visible = True
                 frmShiftPlan.dgvLastShiftplan.Visible = False
             Else
+                frmShiftPlan.lblNoPrecedingPlan.Visible = False
                 If displayLastShiftPlan Then frmShiftPlan.dgvLastShiftplan.Visible = True
             End If
 

@@ -191,6 +191,15 @@ Public Class ShiftPlanTests
         End Try
     End Sub
 
+    ' J9: a new plan built from its validity has every day of its month (it had one day, 01.01.0001).
+    <Fact>
+    Sub J9_NewPlanHasEveryDayOfItsMonth()
+        OpenPlan()
+        Dim sp As New clsShiftPlan(#2/1/2027#, "rel_02.2027_Test", Nothing)
+        Assert.Equal(28, sp.days.days.Count)
+        Assert.Equal(#2/28/2027#, sp.days.days(27).validity)
+    End Sub
+
     ' J10: each display mode is set, the panels toggle and the counter settings open.
     <Fact>
     Sub J10_DisplayModesPanelsAndSettings()
