@@ -167,7 +167,7 @@ Public Class frmAgentSettings
         ' its associated viewer.
         helpDoc = Application.StartupPath & "\docu\Shift primes.pdf"
         If IO.File.Exists(helpDoc) Then
-            Diagnostics.Process.Start(helpDoc)
+            startWithShell(helpDoc)
         Else
             myMessage = New frmMessage("e", "File not found", "File not found: " & vbCrLf & helpDoc, Nothing)
         End If

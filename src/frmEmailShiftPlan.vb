@@ -328,7 +328,7 @@ Public Class frmEmailShiftPlan
         myMessage = New frmMessage("i", "Files created", "The PDF files can be found in the folder: " & shiftPlanFolderName & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
 
         If myMessage.answer = "Yes" Then
-            Process.Start(shiftPlanFolderName)
+            startWithShell(shiftPlanFolderName)
         End If
     End Sub
 
@@ -352,7 +352,7 @@ Public Class frmEmailShiftPlan
         myMessage = New frmMessage("i", "Files created", "The Excel file can be found in the folder: " & shiftPlanFolderName & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
 
         If myMessage.answer = "Yes" Then
-            Process.Start(shiftPlanFolderName)
+            startWithShell(shiftPlanFolderName)
         End If
 
     End Sub

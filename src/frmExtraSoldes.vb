@@ -687,7 +687,7 @@ Public Class frmExtraSoldes
                                        "The Excel file can be found in the folder: " & pdfOutputFolder & vbCrLf & _
                                        "Do you want to open that folder ?", {"Yes", "No"})
             If myMessage.answer = "Yes" Then
-                System.Diagnostics.Process.Start(myPath)
+                startWithShell(myPath)
             End If
 
         Else

@@ -106,6 +106,6 @@ Public Class frmMyDinClockMaster
         ' Each export overwrites the same file, and Process.Start opens it with the shell's
         ' associated program.
         IO.File.WriteAllLines(tempTextPath, tbOutput.Lines)
-        Process.Start(tempTextPath)
+        startWithShell(tempTextPath)
     End Sub
 End Class

@@ -127,7 +127,7 @@ Public Class frmMyDinClockMonthlyPrimes
             Dim myFilePath As String = Path.GetDirectoryName(excelFile)
             myMessage = New frmMessage("i", "File created. Open folder?", "The Excel file can be found in the folder: " + pdfOutputFolder + vbCrLf + "Do you want to open that folder ?", {"Yes", "No"})
             If myMessage.answer = "Yes" Then
-                Process.Start(myFilePath)
+                startWithShell(myFilePath)
             End If
         Else
             myMessage = New frmMessage("e", "CET creation error", "An error accurred while creating the excel primes file.", Nothing)

@@ -351,7 +351,7 @@ Public Class frmProjectManager
             filename = loadedProject.document(index).filename
             If IO.File.Exists(filename) Then
                 ' Process.Start opens the file with the program associated with its type.
-                Process.Start(filename)
+                startWithShell(filename)
             Else
                 myMessage = New frmMessage("e", "File not found!", "The following file was not found:" & vbNewLine & vbNewLine & filename)
             End If

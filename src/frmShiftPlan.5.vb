@@ -298,7 +298,7 @@ Partial Public Class frmShiftPlan
                 Dim myMessage As frmMessage = New frmMessage("i", "File location information", openExplorerInfoStr, {"Yes", "No"})
 
                 If myMessage.answer = "Yes" Then
-                    Process.Start(shiftPlanFolderName)
+                    startWithShell(shiftPlanFolderName)
                 End If
             End If
         End If
@@ -395,7 +395,7 @@ Partial Public Class frmShiftPlan
             Dim myMessage As frmMessage = New frmMessage("i", "File location information", openExplorerInfoStr, {"Yes", "No"})
 
             If myMessage.answer = "Yes" Then
-                Process.Start(shiftPlanFolderName)
+                startWithShell(shiftPlanFolderName)
             End If
         End If
 
@@ -439,7 +439,7 @@ Partial Public Class frmShiftPlan
         If pdfCreated = True Then
             myMessage = New frmMessage("i", "File created. Open folder?", "The PDF file can be found in the folder: " & shiftPlanFolderName & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
             If myMessage.answer = "Yes" Then
-                Process.Start(shiftPlanFolderName)
+                startWithShell(shiftPlanFolderName)
             End If
         End If
     End Sub
@@ -498,7 +498,7 @@ Partial Public Class frmShiftPlan
         myMessage = New frmMessage("i", "File location information", openExplorerInfoStr, {"Yes", "No"})
 
         If myMessage.answer = "Yes" Then
-            Process.Start(pdfFileFolder)
+            startWithShell(pdfFileFolder)
         End If
 
     End Sub
@@ -532,7 +532,7 @@ Partial Public Class frmShiftPlan
             ' The text shows pdfOutputFolder, but Explorer opens the folder of the returned path.
             myMessage = New frmMessage("i", "File created. Open folder?", "The Excel file can be found in the folder: " & pdfOutputFolder & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
             If myMessage.answer = "Yes" Then
-                Process.Start(shiftPlanFolderName)
+                startWithShell(shiftPlanFolderName)
             End If
         Else
             myMessage = New frmMessage("e", "CET creation error", "An error accurred while creating the excel CET file.")
@@ -552,7 +552,7 @@ Partial Public Class frmShiftPlan
             shiftPlanFolderName = System.IO.Path.GetDirectoryName(createPrimes)
             myMessage = New frmMessage("i", "File created. Open folder?", "The Excel file can be found in the folder: " & pdfOutputFolder & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
             If myMessage.answer = "Yes" Then
-                Process.Start(shiftPlanFolderName)
+                startWithShell(shiftPlanFolderName)
             End If
         Else
             myMessage = New frmMessage("e", "CET creation error", "An error accurred while creating the excel primes file.")
@@ -573,7 +573,7 @@ Partial Public Class frmShiftPlan
             shiftPlanFolderName = System.IO.Path.GetDirectoryName(createNuits)
             myMessage = New frmMessage("i", "File created. Open folder?", "The Excel file can be found in the folder: " & pdfOutputFolder & vbCrLf & "Do you want to open that folder ?", {"Yes", "No"})
             If myMessage.answer = "Yes" Then
-                Process.Start(shiftPlanFolderName)
+                startWithShell(shiftPlanFolderName)
             End If
         Else
             myMessage = New frmMessage("e", "Nuits prestées creation error", "An error accurred while creating the Nuits prestées excel file.")

@@ -145,13 +145,9 @@ Public Class frmWelcome
         fileName = Application.StartupPath & "\docu\I-MET-SHP.pdf"
 
         ' A missing file gives an error message rather than an exception; Process.Start opens the
-        ' file with its associated viewer. Mono on Linux opens no document itself ("Access denied"),
-        ' so there the desktop's opener xdg-open gets the file.
+        ' file with its associated viewer.
         If IO.File.Exists(fileName) Then
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                System.Diagnostics.Process.Start("xdg-open", """" & IO.Path.GetFullPath(fileName) & """")
-            Else : System.Diagnostics.Process.Start(fileName)
-            End If
+            startWithShell(fileName)
         Else : myMessage = New frmMessage("e", "File not found", "File not found: " & vbCrLf & vbCrLf & fileName, Nothing)
         End If
     End Sub

@@ -2873,4 +2873,14 @@ Module modFunctions
 
 #End Region
 
+    ''' <summary>
+    ''' Opens a file or folder with the program the desktop associates with it, as Process.Start does
+    ''' on Windows. Mono on Linux opens no document itself ("Access denied"), so there the desktop's
+    ''' opener xdg-open gets the full path.
+    ''' </summary>
+    Public Function startWithShell(ByVal fileName As String) As Process
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Return Process.Start("xdg-open", """" & IO.Path.GetFullPath(fileName) & """")
+        Return Process.Start(fileName)
+    End Function
+
 End Module
