@@ -232,12 +232,11 @@ Module modConstants
         Call createKey()
         Call createWorkingWishesList()
 
-        Call readRecreatedShiftPlanPDF()
-
         If Not readWhoAmI() Then
             Call ExitApplication()
         Else
             Call createFileNames()
+            Call readRecreatedShiftPlanPDF()
             Call loadData()
             Call showLoadDataError()
         End If
