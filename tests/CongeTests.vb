@@ -5,22 +5,26 @@ Imports System.Reflection
 ''' reached by reflection. Sample data is loaded with the program's own loader.
 ''' </summary>
 Public Class CongeTests
+    Implements IDisposable
+
+    ' Saving the congé plan copies the working list into myCongeList: the started program's list
+    ' is given back after each test for the other test classes.
+    Private ReadOnly keptCongeList As clsCongeWishList
+
+    Public Sub New()
+        StartWithSampleData()
+        keptCongeList = myCongeList
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        myCongeList = keptCongeList
+    End Sub
 
     Private Shared Sub loadSampleData()
-        If IsNothing(MyLog) Then MyLog = New cls_LogAndError
-        If IsNothing(mysett) Then
-            createKey()
-            readWhoAmI()
-            loadData()
-        End If
-        If IsNothing(myShiftPlans) Then myShiftPlans = New List(Of clsCompleteShiftPlan)
+        StartWithSampleData()
         temp_myCongeList = New clsCongeWishList
         waitForCongeEnd = False
     End Sub
-
-    Private Shared Function call_(target As Object, name As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
-    End Function
 
     Private Shared Function field(target As Object, name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
@@ -32,8 +36,8 @@ Public Class CongeTests
         Dim md As New clsMonthDisplay(month, pnl, temp_myCongeList, New clsSpecialOccurrenceList, New clsVakanzList, agentIndex)
         Shift_plan.My.MyProject.Forms.frmCongeWish.myMonth1 = md
         CType(field(md, "picDisplay"), PictureBox).Size = pnl.Size
-        call_(md, "handler_mainPanel_Resize", Nothing, EventArgs.Empty)
-        call_(md, "handler_picDisplay_MouseMove", Nothing, New MouseEventArgs(MouseButtons.None, 0, 100, (day + 1) * 20 + 10, 0))
+        CallPrivate(md, "handler_mainPanel_Resize", Nothing, EventArgs.Empty)
+        CallPrivate(md, "handler_picDisplay_MouseMove", Nothing, New MouseEventArgs(MouseButtons.None, 0, 100, (day + 1) * 20 + 10, 0))
         Return md
     End Function
 
@@ -79,17 +83,13 @@ Public Class CongeTests
         Dim day As Date = firstWednesday(Date.Today.AddMonths(2))
         Dim md = showMonthAndHover(day, day.Day, loginIndex)
 
-        call_(md, "handler_mnu_CongeSingleDay_Click", Nothing, EventArgs.Empty)
+        CallPrivate(md, "handler_mnu_CongeSingleDay_Click", Nothing, EventArgs.Empty)
         Assert.Single(temp_myCongeList.conges.conge)
         Assert.Equal("BRU", temp_myCongeList.conges.conge(0).agent)
         Assert.Equal(day, temp_myCongeList.conges.conge(0).startDate)
 
-        ' The second try on the same day is refused; the error message is closed by a timer.
-        Dim closer As New Timer With {.Interval = 300}
-        AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of frmMessage)().ToList().ForEach(Sub(f) f.Close())
-        closer.Start()
-        call_(md, "handler_mnu_CongeSingleDay_Click", Nothing, EventArgs.Empty)
-        closer.Stop()
+        ' The second try on the same day is refused with its message.
+        Assert.NotEmpty(Dialogs(Sub() CallPrivate(md, "handler_mnu_CongeSingleDay_Click", Nothing, EventArgs.Empty)))
         Assert.Single(temp_myCongeList.conges.conge)
     End Sub
 
@@ -104,7 +104,7 @@ Public Class CongeTests
         tools.tbPeriodEnd.Text = "31.05.2030"
         tools.chkWishes.Checked = False
 
-        call_(tools, "btnOK_Click", Nothing, EventArgs.Empty)
+        CallPrivate(tools, "btnOK_Click", Nothing, EventArgs.Empty)
 
         Assert.Equal("(1 results)", tools.lblEntries.Text)
         Assert.Contains("BRU: 13.05.2030 - 15.05.2030", tools.rtbQueryResults.Text)
@@ -123,7 +123,7 @@ Public Class CongeTests
         Try
             Dim md = showMonthAndHover(day, day.Day, loginIndex)
             Assert.True(CBool(field(md, "toomany_agentwishes_per_month")))
-            call_(md, "arrangeDropDownMenu")
+            CallPrivate(md, "arrangeDropDownMenu")
             Assert.False(CType(field(md, "mnu_Availabilities"), ToolStripMenuItem).Available)
         Finally
             mysett.congeWishLimiter.max_agentwishes_per_month = savedLimit

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports ClosedXML.Excel
 
 ''' <summary>
@@ -6,19 +5,6 @@ Imports ClosedXML.Excel
 ''' Excel stand-in; written files are read back with ClosedXML. Sample data is loaded with the program's loader.
 ''' </summary>
 Public Class ExcelTests
-
-    Private Shared Sub loadSampleData()
-        If IsNothing(MyLog) Then MyLog = New cls_LogAndError
-        If IsNothing(mysett) Then
-            createKey()
-            readWhoAmI()
-            loadData()
-        End If
-    End Sub
-
-    Private Shared Function call_(target As Object, name As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
-    End Function
 
     Private Shared Function emptyPlan(month As Date) As clsShiftPlan
         Dim sp As New clsShiftPlan With {.validityStart = month, .validityEnd = month.AddMonths(1).AddDays(-1)}
@@ -40,7 +26,7 @@ Public Class ExcelTests
 
     <Fact>
     Sub J14_ShiftPlanExportWritesAgentsShiftsAndFebruaryRows()
-        loadSampleData()
+        StartWithSampleData()
         Dim sp = planWithShifts(#2/1/2030#)
         currentlyShownShiftPlan = sp
         currentShownShiftPlanAgentList = New List(Of String) ' left from another plan
@@ -67,7 +53,7 @@ Public Class ExcelTests
 
     <Fact>
     Sub J14_CetExportPutsFooterBelowTheAgents()
-        loadSampleData()
+        StartWithSampleData()
         Dim sp = planWithShifts(#3/1/2030#)
         currentlyShownShiftPlan = sp
         currentShownShiftPlanAgentList = New List(Of String)
@@ -84,7 +70,7 @@ Public Class ExcelTests
 
     <Fact>
     Sub J20_ExtraSoldeExportWritesTheShownEntries()
-        loadSampleData()
+        StartWithSampleData()
         Dim agent = mysett.agents.agents(0)
         Dim shown As New clsExtraSoldeList
         For Each c In {"first", "second"}
@@ -115,7 +101,7 @@ Public Class ExcelTests
 
     <Fact>
     Sub J27_MonthlyPrimesExportWritesRowsAndTotals()
-        loadSampleData()
+        StartWithSampleData()
         Dim dgv As New DataGridView
         For i = 0 To 5
             dgv.Columns.Add("c" & i, "c" & i)
@@ -139,7 +125,7 @@ Public Class ExcelTests
 
     <Fact>
     Sub J15_ExcelImportFillsThePlanFromTheSheet()
-        loadSampleData()
+        StartWithSampleData()
         Dim sp = emptyPlan(#5/1/2030#)
         currentlyShownShiftPlan = sp
         Dim agent = mysett.agents.agents(mysett.agents.getAgentIndex(createShiftPlanAgentStringList(sp, False)(0)))
@@ -165,28 +151,20 @@ Public Class ExcelTests
 
         Dim f As New frmExcelImport
         f.tbFileName.Text = fileName
-        call_(f, "btnLoadExcelFile_Click", Nothing, EventArgs.Empty)
+        CallPrivate(f, "btnLoadExcelFile_Click", Nothing, EventArgs.Empty)
         Assert.Equal("May", f.lbSheets.Items(0))
         f.lbSheets.SelectedIndex = 0
         f.tbAgentRow.Text = "1" : f.tbAgentStartCol.Text = "2" : f.tbAgentEndCol.Text = "3"
-        call_(f, "btnNameTest_Click", Nothing, EventArgs.Empty)
+        CallPrivate(f, "btnNameTest_Click", Nothing, EventArgs.Empty)
         Assert.Equal("Agents: " & agent.getFullName() & "; ", f.lblAgents.Text)
         f.tbDateRow.Text = "2" : f.tbDateCol.Text = "1"
-        call_(f, "btnDateTest_Click", Nothing, EventArgs.Empty)
+        CallPrivate(f, "btnDateTest_Click", Nothing, EventArgs.Empty)
         Assert.Equal(31, f.lbDates.Items.Count)
         Assert.Equal("31.05.2030", f.lbDates.Items(30))
 
         ' the confirmation is answered "Yes" as soon as it shows
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each frm As Form In Application.OpenForms
-                                   If TypeOf frm Is frmMessage Then t.Stop() : CType(frm.Controls.Find("btn_Answer_0_Yes", True)(0), Button).PerformClick() : Exit For
-                               Next
-                           End Sub
-        t.Start()
-        call_(f, "btnExcelImport_Click", Nothing, EventArgs.Empty)
-        t.Stop()
-        call_(f, "freeMemory")
+        Dialogs(Sub() CallPrivate(f, "btnExcelImport_Click", Nothing, EventArgs.Empty))
+        CallPrivate(f, "freeMemory")
 
         Dim day1 = sp.days.days(0).agentshifts.agentshifts.Single(Function(s) s.agentAbbr = agent.abbreviation)
         Assert.Equal(shift.name, day1.shifttype)

@@ -61,13 +61,7 @@ Public Class PrinterTests
 
     <Fact>
     Sub J12_CreatePdfFileWritesThePlanAsPdf()
-        If IsNothing(MyLog) Then MyLog = New cls_LogAndError
-        If IsNothing(mysett) Then
-            createKey()
-            readWhoAmI()
-            loadData()
-        End If
-        pdfCreatorOutputFileName = File.ReadAllLines("/etc/cups/shiftplan-pdf-target")(0)
+        StartWithSampleData()
 
         Dim month As Date = #3/1/2030#
         Dim sp As New clsShiftPlan With {.validityStart = month, .validityEnd = month.AddMonths(1).AddDays(-1),

@@ -1,10 +1,25 @@
-Imports System.IO
-
 ''' <summary>
 ''' J29 (general settings, frmSettings) and J30 (my settings, frmAgentSettings), driven through the
 ''' forms' own buttons on a copy of the sample data.
 ''' </summary>
 Public Class SettingsTests
+    Implements IDisposable
+
+    ' The globals as the program's start left them: each test loads a copy of the sample data into
+    ' them, and gets them back afterwards for the other test classes.
+    Private ReadOnly kept As Object()
+
+    Public Sub New()
+        StartWithSampleData()
+        kept = {mysett, myVakanzen, myPassList, myCongeList, myExtraSoldes, myShiftPlans}
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mysett = kept(0) : myVakanzen = kept(1) : myPassList = kept(2)
+        myCongeList = kept(3) : myExtraSoldes = kept(4) : myShiftPlans = kept(5)
+        loginIndex = -1
+        modDisplay.displayAgentList(mysett.agents)
+    End Sub
 
     ' Copies the sample data to a temporary folder and loads it as loadData does, so that saving
     ' never touches the sample files.
@@ -31,7 +46,6 @@ Public Class SettingsTests
     ' The start-up steps of StartApplication that fill frmSettings, then the form is shown.
     Private Shared Function openSettings() As frmSettings
         Dim frm = Global.Shift_plan.My.MyProject.Forms.frmSettings
-        Assert.True(arrangeForms())
         frm.displayShiftTypeList(mysett.shifttypes)
         frm.displayOfficeTypeList(mysett.officetypes)
         frm.displayAgentList(mysett.agents)
@@ -69,7 +83,7 @@ Public Class SettingsTests
     Private Shared Sub saveAndClose(frm As frmSettings)
         frm.tabSettings.SelectedTab = frm.tabSave
         frm.btnSaveChanges.PerformClick()
-        frm.Close()
+        frm.Hide()
     End Sub
 
     <Fact>
@@ -119,7 +133,7 @@ Public Class SettingsTests
         frm.lbOfficeType.SelectedIndex = 0
         frm.dgvOfficeTypes.Rows(frm.dgvOfficeTypes.Rows.Count - 1).Cells(0).Value = True
         frm.btnOfficeTypeChange.PerformClick()
-        frm.Close()
+        frm.Hide()
         t.Stop()
 
         Assert.NotEqual(-1, frm.shown_OfficeTypeList.officetype(0).possibleShiftTypes.getPossibleShiftIndex("TX"))
@@ -150,7 +164,7 @@ Public Class SettingsTests
         Dim frm = openSettings()
         Dim count = frm.lbShiftType.Items.Count
         enterShiftType(frm, "TB", "7:00")
-        frm.Close()
+        frm.Hide()
         t.Stop()
 
         Assert.Equal("Data error(s).", myMessage.messageTitle)
@@ -162,24 +176,25 @@ Public Class SettingsTests
         Dim dir = loadSampleCopy()
         Dim t = closeMessages()
         modDisplay.displayAgentList(mysett.agents)
-        Dim agent = If(loginIndex = 0, 1, 0)
-        loginIndex = -1
+        Dim agent = mysett.agents.getAgentIndex("BRU")
         Dim frm = Global.Shift_plan.My.MyProject.Forms.frmAgentSettings
         frm.Show()
         ' The master resets the agent's password (master tools), the file is written at once.
+        Assert.True(tryLogin("ZXA", "master"))
         frm.tbAgentTools.SelectedTab = frm.tab_Mas_Tools
         frm.TabControl1.SelectedTab = frm.tabResetPassword
+        frm.cbResetPasswordAgent.SelectedIndex = -1
         frm.cbResetPasswordAgent.SelectedIndex = agent
         frm.tbPasswordReset.Text = "reset-1"
         frm.btnResetPassword.PerformClick()
-        ' The agent then changes it in My settings.
-        loginIndex = agent
+        ' The agent then logs in with it and changes it in My settings.
+        Assert.True(tryLogin("BRU", "reset-1"))
         frm.tbAgentTools.SelectedTab = frm.tabPassword
         frm.tbOldPassword.Text = "reset-1"
         frm.tbNewPassword.Text = "mine-2"
         frm.tbNewPasswordConfirm.Text = "mine-2"
         frm.btnConfirm.PerformClick()
-        frm.Close()
+        frm.Hide()
         t.Stop()
 
         myPassList = New clsPasswordList(Path.Combine(dir, "exClass.dll"))
@@ -193,7 +208,6 @@ Public Class SettingsTests
         Dim withLikes = mysett.agents.agents.FindIndex(Function(a) a.agentlikeSettings.likeSetting.Any(Function(l) l.opinion <> 4))
         Dim without = mysett.agents.agents.FindIndex(Function(a) a.agentlikeSettings.likeSetting.Count = 0)
         Dim frm = Global.Shift_plan.My.MyProject.Forms.frmAgentSettings
-        frm.createAgentLikes()
         frm.Show()
         frm.tbAgentTools.SelectedTab = frm.tabLikes
         ' Two log-ins in one session (displayLogin shows each agent's opinions), then the second saves.
@@ -201,7 +215,7 @@ Public Class SettingsTests
         frm.displayAgentLikes(mysett.agents.agents(without).agentlikeSettings)
         loginIndex = without
         frm.btnSaveOpinions.PerformClick()
-        frm.Close()
+        frm.Hide()
 
         Assert.NotEmpty(mysett.agents.agents(without).agentlikeSettings.likeSetting)
         Assert.All(mysett.agents.agents(without).agentlikeSettings.likeSetting, Sub(l) Assert.Equal(4, l.opinion))

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Shift plan screen (J6-J11, J15, J16) through frmShiftPlan's own handlers (the form is not shown),
 ''' with the sample plan of December 2026 opened as a click in the tree opens it. Modal dialogs are
@@ -7,7 +5,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class ShiftPlanTests
 
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
     Private Const SamplePlan As String = "rel_12.2026_Release"
 
     Private Shared ReadOnly Property Plan As frmShiftPlan
@@ -16,13 +13,9 @@ Public Class ShiftPlanTests
         End Get
     End Property
 
-    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(name, Flags).Invoke(o, args)
-    End Function
-
     ' Runs a handler of frmShiftPlan as a click on sender would.
     Private Shared Sub Click(handler As String, Optional sender As Object = Nothing)
-        Run(Plan, handler, If(sender, Plan), EventArgs.Empty)
+        CallPrivate(Plan, handler, If(sender, Plan), EventArgs.Empty)
     End Sub
 
     Private Shared Sub AllControls(c As Control, list As List(Of Control))
@@ -39,40 +32,14 @@ Public Class ShiftPlanTests
         Return list.First(Function(c) c.Name Like name OrElse c.Text = name)
     End Function
 
-    ''' <summary>Runs action while a timer hands each new modal dialog to onDialog (default: close
-    ''' it, or answer "Yes"); gives the dialogs' titles.</summary>
-    Private Shared Function Dialogs(action As Action, Optional onDialog As Func(Of Form, Boolean) = Nothing) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal And x.Visible)
-                               If f Is Nothing Then Exit Sub
-                               seen.Add(If(TypeOf f Is frmMessage, DirectCast(f, frmMessage).messageTitle, f.Name))
-                               If onDialog IsNot Nothing AndAlso onDialog(f) Then Exit Sub
-                               Dim yes = f.Controls.Find("btn_Answer_0_Yes", True)
-                               If yes.Length > 0 Then CType(yes(0), Button).PerformClick() Else f.Close()
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Dispose()
-        End Try
-        Return seen
-    End Function
-
     ''' <summary>Sample data loaded, logged in as the master, the sample plan opened from the tree.</summary>
     Private Shared Function OpenPlan(Optional name As String = SamplePlan, Optional node As String = "2026_12_") As clsShiftPlan
-        If mysett Is Nothing Then
-            StartApplicationEMSStuffWithoutLicense()
-            loadConstantsAndData()
-        End If
-        If myShiftPlans Is Nothing OrElse getShiftPlan(SamplePlan, 0) Is Nothing Then loadShiftPlansFromArchive(shiftPlanArchiveFolder)
-        If internLog Is Nothing Then internLog = New List(Of String)
+        StartWithSampleData()
+        If getShiftPlan(SamplePlan, 0) Is Nothing Then loadShiftPlansFromArchive(shiftPlanArchiveFolder)
         loginIndex = mysett.agents.getAgentIndex("ZXA")
         isMasterUser = True
         Plan.changesNotSaved = False
-        Run(Plan, "tvShiftPlans_NodeMouseClick", Plan,
+        CallPrivate(Plan, "tvShiftPlans_NodeMouseClick", Plan,
             New TreeNodeMouseClickEventArgs(New TreeNode With {.Name = node & name}, MouseButtons.Left, 1, 0, 0))
         Return currentlyShownShiftPlan
     End Function
@@ -87,12 +54,12 @@ Public Class ShiftPlanTests
         Dim sp = OpenPlan()
         Dim before = ShiftOf(sp, 2, "BRU").shifttype
         Dim newShift As New clsAgentShift("BRU", "Obs", If(before = "N", "M", "N"), sp.days.days(2).validity)
-        Run(Plan, "insertAgentShift", sp.days.days(2).getUserShifts("BRU"), New List(Of clsAgentShift) From {newShift}, True)
+        CallPrivate(Plan, "insertAgentShift", sp.days.days(2).getUserShifts("BRU"), New List(Of clsAgentShift) From {newShift}, True)
         Assert.Equal(newShift.shifttype, ShiftOf(sp, 2, "BRU").shifttype)
         Assert.True(Plan.changesNotSaved)
-        Run(Plan, "executeUndo")
+        CallPrivate(Plan, "executeUndo")
         Assert.Equal(before, ShiftOf(sp, 2, "BRU").shifttype)
-        Run(Plan, "executeRedo")
+        CallPrivate(Plan, "executeRedo")
         Assert.Equal(newShift.shifttype, ShiftOf(sp, 2, "BRU").shifttype)
     End Sub
 
@@ -270,7 +237,7 @@ Public Class ShiftPlanTests
     <Fact>
     Sub RefusedShiftChangeLeavesGridHandlersOn()
         Dim sp = OpenPlan()
-        Run(Plan, "insertAgentShift", sp.days.days(1).getUserShifts("BRU"),
+        CallPrivate(Plan, "insertAgentShift", sp.days.days(1).getUserShifts("BRU"),
             New List(Of clsAgentShift) From {New clsAgentShift("BRU", "Obs", "M", sp.days.days(2).validity)}, True)
         Assert.False(Plan.dataLoading)
     End Sub

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Jobs J1-J4: start, log in / log off, the log and the help file, through the program's own code.
 ''' Needs the sample data beside the test assembly (data\whoami.txt, data\MET\..., passwords as in
@@ -14,44 +12,10 @@ Public Class StartTests
         End Get
     End Property
 
-    Private Shared Sub StartWithSampleData()
-        ' Another test class may have loaded the sample data already.
-        If mysett Is Nothing Then
-            StartApplicationEMSStuffWithoutLicense()
-            loadConstantsAndData()
-        Else
-            createFileNames()
-        End If
-        If internLog Is Nothing Then internLog = New List(Of String)
-        modDisplay.displayAgentList(mysett.agents)
-        readLoggedUsers()
-    End Sub
-
     ' Runs a button's Click handler of the form as a click would (the form is not shown).
     Private Shared Sub Click(frm As Form, handler As String)
-        frm.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, EventArgs.Empty})
+        CallPrivate(frm, handler, frm, EventArgs.Empty)
     End Sub
-
-    ''' <summary>Runs action while a timer closes each modal dialog it opens; gives their titles.</summary>
-    Private Shared Function Dialogs(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal Then
-                                       seen.Add(If(TypeOf f Is frmMessage, DirectCast(f, frmMessage).messageTitle, f.Text))
-                                       f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Dispose()
-        End Try
-        Return seen
-    End Function
 
     ' J1 / J3: the start writes the event file and every log line also reaches the View Log box.
     <Fact>
@@ -116,8 +80,7 @@ Public Class StartTests
         Dim aside = manual & ".aside"
         If File.Exists(manual) Then File.Move(manual, aside)
         Try
-            Dim help = GetType(frmWelcome).GetMethod("openHelpFile", BindingFlags.Instance Or BindingFlags.NonPublic)
-            Assert.Equal({"File not found"}, Dialogs(Sub() help.Invoke(New frmWelcome, Nothing)))
+            Assert.Equal({"File not found"}, Dialogs(Sub() CallPrivate(New frmWelcome, "openHelpFile")))
         Finally
             If File.Exists(aside) Then File.Move(aside, manual)
         End Try
