@@ -6,42 +6,9 @@ Imports System.Reflection
 ''' </summary>
 Public Class ScreensTests
 
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(name, Flags).Invoke(o, args)
-    End Function
-
     Private Shared Function Field(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, Flags).GetValue(o)
+        Return o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(o)
     End Function
-
-    ''' <summary>Runs action while a timer closes each modal dialog it opens; gives their titles.</summary>
-    Private Shared Function Dialogs(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal Then
-                                       seen.Add(If(TypeOf f Is frmMessage, DirectCast(f, frmMessage).messageTitle, f.Text))
-                                       f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Dispose()
-        End Try
-        Return seen
-    End Function
-
-    Private Shared Sub LoadSampleData()
-        If mysett IsNot Nothing Then Return
-        StartApplicationEMSStuffWithoutLicense()
-        loadConstantsAndData()
-    End Sub
 
     ' J20: each format of the date filter help sets the period.
     <Fact>
@@ -49,7 +16,7 @@ Public Class ScreensTests
         Dim f As New frmExtraSoldes
         For Each c In {({"2017", "01.01.2017", "31.12.2017"}), ({"04.2018", "01.04.2018", "30.04.2018"}),
                        ({"12.12.2016", "12.12.2016", "12.12.2016"}), ({"23.05.2016 - 31.01.2019", "23.05.2016", "31.01.2019"})}
-            Run(f, "setDateFilter", c(0))
+            CallPrivate(f, "setDateFilter", c(0))
             Assert.Equal(c(1), CDate(Field(f, "_filterStart")).ToString("dd.MM.yyyy"))
             Assert.Equal(c(2) & " 23:59:59.9999999", CDate(Field(f, "_filterEnd")).ToString("dd.MM.yyyy HH:mm:ss.fffffff"))
         Next
@@ -60,7 +27,7 @@ Public Class ScreensTests
     Public Sub ExtraSoldeEntryRefusesEachGap()
         loginIndex = -1 : isMasterUser = False
         Dim f As New frmExtraSoldes
-        Dim check = Function() CBool(Run(f, "areExtraSoldeEntriesOK"))
+        Dim check = Function() CBool(CallPrivate(f, "areExtraSoldeEntriesOK"))
         Assert.Equal({"Data entry error"}, Dialogs(Sub() Assert.False(check())))
         f.cbExtraSoldeAgent.Items.Add("BRU") : f.cbExtraSoldeAgent.SelectedIndex = 0
         f.tbExtraSoldeAgentComment.Text = " "
@@ -86,7 +53,7 @@ Public Class ScreensTests
     ' J21: an agent can be in one special occurrence at a time; names are unique.
     <Fact>
     Public Sub SpecialOccurrenceListFindsSameNameAndOverlap()
-        LoadSampleData()
+        StartWithSampleData()
         Dim abbr As String = mysett.agents.agents(1).abbreviation
         Dim list As New clsSpecialOccurrenceList
         Dim so As New clsSpecialOccurrence With {.name = "Seminar", .startDate = #3/2/2026#, .endDate = #3/6/2026#}
@@ -126,11 +93,13 @@ Public Class ScreensTests
     ' J23: a project without a name is refused.
     <Fact>
     Public Sub ProjectWithoutNameIsRefused()
+        Dim kept As clsProjectList = myProjects
         myProjects = New clsProjectList
         Dim f As New frmProjectManagerOverview
-        Dim titles = Dialogs(Sub() Run(f, "btnProjectCreateNew_Click", f, EventArgs.Empty))
+        Dim titles = Dialogs(Sub() CallPrivate(f, "btnProjectCreateNew_Click", f, EventArgs.Empty))
         Assert.Contains("project name needed", titles)
         Assert.Empty(myProjects.projects)
+        myProjects = kept
     End Sub
 
     ' J23: a Cancel in the action point dialog does not drop the next action point.
@@ -144,12 +113,12 @@ Public Class ScreensTests
     ' J24: a ticked end-of-year shift is kept as the agent's working wish.
     <Fact>
     Public Sub WorkingWishTickedIsStored()
-        LoadSampleData()
+        StartWithSampleData()
         Dim f As New frmWorkingWishes
         f.reArrangeForm(2026, "BRU")
         Dim boxes = DirectCast(Field(f, "checkBoxList"), List(Of CheckBox))
         boxes(0).Checked = True
-        Run(f, "btnOk_Click", f, EventArgs.Empty)
+        CallPrivate(f, "btnOk_Click", f, EventArgs.Empty)
         Dim f2 As New frmWorkingWishes
         f2.reArrangeForm(2026, "BRU")
         f2.displayAgentWishes("BRU")
@@ -159,13 +128,13 @@ Public Class ScreensTests
     ' J28: every display type of the statistics fills a row per agent of the plans.
     <Fact>
     Public Sub StatisticsFillsEachDisplayType()
-        LoadSampleData()
+        StartWithSampleData()
         Dim f As New frmStatistics
         f.cbDisplayType.Items.AddRange({"raw", "count", "ratio", "conge", "sick", "wishes"})
         f.datStartDate.Value = #12/1/2026# : f.datEndDate.Value = #12/31/2026#
         For i As Integer = 0 To 5
             f.cbDisplayType.SelectedIndex = i
-            Run(f, "btnCalculate_Click", f, EventArgs.Empty)
+            CallPrivate(f, "btnCalculate_Click", f, EventArgs.Empty)
             Assert.True(f.dgvPrimes.Rows.Count >= 4, "display " & i)
         Next
     End Sub
@@ -180,7 +149,7 @@ Public Class ScreensTests
         Assert.Equal(" value cannot be zero", f.lblMinutes.Text)
         f.tbWorkMinutes.Text = "x"
         Assert.Equal(" value has error", f.lblMinutes.Text)
-        Assert.False(CBool(Run(f, "isFormDataOK")))
+        Assert.False(CBool(CallPrivate(f, "isFormDataOK")))
     End Sub
 
     ' J27: the six formats of the Din Clock filter help, and other text refused.
@@ -190,11 +159,11 @@ Public Class ScreensTests
         For Each c In {({"2023", "01.01.2023", "31.12.2023"}), ({"2023 - 2024", "01.01.2023", "31.12.2024"}),
                        ({"07.2023", "01.07.2023", "31.07.2023"}), ({"07.2023 - 11.2023", "01.07.2023", "30.11.2023"}),
                        ({"12.07.2023", "12.07.2023", "12.07.2023"}), ({"01.12.2023 - 20.12.2023", "01.12.2023", "20.12.2023"})}
-            Assert.True(CBool(Run(f, "setStartAndEndDate", c(0))))
+            Assert.True(CBool(CallPrivate(f, "setStartAndEndDate", c(0))))
             Assert.Equal(c(1) & c(2), CDate(Field(f, "startDate")).ToString("dd.MM.yyyy") & CDate(Field(f, "endDate")).ToString("dd.MM.yyyy"))
         Next
-        Assert.False(CBool(Run(f, "setStartAndEndDate", "July 2023")))
-        Assert.False(CBool(Run(f, "setStartAndEndDate", "07.2023 - 12.07.2023")))
+        Assert.False(CBool(CallPrivate(f, "setStartAndEndDate", "July 2023")))
+        Assert.False(CBool(CallPrivate(f, "setStartAndEndDate", "07.2023 - 12.07.2023")))
         Assert.Equal("20.12.2023", CDate(Field(f, "endDate")).ToString("dd.MM.yyyy"))
     End Sub
 
