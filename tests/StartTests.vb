@@ -93,4 +93,22 @@ Public Class StartTests
         Assert.Equal(16, New frmCongeWish().imgCongeWish.Images.Count)
         Assert.Equal(6, New frmProjectManager().imaFileTypes.Images.Count)
     End Sub
+    ' J25: for the master, the welcome button turns red when an assessment runs out within 120 days.
+    <Fact>
+    Public Sub CompetenceAssessmentButtonTurnsRedWhenOneExpiresSoon()
+        StartWithSampleData()
+        Dim ca = mysett.agents.agents.SelectMany(Function(a) a.competenceAssessments).First()
+        Dim kept = ca.validDate
+        Try
+            Assert.True(tryLogin("ZXA", "master"))
+            Assert.Equal(Color.Silver, F.frmWelcome.btnCA.BackColor)
+            ca.validDate = Date.Today.AddYears(-5)
+            displayLogin()
+            Assert.Equal(Color.Red, F.frmWelcome.btnCA.BackColor)
+        Finally
+            ca.validDate = kept
+            tryLogin("Off", "")
+        End Try
+    End Sub
+
 End Class
