@@ -210,7 +210,6 @@ Partial Class frmExtraShiftWork
         Me.btnChange.TabIndex = 11
         Me.btnChange.Text = "Change data"
         Me.btnChange.UseVisualStyleBackColor = True
-        Me.btnChange.Visible = False
         '
         'tbComment
         '
@@ -339,7 +338,7 @@ Partial Class frmExtraShiftWork
         'frmExtraShiftWork
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None ' Mono shrank the form but not its table rows, so the Save button fell outside
         Me.ClientSize = New System.Drawing.Size(606, 571)
         Me.Controls.Add(Me.tlpMain)
         Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
