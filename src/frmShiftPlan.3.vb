@@ -190,6 +190,7 @@ Partial Public Class frmShiftPlan
             'if it has, first remove the corresponding shift from the agent (if any), then put back the new values in everything (pieces and agents)
             If selectedDayIndex <> -1 And selectedUserIndex <> -1 Then
                 If cellTextChanged Then
+                    cellTextChanged = False
                     Dim deletedOK As Boolean = False
                     'get the new value of the cell
                     cellText = dgvShiftPlan.Rows(e.RowIndex).Cells(e.ColumnIndex).Value

@@ -63,6 +63,23 @@ Public Class ShiftPlanTests
         Assert.Equal(newShift.shifttype, ShiftOf(sp, 2, "BRU").shifttype)
     End Sub
 
+    ' J6: a shift typed into a cell is stored when the cell is left; cells merely passed through
+    ' afterwards keep their shifts.
+    <Fact>
+    Sub J6_TypedShiftStoredOnceOnLeavingItsCell()
+        Dim sp = OpenPlan()
+        Dim grid = Plan.dgvShiftPlan
+        Dim col = dgvShiftPlanCol_agentIndex.IndexOf(mysett.agents.getAgentIndex("BRU"))
+        Dim passed = {ShiftOf(sp, 8, "BRU").shifttype, ShiftOf(sp, 9, "BRU").shifttype}
+        grid.CurrentCell = grid(col, gridRowIndexForDay(6))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.N Or Keys.Shift))
+        For Each d In {8, 9, 6}
+            grid.CurrentCell = grid(col, gridRowIndexForDay(d))
+        Next
+        Assert.Equal("N", ShiftOf(sp, 6, "BRU").shifttype)
+        Assert.Equal(passed, {ShiftOf(sp, 8, "BRU").shifttype, ShiftOf(sp, 9, "BRU").shifttype})
+    End Sub
+
     ' J7: the shift selector returns the clicked shift with the comment picked in the comment editor.
     <Fact>
     Sub J7_ShiftSelectorWithNewComment()
