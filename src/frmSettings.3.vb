@@ -550,6 +550,7 @@ Partial Public Class frmSettings
                 tbAgentName.Text = .name
                 tbAgentForename.Text = .foreName
                 tbAgentAbbreviation.Text = .abbreviation
+                tbAgentAbbreviationShort.Text = .abbreviationShort
                 tbAgentAbbreviationCTIE.Text = .abbreviationCTIE
                 ' Dates are shown as dd.MM.yyyy, the same format as the work period column.
                 tbAgentDOB.Text = .dateOfBirth.ToString("dd.MM.yyyy")

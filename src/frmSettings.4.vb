@@ -147,6 +147,7 @@ Partial Public Class frmSettings
             .name = tbAgentName.Text
             .foreName = tbAgentForename.Text
             .abbreviation = tbAgentAbbreviation.Text
+            .abbreviationShort = tbAgentAbbreviationShort.Text
             .abbreviationCTIE = tbAgentAbbreviationCTIE.Text
 
             ' Validation above already requires this pattern, so this branch is always taken.

@@ -123,6 +123,24 @@ Public Class SettingsTests
         Assert.True(changeLogin(mysett.agents.getAgentIndex("NEU"), initialPassword))
     End Sub
 
+    ' J29: an agent's short abbreviation is shown, and a changed one is saved.
+    <Fact>
+    Public Sub J29_AgentShortAbbreviationShownAndSaved()
+        Dim dir = loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        frm.tabSettings.SelectedTab = frm.TabAgents
+        frm.lbAgents.SelectedIndex = mysett.agents.getAgentIndex("BRU")
+        Assert.Equal("BB", frm.tbAgentAbbreviationShort.Text)
+        frm.tbAgentAbbreviationShort.Text = "BX"
+        frm.btnAgentChange.PerformClick()
+        saveAndClose(frm)
+        t.Stop()
+
+        Dim reloaded As New clsSettings(Path.Combine(dir, "settings.xml"))
+        Assert.Equal("BX", reloaded.agents.agents(reloaded.agents.getAgentIndex("BRU")).abbreviationShort)
+    End Sub
+
     <Fact>
     Public Sub OfficeKeepsAShiftTypeAddedInTheSameSession()
         loadSampleCopy()
