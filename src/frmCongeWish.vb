@@ -161,7 +161,7 @@ Public Class frmCongeWish
     End Sub
 
 
-    Private Sub redoCongeLeft()
+    Sub redoCongeLeft()
 
         If loginIndex <> -1 Then
             agentCongeLeft = getAgentCongeLeftHours(mysett.agents.agents(loginIndex).abbreviation, myMonth1.displayedMonth.Year)

@@ -504,6 +504,7 @@ Module modGeneral
         If Not IsNothing(frmCongeWish.myMonth1) Then frmCongeWish.myMonth1.displayForUser(loginIndex, clsMonthDisplay.clsMonthDisplay_CongeDisplay.conge_Display_All)
         If Not IsNothing(frmCongeWish.myMonth2) Then frmCongeWish.myMonth2.displayForUser(loginIndex, clsMonthDisplay.clsMonthDisplay_CongeDisplay.conge_Display_All)
         If Not IsNothing(frmCongeWish.myMonth3) Then frmCongeWish.myMonth3.displayForUser(loginIndex, clsMonthDisplay.clsMonthDisplay_CongeDisplay.conge_Display_All)
+        If Not IsNothing(frmCongeWish.myMonth1) Then frmCongeWish.redoCongeLeft()
 
         Dim currentYear As Integer = DateTime.Now.Year
         ' In January the previous year is still used for working wishes.

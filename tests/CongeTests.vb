@@ -93,6 +93,17 @@ Public Class CongeTests
         Assert.Single(temp_myCongeList.conges.conge)
     End Sub
 
+    ' J18: after a change of user the congé count is that of the agent now logged in.
+    <Fact>
+    Sub J18_ChangeOfUserCountsTheNewAgentsCongeLeft()
+        loadSampleData()
+        showMonthAndHover(#12/1/2026#, 1, -1)
+        For Each who In {({"BRU", "ben"}), ({"ALB", "anna"})}
+            Assert.True(tryLogin(who(0), who(1)))
+            Assert.Equal(getAgentCongeLeftHours(who(0), 2026), Shift_plan.My.MyProject.Forms.frmCongeWish.agentCongeLeft)
+        Next
+    End Sub
+
     <Fact>
     Sub J19_ToolsSearchFindsCongesOfThePeriod()
         loadSampleData()
