@@ -29,6 +29,7 @@ Public Class frmMyDinClockMonthlyPrimes
         Dim errorDays As String = ""
         Dim myRow As DataGridViewRow
 
+        dgvMonthlyPrimes.Rows.Clear()
         For agentNbr = 0 To mysett.agents.agents.Count - 1
             nbrOfErrorDays = 0
             errorDays = ""
@@ -79,8 +80,6 @@ Public Class frmMyDinClockMonthlyPrimes
                 myRow = Nothing
             End If
         Next
-        ' The grid is never cleared, so every click appends a new set of agent rows and another
-        ' total row.
         myRow = dgvMonthlyPrimes.Rows(dgvMonthlyPrimes.Rows.Add(1))
         myRow.Cells(0).Value = ""
         myRow.Cells(1).Value = "Total:"

@@ -167,6 +167,18 @@ Public Class ScreensTests
         Assert.Equal("20.12.2023", CDate(Field(f, "endDate")).ToString("dd.MM.yyyy"))
     End Sub
 
+    ' J27: the monthly primes show one set of agent rows and one total row, however often Calculate is pressed.
+    <Fact>
+    Public Sub DinClockMonthlyPrimesCalculatedTwiceShowOneSet()
+        StartWithSampleData()
+        Dim f As New frmMyDinClockMonthlyPrimes(#12/1/2026#, #12/31/2026#)
+        CallPrivate(f, "frmMyDinClockMonthlyPrimes_Load", f, EventArgs.Empty)
+        CallPrivate(f, "btnCalculate_Click", f, EventArgs.Empty)
+        Dim rows = f.dgvMonthlyPrimes.Rows.Count
+        CallPrivate(f, "btnCalculate_Click", f, EventArgs.Empty)
+        Assert.Equal(rows, f.dgvMonthlyPrimes.Rows.Count)
+    End Sub
+
     ' J27: Din Clock data saved with a key reads back with the same key.
     <Fact>
     Public Sub DinClockDataReadsBackWithItsKey()
