@@ -1243,7 +1243,7 @@ Partial Class frmAgentSettings
         'frmAgentSettings
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None ' Mono shrank the form, but the congé chart is drawn at fixed sizes, so its lower part was cut off
         Me.ClientSize = New System.Drawing.Size(782, 587)
         Me.Controls.Add(Me.tlpMain)
         Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
