@@ -285,6 +285,15 @@ Public Class cls_XPrinter
         Dim dlg As New PrintPreviewDialog
         dlg.Document = myDocument
         dlg.Bounds = Screen.PrimaryScreen.WorkingArea
+        ' Mono's preview holds a ToolBar whose first button, print, does nothing; Windows' holds none.
+        For Each bar As ToolBar In dlg.Controls.OfType(Of ToolBar)()
+            AddHandler bar.ButtonClick, Sub(s As Object, e As ToolBarButtonClickEventArgs)
+                                            If e.Button Is bar.Buttons(0) Then
+                                                myDocument.PrintController = New StandardPrintController    ' the preview left its own
+                                                myDocument.Print()
+                                            End If
+                                        End Sub
+        Next
         dlg.ShowDialog()
     End Sub
 

@@ -2,9 +2,10 @@ Imports System.Drawing.Printing
 Imports System.Reflection
 
 ''' <summary>
-''' cls_XPrinter: the grid layout rules, the page recording, and J12 "Create PDF file" through the
-''' program's own code. The PDF test needs the PDFCreator queue of stubs/cups-pdf/setup.sh; the
-''' program's setting pdfCreatorOutputFileName is pointed at the file that set-up names.
+''' cls_XPrinter: the grid layout rules, the page recording, J12 "Create PDF file" and J19's print from
+''' the preview through the program's own code. The PDF tests need the PDFCreator queue (the default
+''' printer) of stubs/cups-pdf/setup.sh; the program's setting pdfCreatorOutputFileName is pointed at
+''' the file that set-up names.
 ''' </summary>
 Public Class PrinterTests
 
@@ -78,6 +79,31 @@ Public Class PrinterTests
         Assert.Contains("Plan de travail", text)
         Assert.Contains("(plan général)", text)
         Assert.Contains("31.03.30", text)
+    End Sub
+
+    <Fact>
+    Sub J19_PreviewsPrintButtonPrintsTheCongeMonthToThePdfPrinter()
+        StartWithSampleData()
+        Dim target As String = File.ReadAllLines("/etc/cups/shiftplan-pdf-target")(0)
+        File.Delete(target)
+        Dim tools As New frmCongeWishTools
+        tools.tbFirstMonth.Text = "03.2027"
+
+        ' The preview as the program opens it: its toolbar's first button is clicked, then it is closed.
+        Dialogs(Sub() CallPrivate(tools, "btnPrint_Click", Nothing, EventArgs.Empty),
+                Function(f)
+                    Dim bar As ToolBar = f.Controls.OfType(Of ToolBar)().Single()
+                    CallPrivate(bar, "OnButtonClick", New ToolBarButtonClickEventArgs(bar.Buttons(0)))
+                    f.Close()
+                    Return True
+                End Function)
+
+        For waited = 0 To 150
+            If File.Exists(target) Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Dim images As String = Process.Start(New ProcessStartInfo("pdfimages", "-list """ & target & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        Assert.Contains(" 950  1385 ", images)    ' the month's image, 190 x 277 mm at 5 px per mm
     End Sub
 
 End Class

@@ -1,6 +1,6 @@
 #!/bin/sh
 # Stand-in set-up for the Windows virtual printer "PDFCreator" (the program's pdfPrinterName):
-# a CUPS queue named PDFCreator on Debian's cups-pdf, whose PostProcessing script
+# a CUPS queue named PDFCreator, the default one, on Debian's cups-pdf, whose PostProcessing script
 # (stubs/cups-pdf/postprocess.sh) moves each finished PDF to the file the program waits for.
 # Run as root. Installs nothing; only configures and starts cupsd when it is not running.
 #   usage: setup.sh [PDF target path]
@@ -25,5 +25,6 @@ if lpstat -r 2>&1 | grep -q "not running"; then
     while lpstat -r 2>&1 | grep -q "not running" && [ $i -lt 50 ]; do sleep 0.2; i=$((i+1)); done
 fi
 lpadmin -p PDFCreator -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
+lpadmin -d PDFCreator
 lpstat -r
 lpstat -p PDFCreator
