@@ -155,14 +155,14 @@ Partial Public Class frmShiftPlan
             'get the values of old_currentlySelectedDayRow and old_currentlySelectedDayCol and update currentlySelectedDayRow and currentlySelectedDayCol
             Dim newDayIndex = dayIndexForRow(e.RowIndex)
             If dgvShiftPlanCol_agentIndex.Item(e.ColumnIndex) <> -1 And newDayIndex <> -1 Then
-                If dgvShiftPlan.SelectedCells.Count > 0 Then
-                    cellText = dgvShiftPlan_Format.getCellText(dgvShiftPlan.SelectedCells(0).RowIndex, dgvShiftPlan.SelectedCells(0).ColumnIndex) 'put it in a variable for easier handling when key pressed, etc
-                    'don't show "forbidden" shifts when entering
-                    If cellText = "f" And loginIndex <> -1 Then
-                        cellText = ""
-                    End If
-                    oldCellText = cellText
+                ' The entered cell is read from e: under Mono SelectedCells still holds the cell that was left.
+                _cellText = dgvShiftPlan_Format.getCellText(e.RowIndex, e.ColumnIndex) 'put it in a variable for easier handling when key pressed, etc
+                'don't show "forbidden" shifts when entering
+                If _cellText = "f" And loginIndex <> -1 Then
+                    _cellText = ""
                 End If
+                dgvShiftPlan.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = _cellText
+                oldCellText = _cellText
             End If
             ' This is set to -1 on rows that are not days, which makes CellLeave and KeyDown skip
             ' any edit there.
@@ -223,6 +223,11 @@ Partial Public Class frmShiftPlan
         Catch ex As Exception
             MyLog.NewError("handler sub: dgvShiftPlan_CellLeave" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
         End Try
+    End Sub
+
+    ' Mono raises no CellLeave when the grid loses the focus; Windows does, and has then already applied the edit.
+    Private Sub dgvShiftPlan_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvShiftPlan.Leave
+        If cellTextChanged And dgvShiftPlan.CurrentCell IsNot Nothing Then dgvShiftPlan_CellLeave(sender, New DataGridViewCellEventArgs(dgvShiftPlan.CurrentCell.ColumnIndex, dgvShiftPlan.CurrentCell.RowIndex))
     End Sub
 
     Private Sub dgvShiftPlan_MouseMove(ByVal sender As System.Object, ByVal e As MouseEventArgs) Handles dgvShiftPlan.MouseMove

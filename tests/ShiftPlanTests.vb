@@ -72,12 +72,40 @@ Public Class ShiftPlanTests
         Dim col = dgvShiftPlanCol_agentIndex.IndexOf(mysett.agents.getAgentIndex("BRU"))
         Dim passed = {ShiftOf(sp, 8, "BRU").shifttype, ShiftOf(sp, 9, "BRU").shifttype}
         grid.CurrentCell = grid(col, gridRowIndexForDay(6))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.Back))
         CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.N Or Keys.Shift))
         For Each d In {8, 9, 6}
             grid.CurrentCell = grid(col, gridRowIndexForDay(d))
         Next
         Assert.Equal("N", ShiftOf(sp, 6, "BRU").shifttype)
         Assert.Equal(passed, {ShiftOf(sp, 8, "BRU").shifttype, ShiftOf(sp, 9, "BRU").shifttype})
+    End Sub
+
+    ' J6: after a move with the Down arrow, a key edits the text of the cell entered, not that of the
+    ' cell left (which had been typed in).
+    <Fact>
+    Sub J6_KeyAfterArrowDownEditsTheEnteredCell()
+        Dim sp = OpenPlan()
+        Dim grid = Plan.dgvShiftPlan
+        grid.CurrentCell = grid(dgvShiftPlanCol_agentIndex.IndexOf(mysett.agents.getAgentIndex("BRU")), gridRowIndexForDay(16))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.Delete))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.M Or Keys.Shift))
+        CallPrivate(grid, "ProcessDataGridViewKey", New KeyEventArgs(Keys.Down))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.Oemcomma Or Keys.Shift))
+        CallPrivate(grid, "ProcessDataGridViewKey", New KeyEventArgs(Keys.Up))
+        Assert.Equal({"A", "-"}, sp.days.days(17).getUserShifts("BRU").Select(Function(s) s.shifttype).ToArray())
+    End Sub
+
+    ' J6: a shift typed and not yet left is stored when the grid loses the focus (to the Save button).
+    <Fact>
+    Sub J6_TypedShiftStoredWhenTheGridLosesTheFocus()
+        Dim sp = OpenPlan()
+        Dim grid = Plan.dgvShiftPlan
+        grid.CurrentCell = grid(dgvShiftPlanCol_agentIndex.IndexOf(mysett.agents.getAgentIndex("BRU")), gridRowIndexForDay(19))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.Delete))
+        CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.A Or Keys.Shift))
+        CallPrivate(grid, "OnLeave", EventArgs.Empty)
+        Assert.Equal("A", ShiftOf(sp, 19, "BRU").shifttype)
     End Sub
 
     ' J7: the shift selector returns the clicked shift with the comment picked in the comment editor.
