@@ -284,7 +284,7 @@ Partial Class frmNewShiftplan
         'frmNewShiftplan
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None ' Mono shrank the form, which cut off the Create and Cancel buttons and the full name
         Me.ClientSize = New System.Drawing.Size(390, 436)
         Me.ControlBox = False
         Me.Controls.Add(Me.Panel3)
