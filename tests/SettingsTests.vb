@@ -123,9 +123,9 @@ Public Class SettingsTests
         Assert.True(changeLogin(mysett.agents.getAgentIndex("NEU"), initialPassword))
     End Sub
 
-    ' J29: an agent's short abbreviation is shown, and a changed one is saved.
+    ' J29: an agent's short abbreviation is shown, and a changed one is saved; Change keeps his offices.
     <Fact>
-    Public Sub J29_AgentShortAbbreviationShownAndSaved()
+    Public Sub J29_AgentShortAbbreviationShownAndSavedOfficesKept()
         Dim dir = loadSampleCopy()
         Dim t = closeMessages()
         Dim frm = openSettings()
@@ -139,6 +139,7 @@ Public Class SettingsTests
 
         Dim reloaded As New clsSettings(Path.Combine(dir, "settings.xml"))
         Assert.Equal("BX", reloaded.agents.agents(reloaded.agents.getAgentIndex("BRU")).abbreviationShort)
+        Assert.True(reloaded.agents.agents(reloaded.agents.getAgentIndex("BRU")).workPeriods.isWorkingInOffice(#12/1/2026#, "Pik"))
     End Sub
 
     <Fact>
