@@ -497,6 +497,7 @@ Module modGeneral
             End If
             .btnEntervaluesMaster.Visible = isMasterUser Or isShiftplanManager()
             .btnCreatePrimesSheetMaster.Visible = isMasterUser Or isShiftplanManager()
+            .dgvDinQuery.Rows.Clear() ' the rows were the previous user's; Apply filters shows the new user's
         End With
 
         resizeWelcomeForm()

@@ -167,6 +167,18 @@ Public Class ScreensTests
         Assert.Equal("20.12.2023", CDate(Field(f, "endDate")).ToString("dd.MM.yyyy"))
     End Sub
 
+    ' J27: after a change of user the Din Clock grid holds none of the previous user's rows.
+    <Fact>
+    Public Sub DinClockChangeOfUserLeavesNoRowsOfThePreviousUser()
+        StartWithSampleData()
+        Dim f = Global.Shift_plan.My.MyProject.Forms.frmMyDinClock
+        Assert.True(tryLogin("BRU", "ben"))
+        CallPrivate(f, "btnApplyFilters_Click", f, EventArgs.Empty)
+        Assert.NotEqual(0, f.dgvDinQuery.Rows.Count)
+        Assert.True(tryLogin("DAN", "dana"))
+        Assert.Equal(0, f.dgvDinQuery.Rows.Count)
+    End Sub
+
     ' J27: the monthly primes show one set of agent rows and one total row, however often Calculate is pressed.
     <Fact>
     Public Sub DinClockMonthlyPrimesCalculatedTwiceShowOneSet()
