@@ -192,8 +192,8 @@ Public Class clsAgent
             xmlWriter.WriteEndElement()
 
             xmlWriter.WriteStartElement("dateofbirth")
-            ' Written as dd.MM.yyyy. On load the text is parsed with IsDate/CDate under the
-            ' current culture.
+            ' Written as dd.MM.yyyy. On load the text is parsed in that form first, then with
+            ' IsDate/CDate under the current culture.
             xmlWriter.WriteString(dateOfBirth.ToString("dd.MM.yyyy"))
             xmlWriter.WriteEndElement()
 
@@ -315,7 +315,10 @@ Public Class clsAgent
                     Case "dateofbirth"
                         ' An unparseable date is logged and dateOfBirth keeps its default value.
                         ' getCongeDays then counts a very high age and returns 36.
-                        If IsDate(ch_node.InnerText) Then
+                        Dim _dob As Date
+                        If Date.TryParseExact(ch_node.InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, _dob) Then
+                            Me.dateOfBirth = _dob
+                        ElseIf IsDate(ch_node.InnerText) Then
                             Me.dateOfBirth = CDate(ch_node.InnerText)
                         Else
                             MyLog.NewError("clsAgent.loadfromXMLnode: Invalid date indication found:" & ch_node.InnerText)
@@ -435,6 +438,7 @@ Public Class clsAgent
 
         End If
 
+        Dim isActive As Boolean = False
         For i As Integer = 0 To Me.workPeriods.workingPeriod.Count - 1
             Dim wp As clsWorkingPeriod = Me.workPeriods.workingPeriod(i)
             'get the next working period transition
@@ -444,19 +448,30 @@ Public Class clsAgent
                     Select Case wp.periodType
                         Case clsWorkingPeriod.WorkingPeriodTypeEnum.Working_Period_Start
                             currStartDate = wp.periodDate
+                            isActive = True
                         Case clsWorkingPeriod.WorkingPeriodTypeEnum.Working_Period_End
                             'add period to output and then start new
                             Dim wpLength As Long = DateDiff(DateInterval.Day, currStartDate, wp.periodDate)
                             output += wpLength
                             currStartDate = wp.periodDate
+                            isActive = False
                     End Select
                 Else
                     ' A transition after endDate closes the open stretch at endDate, counted
                     ' inclusively.
-                    output += DateDiff(DateInterval.Day, currStartDate, endDate) + 1
+                    If isActive Then
+                        output += DateDiff(DateInterval.Day, currStartDate, endDate) + 1
+                    End If
+                    isActive = False
                 End If
+            Else
+                isActive = (wp.periodType = clsWorkingPeriod.WorkingPeriodTypeEnum.Working_Period_Start)
             End If
         Next
+        ' An open stretch with no later transition runs to endDate, counted inclusively.
+        If isActive Then
+            output += DateDiff(DateInterval.Day, currStartDate, endDate) + 1
+        End If
 
         Return output
     End Function
@@ -619,8 +634,8 @@ Public Class clsAgent
             End If
 
             Dim startBeforePeriod As Boolean = queryStart < wpStart
-            Dim startInPeriod As Boolean = queryStart >= wpStart And queryStart < wpEnd
-            Dim startAfterPeriod As Boolean = queryStart >= wpEnd
+            Dim startInPeriod As Boolean = queryStart >= wpStart And queryStart <= wpEnd
+            Dim startAfterPeriod As Boolean = queryStart > wpEnd
 
             Dim endBeforePeriod As Boolean = queryEnd < wpStart
             Dim endInPeriod As Boolean = queryEnd >= wpStart And queryEnd < wpEnd
@@ -658,7 +673,7 @@ Public Class clsAgent
     ''' covers every later date.
     ''' </summary>
     Private Function getAgentWorkingPeriodIndex(queryDate As Date) As Integer
-        If queryDate < Me.workPeriods.workingPeriod(0).periodDate Then
+        If Me.workPeriods.workingPeriod.Count = 0 OrElse queryDate < Me.workPeriods.workingPeriod(0).periodDate Then
             Return -1
         End If
         For iWP As Integer = 0 To Me.workPeriods.workingPeriod.Count - 2
