@@ -71,10 +71,10 @@ Public Class clsAgentEmailList
             xmlWriter.Indentation = 4
 
             'Write the contents here
-            saveAsXMLnode(xmlWriter)
+            Dim saved As Boolean = saveAsXMLnode(xmlWriter)
 
             xmlWriter.Close()
-            Return True
+            Return saved
         Catch ex As Exception
             MyLog.NewError("Function: clsAgentEmailList.saveToFile" & vbCrLf & "Parameter fileName = " & fileName & vbCrLf & ex.Message & vbCrLf & ex.StackTrace)
             Return False
@@ -106,7 +106,7 @@ Public Class clsAgentEmailList
             For Each level1node As XmlNode In xmlDoc.SelectNodes("*")
                 Select Case level1node.Name
                     Case "agentemaillist"
-                        hasError = Not loadfromXMLnode(level1node) 'use the general function to read from node
+                        If Not loadfromXMLnode(level1node) Then hasError = True 'use the general function to read from node
                     Case Else
                         'Ignore
                 End Select
