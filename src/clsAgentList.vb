@@ -72,11 +72,11 @@ Public Class clsAgentList
             xmlWriter.Formatting = Formatting.Indented
             xmlWriter.Indentation = 4
 
-            Me.saveAsXMLnode(xmlWriter)
+            Dim saved As Boolean = Me.saveAsXMLnode(xmlWriter)
 
             xmlWriter.Close()
 
-            Return True
+            Return saved
         Catch ex As Exception
             MyLog.NewError("Function: clsAgentList.saveToFile" & vbNewLine _
                            & "Parameter fileName = " & fileName & vbNewLine _
@@ -120,7 +120,7 @@ Public Class clsAgentList
             ' nothing, but the call still returns True.
             For Each xnode In myXMLdocument.SelectNodes("*")
                 If xnode.Name = "agents" Then
-                    Me.hasError = Not Me.loadfromXMLnode(xnode)
+                    If Not Me.loadfromXMLnode(xnode) Then Me.hasError = True
                 End If
             Next
 
