@@ -295,7 +295,7 @@ Public Class clsAgentShift
         End If
 
         ' An endMin above 1440 moves the result into the following day.
-        endTime = endTime.AddMinutes(mysett.shifttypes.shifttype(shiftTypeIndex).endMin)
+        endTime = endTime.AddMinutes(getEndMin())
         Return endTime
     End Function
 
