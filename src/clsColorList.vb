@@ -50,14 +50,14 @@ Public Class clsColorList
         Try
             Dim myXMLdocument As New System.Xml.XmlDocument
             myXMLdocument.XmlResolver = Nothing
-            Dim fs As New System.IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            Using fs As New System.IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             myXMLdocument.Load(fs)
             Dim xnode As XmlNode
             ' Only a root element named "colors" is read. Any other root loads nothing, but the
             ' call still returns True.
             For Each xnode In myXMLdocument.SelectNodes("*")
                 If xnode.Name = "colors" Then
-                    Me.hasError = Not Me.loadfromXMLnode(xnode)
+                    If Not Me.loadfromXMLnode(xnode) Then Me.hasError = True
                 End If
             Next
 
@@ -65,6 +65,7 @@ Public Class clsColorList
 
             fs.Close()
             fs.Dispose()
+            End Using
 
             Return True
 
@@ -136,11 +137,11 @@ Public Class clsColorList
             xmlWriter.Formatting = Formatting.Indented
             xmlWriter.Indentation = 4
 
-            Me.saveAsXMLnode(xmlWriter)
+            Dim saved As Boolean = Me.saveAsXMLnode(xmlWriter)
 
             xmlWriter.Close()
 
-            Return True
+            Return saved
         Catch ex As Exception
             MyLog.NewError("Function: clsColorList.saveToFile" & vbNewLine _
                            & "Parameter fileName = " & fileName & vbNewLine _
@@ -194,7 +195,7 @@ Public Class clsColorList
                                      ByRef outforecolor As System.Drawing.Color, _
                                      ByRef outbackColor As System.Drawing.Color, _
                                      ByRef outlineColor As System.Drawing.Color) As Boolean
-        If colIndex <= Me.colors.Count - 1 Then
+        If colIndex >= 0 AndAlso colIndex <= Me.colors.Count - 1 Then
             Me.colors(colIndex).getColors(outforecolor, outbackColor, outlineColor)
             Return True
         End If
