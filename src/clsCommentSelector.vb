@@ -40,7 +40,11 @@ Public Class clsCommentSelector
 
     ' ************************************************************
     Public Sub showForm()
-        myForm.ShowDialog()
+        Try
+            myForm.ShowDialog()
+        Finally
+            myForm.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
