@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports System.IO
 Imports System.Text
 Imports System.Xml
@@ -146,7 +147,7 @@ Public Class clsCompleteShiftPlan
             ' The XML is built in the memory stream. Only saveXMLfile_end receives the target file
             ' name, so the plan element must be written between the start and end calls.
             crypter.saveXMLfile_start(MStream, xmlWriter)
-            saveAsXMLnode(xmlWriter)
+            If Not saveAsXMLnode(xmlWriter) Then Return False
             crypter.saveXMLfile_end(MStream, xmlWriter, fileName)
             Return True
         Catch ex As Exception
@@ -165,7 +166,7 @@ Public Class clsCompleteShiftPlan
             ' skipped without a log entry.
             For Each node As XmlNode In XMLDoc.ChildNodes
                 If node.Name = "complete_shift_plan" Then
-                    loadfromXMLnode(node)
+                    If Not loadfromXMLnode(node) Then Return False
                 End If
             Next
             currentFileName = fileName
@@ -184,9 +185,9 @@ Public Class clsCompleteShiftPlan
             For attNum = 0 To node.Attributes.Count - 1
                 Select Case node.Attributes(attNum).Name
                     Case "validityStart"
-                        validityStart = CDate(node.Attributes(attNum).InnerText)
+                        validityStart = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
                     Case "validityEnd"
-                        validityEnd = CDate(node.Attributes(attNum).InnerText)
+                        validityEnd = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
                     Case Else
                         MyLog.NewError("clsCompleteShiftPlan.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(attNum).Name)
                 End Select
