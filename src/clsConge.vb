@@ -1,4 +1,5 @@
 Imports System.Xml
+Imports System.Globalization
 
 Public Class clsConge
 
@@ -195,8 +196,8 @@ Public Class clsConge
     End Function
 
     ''' <summary>
-    ''' Unknown attributes and unknown approval letters are logged but do not fail the load. CDate
-    ''' parses the dd.MM.yyyy dates with the current culture.
+    ''' Unknown attributes and unknown approval letters are logged but do not fail the load. The
+    ''' dd.MM.yyyy dates are parsed with that exact format, independent of the current culture.
     ''' </summary>
     Private Function loadfromXMLnode(node As XmlNode) As Boolean
         Try
@@ -207,11 +208,11 @@ Public Class clsConge
                     Case "cet"
                         isCetConge = node.Attributes(attNum).InnerText = "True"
                     Case "startDate"
-                        startDate = CDate(node.Attributes(attNum).InnerText)
+                        startDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
                     Case "endDate"
-                        endDate = CDate(node.Attributes(attNum).InnerText)
+                        endDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
                     Case "entryDate"
-                        entryDate = CDate(node.Attributes(attNum).InnerText)
+                        entryDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
                     Case "comment"
                         comment = node.Attributes(attNum).InnerText
                     Case "hod_approval"
