@@ -81,6 +81,7 @@ Public Class clsCongeList
         Me.New()
         If Not loadfromXMLfile(fileName) Then
             MyLog.NewError("Error reading from conge file: " & fileName)
+            hasError = True
         End If
     End Sub
 
@@ -110,7 +111,7 @@ Public Class clsCongeList
             Dim tempDoc As New Xml.XmlDocument
             ' With no resolver, external DTDs and entities referenced by the file are not fetched.
             tempDoc.XmlResolver = Nothing
-            Dim tempFileStream As New IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            Using tempFileStream As New IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
             tempDoc.Load(tempFileStream)
 
@@ -120,11 +121,12 @@ Public Class clsCongeList
                 If xmlNode.Name = "congelist" Then
                     ' Node-level failures are reported through hasError, not through the return
                     ' value.
-                    hasError = Not loadfromXMLnode(xmlNode)
+                    If Not loadfromXMLnode(xmlNode) Then hasError = True
                 End If
             Next
             tempFileStream.Close()
             tempFileStream.Dispose()
+            End Using
             Return True
         Catch ex As Exception
             MyLog.NewError("Function: loadfromXMLfile" & vbNewLine & _
