@@ -61,12 +61,17 @@ Public Class clsDailyRequirementsList
                 End If
             End If
             Dim xmlWriter As New Xml.XmlTextWriter(fileName, System.Text.Encoding.UTF8)
-            ' True writes standalone="yes" in the XML declaration.
-            xmlWriter.WriteStartDocument(True)
-            xmlWriter.Formatting = Xml.Formatting.Indented
-            xmlWriter.Indentation = 4
-            saveAsXMLnode(xmlWriter)
-            xmlWriter.Close()
+            Try
+                ' True writes standalone="yes" in the XML declaration.
+                xmlWriter.WriteStartDocument(True)
+                xmlWriter.Formatting = Xml.Formatting.Indented
+                xmlWriter.Indentation = 4
+                If Not saveAsXMLnode(xmlWriter) Then
+                    Return False
+                End If
+            Finally
+                xmlWriter.Close()
+            End Try
             Return True
         Catch ex As Exception
             MyLog.NewError("Function: clsDailyRequirementsList.saveToFile" & vbNewLine & "Parameter fileName = " & fileName & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
@@ -110,18 +115,21 @@ Public Class clsDailyRequirementsList
             Dim myXMLdoc As New Xml.XmlDocument
             ' With no resolver, external DTDs and entities are not fetched while loading.
             myXMLdoc.XmlResolver = Nothing
-            Dim myFileStream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
+            Using myFileStream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
             myXMLdoc.Load(myFileStream)
             ' "*" on the document yields only the root element. A root other than
             ' dailyrequirementslist loads nothing and still returns True.
             For Each element As Xml.XmlNode In myXMLdoc.SelectNodes("*") 'select all elements in filestream.
                 Select Case element.Name
                     Case "dailyrequirementslist"
-                        hasError = Not loadfromXMLnode(element)
+                        If Not loadfromXMLnode(element) Then
+                            hasError = True
+                        End If
                 End Select
             Next
             myFileStream.Close()
             myFileStream.Dispose()
+            End Using
             ' Set only after a successful read, so a later saveToFile() without a name writes back
             ' to this file.
             currentFileName = fileName
