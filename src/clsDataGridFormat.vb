@@ -54,6 +54,9 @@ Public Class clsDataGridFormat
             hasWishIndication = anotherclass.hasWishIndication
             hasWish_doc_Indication = anotherclass.hasWish_doc_Indication
             hasCCIndication = anotherclass.hasCCIndication
+            ishidden = anotherclass.ishidden
+            hasTTIndication = anotherclass.hasTTIndication
+            hasBureauIndication = anotherclass.hasBureauIndication
             popupSize = anotherclass.popupSize
         End Sub
 
@@ -109,6 +112,8 @@ Public Class clsDataGridFormat
     ''' </summary>
     Public Sub New(ByVal rowCount As Integer, ByVal columnCount As Integer)
         Me.New()
+        Me.rowCount = rowCount
+        Me.columnCount = columnCount
         ReDim cellFormat(rowCount - 1, columnCount - 1)
         Dim rowindex, columnindex As Integer
         For rowindex = 0 To cellFormat.GetUpperBound(0)
@@ -143,6 +148,7 @@ Public Class clsDataGridFormat
         Me.tooltipSize = anotherclass.tooltipSize
         Me.tooltipBackColor = anotherclass.tooltipBackColor
         Me.tooltipText = anotherclass.tooltipText
+        Me.hiddenFillColor = anotherclass.hiddenFillColor
     End Sub
 
     ''' <summary>
