@@ -1,5 +1,6 @@
 Imports Shift_plan.modGeneral
 Imports System.Xml
+Imports System.Globalization
 
 ''' <summary>
 ''' One extra shift work record for an agent, stored as a single "extrashiftwork" element whose
@@ -60,10 +61,10 @@ Public Class clsExtraShiftWork
                     Case "agentabbr"
                         agentAbbr = node.Attributes(i).InnerText
                     Case "shiftdate"
-                        ' The implicit String to Date conversion parses with the current
-                        ' culture. Text it cannot parse throws, and the whole load returns
+                        ' Parsed as dd.MM.yyyy independent of the current culture. Text it
+                        ' cannot parse throws, and the whole load returns
                         ' False.
-                        shiftDate = node.Attributes(i).InnerText
+                        shiftDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
                     Case "officeabbr"
                         officeAbbr = node.Attributes(i).InnerText
                     Case "shiftabbr"
