@@ -84,8 +84,8 @@ Partial Public Class clsExtraSolde
     Function saveAsXMLnode(ByRef xmlWriter As Xml.XmlTextWriter) As Boolean
         Try
             xmlWriter.WriteStartElement("extrasolde")               'start extrasolde
-            ' Both dates lose their time of day here. loadfromXMLnode reads them back by implicit
-            ' conversion, which follows the current culture.
+            ' Both dates lose their time of day here. loadfromXMLnode reads them back in this
+            ' same day.month.year format.
             xmlWriter.WriteAttributeString("date", xDate.ToString("dd.MM.yyyy"))
             xmlWriter.WriteAttributeString("entrydate", entryDate.ToString("dd.MM.yyyy"))
 
@@ -130,13 +130,13 @@ Partial Public Class clsExtraSolde
             For a As Integer = 0 To node.Attributes.Count - 1
                 Select Case node.Attributes(a).Name
                     Case "date"
-                        xDate = node.Attributes(a).InnerText
+                        xDate = Date.ParseExact(node.Attributes(a).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     ' Both spellings are read into projectLink. Only "projectlink" is ever
                     ' written.
                     Case "projectlink", "projetlink"
                         projectLink = node.Attributes(a).InnerText
                     Case "entrydate"
-                        entryDate = node.Attributes(a).InnerText
+                        entryDate = Date.ParseExact(node.Attributes(a).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "agent"
                         agent = node.Attributes(a).InnerText
                     Case "type"
