@@ -25,7 +25,7 @@ Public Class clsExtraSoldeList
     ''' </summary>
     Sub New(ByVal fileName As String)
         Me.New()
-        hasError = Not loadfromXMLfile(fileName)
+        hasError = Not loadfromXMLfile(fileName) Or hasError
         If hasError Then
             MyLog.NewError("Error reading from extra soldes file: " & fileName)
         End If
@@ -109,7 +109,7 @@ Public Class clsExtraSoldeList
             Dim xmlWriter As New Xml.XmlTextWriter(fileStream, encoding)
             crypter.saveXMLfile_start(fileStream, xmlWriter)
 
-            Me.saveAsXMLnode(xmlWriter)
+            If Not Me.saveAsXMLnode(xmlWriter) Then Return False
 
             crypter.saveXMLfile_end(fileStream, xmlWriter, fileName)
 
@@ -149,7 +149,7 @@ Public Class clsExtraSoldeList
             For Each nodeMain As Xml.XmlNode In xmlDOC.SelectNodes("*")
                 Select Case nodeMain.Name
                     Case "extrasoldes"
-                        hasError = Not loadfromXMLnode(nodeMain)
+                        hasError = Not loadfromXMLnode(nodeMain) Or hasError
                 End Select
             Next nodeMain
             currentFileName = fileName
