@@ -28,11 +28,11 @@ Public Class clsgeneralSettings
         End If
     End Sub
     ''' <summary>
-    ''' hasError is taken from the file load result, which replaces any value set while reading the
+    ''' hasError is set when the file load fails, and keeps any value set while reading the
     ''' generalsettings node.
     ''' </summary>
     Public Sub New(fileName As String)
-        hasError = Not loadfromXMLfile(fileName)
+        If Not loadfromXMLfile(fileName) Then hasError = True
         If (hasError) Then MyLog.NewError("Error reading from settings file: " & fileName)
     End Sub
 
@@ -154,7 +154,7 @@ Public Class clsgeneralSettings
         Try
             Dim myXMLdoc As New Xml.XmlDocument
             myXMLdoc.XmlResolver = Nothing
-            Dim myFileStream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
+            Using myFileStream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
             myXMLdoc.Load(myFileStream)
             For Each element As Xml.XmlNode In myXMLdoc.SelectNodes("*") 'select all elements in filestream.
                 Select Case element.Name
@@ -164,6 +164,7 @@ Public Class clsgeneralSettings
             Next
             myFileStream.Close()
             myFileStream.Dispose()
+            End Using
             ' True means the file was read; a failure inside the node is reported through hasError
             ' only.
             Return True
