@@ -64,7 +64,7 @@ Public Class clsHotFolder
         Me.hasError = anotherclass.hasError
         Me.hotFolderFileName = anotherclass.hotFolderFileName
         ' A new list is built so that the two instances never share one list.
-        Me.hotFolder = New List(Of String)(anotherclass.hotFolder)
+        If IsNothing(anotherclass.hotFolder) Then Me.hotFolder = Nothing Else Me.hotFolder = New List(Of String)(anotherclass.hotFolder)
     End Sub
 
 
@@ -82,12 +82,13 @@ Public Class clsHotFolder
             ' previous list. Every line is added as written, including blank ones, and an empty
             ' file gives an empty list and True.
             hotFolder = New List(Of String)
-            Dim objReader As System.IO.StreamReader = System.IO.File.OpenText(fileName)
-            Dim sLine As String = Nothing
-            Do While objReader.Peek <> -1
-                sLine = objReader.ReadLine()
-                hotFolder.Add(sLine)
-            Loop
+            Using objReader As System.IO.StreamReader = System.IO.File.OpenText(fileName)
+                Dim sLine As String = Nothing
+                Do While objReader.Peek <> -1
+                    sLine = objReader.ReadLine()
+                    hotFolder.Add(sLine)
+                Loop
+            End Using
             ' The name is set only after a successful read.
             hotFolderFileName = fileName
             Return True
@@ -138,9 +139,7 @@ Public Class clsHotFolder
             For Each filename As String In My.Computer.FileSystem.GetFiles(foldername, FileIO.SearchOption.SearchTopLevelOnly, "*.*")
                 Dim name As String = System.IO.Path.GetFileName(filename)
                 If name Like wildcard Then
-                    For i As Integer = 0 To hotFolder.Count - 1
-                        addFileToHotFolders(filename, , , deletefiles)
-                    Next
+                    addFileToHotFolders(filename, , , deletefiles)
                 Else
                     MyLog.NewEvent("Filename (" & name & ") did not match wildcard (" & wildcard & ") and was ignored.")
                 End If
@@ -207,8 +206,7 @@ Public Class clsHotFolder
         Try
             ' For example, "C:\App\Planner.exe" gives the prefix "Planner_".
             Dim preFix As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & "_"
-            addFileToHotFolders(logClass.currentEventFileName, preFix)
-            Return True
+            Return addFileToHotFolders(logClass.currentEventFileName, preFix)
         Catch ex As Exception
             MyLog.NewError("Function: copyEventsFileToHotFolder" & vbNewLine & _
                            ex.Message & vbNewLine & _
@@ -222,7 +220,7 @@ Public Class clsHotFolder
         Dim output As String = ""
         output = output & "hasError = " & Me.hasError & "; "
         output = output & "hotFolderFileName = " & Me.hotFolderFileName & "; "
-        output = output & "List hotFolder count: " & Me.hotFolder.Count & "; "
+        If IsNothing(Me.hotFolder) Then output = output & "List hotFolder: Nothing; " Else output = output & "List hotFolder count: " & Me.hotFolder.Count & "; "
         Return output
     End Function
 End Class
