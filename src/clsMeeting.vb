@@ -73,7 +73,7 @@ Public Class clsMeeting
                     Case "meetingtype"
                         Me.meetingname = node.Attributes.Item(i).InnerText
                     Case "meetingdate"
-                        Me.meetingdate = CDate(node.Attributes.Item(i).InnerText)
+                        Me.meetingdate = Date.ParseExact(node.Attributes.Item(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     Case "minutes"
                         Me.minutes = CInt(node.Attributes.Item(i).InnerText)
                     Case "isclosed"
