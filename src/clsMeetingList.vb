@@ -12,7 +12,7 @@ Public Class clsMeetingList
 
     Public Sub New(ByVal fileName As String)
         Me.New
-        Me.hasError = Not loadfromXMLfile(fileName)
+        Me.hasError = Not loadfromXMLfile(fileName) OrElse Me.hasError
         If Me.hasError Then MyLog.NewError("Error reading from meetings file: " + fileName)
     End Sub
 
@@ -35,7 +35,7 @@ Public Class clsMeetingList
                 ' just search for the main meetings-node
                 Select Case node.Name
                     Case "meetings"
-                        Me.hasError = Not loadfromXMLnode(node)
+                        If Not loadfromXMLnode(node) Then Me.hasError = True
                 End Select
             Next
 
