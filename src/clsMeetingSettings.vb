@@ -407,7 +407,7 @@ Public Class clsMeetingSettingsList
             ' Clearing the resolver keeps Load from fetching any external DTD or entity that the
             ' file refers to.
             xdoc.XmlResolver = Nothing
-            Dim fs As System.IO.FileStream = _
+            Using fs As System.IO.FileStream = _
                 New System.IO.FileStream(fileName,
                                          System.IO.FileMode.Open, System.IO.FileAccess.Read)
             xdoc.Load(fs)
@@ -417,11 +417,12 @@ Public Class clsMeetingSettingsList
                 If n.Name = "meetings" Then
                     ' loadfromXMLnode adds meetings one at a time. If it fails partway, the
                     ' meetings read before the failure stay in the list.
-                    hasError = Not loadfromXMLnode(n)
+                    If Not loadfromXMLnode(n) Then hasError = True
                 End If
             Next
             fs.Close()
             fs.Dispose()
+            End Using
             Return True
 
         Catch ex As Exception
