@@ -472,13 +472,13 @@ Partial Public Class clsMonthDisplay
             rightToChange = True
         End If
 
-        ' Used while an insertion is pending. Only the end and cancel items are offered, and only
-        ' the too-far check applies to non-master users.
+        ' Used while an insertion is pending. Only the end and cancel items are offered, and for
+        ' non-master users the end, which may lie before the start, is neither too far nor too early.
         isHodSpecial = (waitForCongeEnd = True And _
                        clickedOnCongeIndex = -1 And _
                        clickedOnWishIndex = -1 And _
                        userindex <> -1 And _
-                       (isMasterUser Or selectedDateTooFar = False))
+                       (isMasterUser Or (selectedDateTooFar = False And selectedDateTooEarly = False)))
 
         mnu_CongeSingleDay.Visible = rightToInitialize
         mnu_CetCongeSingleDay.Visible = rightToInitialize
@@ -550,9 +550,9 @@ Partial Public Class clsMonthDisplay
 
         lastSeparatoreOrdinalIndex = -1
         For i = 0 To cmsImage.Items.Count - 1 Step 1
-            If TypeOf (cmsImage.Items(i)) Is ToolStripSeparator And cmsImage.Items(i).Visible = True Then
+            If TypeOf (cmsImage.Items(i)) Is ToolStripSeparator And cmsImage.Items(i).Available = True Then
                 lastSeparatoreOrdinalIndex = i
-            Else
+            ElseIf cmsImage.Items(i).Available = True Then
                 lastSeparatoreOrdinalIndex = -1
             End If
         Next
@@ -567,6 +567,7 @@ Partial Public Class clsMonthDisplay
     Private Sub killContents()
         picDisplay.Dispose()
         mainPanel.Dispose()
+        cmsImage.Dispose()
 
     End Sub
     ''' <summary>
@@ -1041,8 +1042,8 @@ Partial Public Class clsMonthDisplay
 
     End Sub
     ''' <summary>
-    ''' Font size grows in 0.25-point steps starting at 2.25. The size returned is the first one
-    ''' whose line height is above height − 2 × offset.
+    ''' Font size grows in 0.25-point steps starting at 2.25. The size returned is the step before
+    ''' the first one whose line height is above height − 2 × offset.
     ''' </summary>
     Private Function getMaxFontHeight(ByRef g As Graphics, ByVal inFont As Font, ByVal height As Single, ByVal offset As Single) As Single
         Dim maxAvailableHeight As Single = height - (2 * offset)
@@ -1051,9 +1052,11 @@ Partial Public Class clsMonthDisplay
 
         Do
             currentFontSize = currentFontSize + 0.25F
-            tempsf = g.MeasureString("AAA", New Font(inFont.FontFamily, currentFontSize), backGroundBuffer.Width)
+            Using tempFont As New Font(inFont.FontFamily, currentFontSize)
+                tempsf = g.MeasureString("AAA", tempFont, backGroundBuffer.Width)
+            End Using
         Loop While tempsf.Height <= maxAvailableHeight
-        Return currentFontSize
+        Return currentFontSize - 0.25F
 
     End Function
     Public Sub reDrawMonthForegroundImage()
@@ -1098,19 +1101,25 @@ Partial Public Class clsMonthDisplay
         tempgraphics = Graphics.FromImage(tempbitmap)
 
         displayMonthBackground(tempgraphics)
+        tempgraphics.Dispose()
 
-        tempbitmap = backGroundBuffer
         Return tempbitmap
     End Function
     ''' <summary>
     ''' With no container, the buffers keep the size given by the bitmap constructor. A zero width
-    ''' or height makes the Bitmap constructor throw.
+    ''' or height keeps the current buffers.
     ''' </summary>
     Private Sub resizeBuffer(Optional ByVal sizeX As Integer = -1, Optional ByVal sizeY As Integer = -1)
 
         If IsNothing(container) = False Then
-            backGroundBuffer = New Bitmap(picDisplay.Width, picDisplay.Height)
-            foreGroundBuffer = New Bitmap(picDisplay.Width, picDisplay.Height)
+            If picDisplay.Width > 0 And picDisplay.Height > 0 Then
+                picDisplay.BackgroundImage = Nothing
+                picDisplay.Image = Nothing
+                If IsNothing(backGroundBuffer) = False Then backGroundBuffer.Dispose()
+                If IsNothing(foreGroundBuffer) = False Then foreGroundBuffer.Dispose()
+                backGroundBuffer = New Bitmap(picDisplay.Width, picDisplay.Height)
+                foreGroundBuffer = New Bitmap(picDisplay.Width, picDisplay.Height)
+            End If
         End If
 
     End Sub
@@ -1375,6 +1384,10 @@ Partial Public Class clsMonthDisplay
 
         Dim cancelOp As Boolean = False
         newCongeEnd = selectedDate
+        If newCongeEnd < newCongeStart Then
+            newCongeEnd = newCongeStart
+            newCongeStart = selectedDate
+        End If
         Dim dayWouldOverflowCongeConto As Boolean
         Dim congeRequestedWorkdays As Integer
         Dim congeIndex As Integer
@@ -1418,9 +1431,8 @@ Partial Public Class clsMonthDisplay
             cancelOp = True
         End If
 
-        ' Start and end are inclusive. Going from the 1st to the 29th gives 28 and triggers the
-        ' question, although it spans 29 calendar days.
-        If DateDiff(Day, newCongeStart, newCongeEnd, Sunday, Jan1) >= 28 Then
+        ' Start and end are inclusive, so a difference of 27 days is a leave of 28 calendar days.
+        If DateDiff(Day, newCongeStart, newCongeEnd, Sunday, Jan1) >= 27 Then
 
             myMessage = New frmMessage("q", "Unusual long congé insertion detected.", "The congé you entered is 4 weeks or longer." & vbNewLine & vbNewLine & _
                                        "Remeber that Congé Parental has to be entered" & vbNewLine & _
