@@ -63,9 +63,9 @@ Public Class clsOfficeTypeList
             writer.WriteStartDocument(True)
             writer.Formatting = Formatting.Indented
             writer.Indentation = 4
-            Me.saveAsXMLnode(writer)
+            Dim saved As Boolean = Me.saveAsXMLnode(writer)
             writer.Close()
-            Return True
+            Return saved
         Catch ex As Exception
             MyLog.NewError("Function: saveToFile" & vbNewLine & "Parameter fileName = " & fileName & vbNewLine & ex.Message + vbNewLine + ex.StackTrace)
             Return False
@@ -100,9 +100,9 @@ Public Class clsOfficeTypeList
         End Try
     End Function
     Public Function loadfromFile(ByVal fileName As String) As Boolean
+        Dim FS As FileStream = Nothing
         Try
             Dim xmlDom As XmlDocument
-            Dim FS As FileStream
             xmlDom = New XmlDocument
             ' No resolver, so external DTDs and entities referenced by the file are not fetched.
             xmlDom.XmlResolver = Nothing
@@ -120,6 +120,7 @@ Public Class clsOfficeTypeList
             currentFileName = fileName
             Return True
         Catch ex As Exception
+            If FS IsNot Nothing Then FS.Dispose()
             MyLog.NewError("Function: loadfromFile" & vbNewLine & "Parameter fileName = " & fileName & vbNewLine & ex.Message + vbNewLine + ex.StackTrace)
             Return False
         End Try
