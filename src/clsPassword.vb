@@ -69,7 +69,10 @@ Public Class clsPassword
         Me.New()
         Me.agentAbbr = newAgentAbbr
         Me.password = newPassword
-        If Len(Me.password) > 256 Then Me.password = Left$(Me.password, 256)
+        If Len(Me.password) > 59 Then Me.password = Left$(Me.password, 59)
+        Do While Text.Encoding.UTF8.GetByteCount(Me.password) > 59
+            Me.password = Left$(Me.password, Len(Me.password) - 1)
+        Loop
         Me.passwordLenght = Len(Me.password)
     End Sub
 
@@ -96,7 +99,7 @@ Public Class clsPassword
     ''' <remarks>The string will have reqSize characters minimum after the function. If it was already longer, than leave as it is</remarks>
     Private Sub setSize(ByRef inString As String, Optional ByVal reqSize As Integer = 32, Optional ByVal fillAscii As Integer = 0)
         Dim i As Integer
-        For i = 0 To reqSize - Len(inString)
+        For i = 1 To reqSize - Len(inString)
             inString = inString & Chr(fillAscii)
         Next
     End Sub
@@ -120,7 +123,7 @@ Public Class clsPassword
         Me.agentAbbr = Trim(Me.agentAbbr)
 
         ' pad with Chr(1) characters
-        Me.setSize(outstring, 64, 1)
+        Me.setSize(outstring, 64 - (Text.Encoding.UTF8.GetByteCount(outstring) - Len(outstring)), 1)
 
         ' convert to bytes
         Dim outstringBytes() As Byte = Text.Encoding.UTF8.GetBytes(outstring)
