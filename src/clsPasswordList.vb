@@ -105,7 +105,7 @@ Public Class clsPasswordList
 
         Try
 
-            Using fs As New IO.BinaryReader(IO.File.Open(fileName, IO.FileMode.Open))
+            Using fs As New IO.BinaryReader(IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
                 While fs.BaseStream.Position < fs.BaseStream.Length
                     Try
                         Dim res As Byte()
@@ -157,17 +157,21 @@ Public Class clsPasswordList
     Function changePassword(ByVal agentAbbreviation As String, ByVal password As String, ByVal newPassword As String) As Boolean
 
         Try
+            Dim changed As Boolean = False
             For i As Integer = 0 To passwords.Count - 1
                 With passwords(i)
                     If .agentAbbr = agentAbbreviation Then
                         If .password = password Then
                             .password = newPassword
+                            changed = True
                         End If
                     End If
                 End With
             Next
-            saveToFile()
-            Return True
+            If Not changed Then
+                Return False
+            End If
+            Return saveToFile()
 
         Catch ex As Exception
             MyLog.NewError("Function: changePassword" & vbNewLine _
