@@ -193,7 +193,7 @@ Public Class clsPossibleShiftType
                         values = current.InnerText
                         vals = Split(values, ";")
                         For j As Integer = 0 To vals.GetUpperBound(0)
-                            weekdays.Add(getDayOfWeek(CInt(vals(j))))
+                            If vals(j) <> "" Then weekdays.Add(getDayOfWeek(CInt(vals(j))))
                         Next
 
                     Case "display"
@@ -216,7 +216,7 @@ Public Class clsPossibleShiftType
                                     End If
 
                                 Case Else
-                                    MyLog.NewError("clsPossibleShiftType.loadfromXMLnode: Invalid attribute name found: " & node.Attributes(j).Name)
+                                    MyLog.NewError("clsPossibleShiftType.loadfromXMLnode: Invalid attribute name found: " & current.Attributes(j).Name)
                             End Select
                         Next
 
@@ -234,7 +234,7 @@ Public Class clsPossibleShiftType
                                     End If
 
                                 Case Else
-                                    MyLog.NewError("clsPossibleShiftType.loadfromXMLnode: Invalid attribute name found: " & node.Attributes(j).Name)
+                                    MyLog.NewError("clsPossibleShiftType.loadfromXMLnode: Invalid attribute name found: " & current.Attributes(j).Name)
                             End Select
                         Next
 
