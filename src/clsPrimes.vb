@@ -87,10 +87,10 @@ Public Class clsPrimes
     End Sub
     Public Sub roundupValue(ByRef value As Integer, minutesblock As Integer)
 
-        ' Rounds up to the next multiple of 15, so 31 becomes 45 and 30 stays 30. A negative value
+        ' Rounds up to the next multiple of minutesblock, so with 15, 31 becomes 45 and 30 stays 30. A negative value
         ' gives a Mod of zero or less and stays unchanged.
-        If (value Mod 15 > 0) Then
-            value += 15 - value Mod 15
+        If (value Mod minutesblock > 0) Then
+            value += minutesblock - value Mod minutesblock
         End If
 
     End Sub
@@ -344,13 +344,13 @@ Public Class clsPrimes
         If startMinute < endMinute Then
 
             If startMinute < nightMinutesEnd Then
-                temp_primes.p1TNU += nightMinutesEnd - startMinute
-                startMinute = nightMinutesEnd
+                temp_primes.p1TNU += Math.Min(endMinute, nightMinutesEnd) - startMinute
+                startMinute = Math.Min(endMinute, nightMinutesEnd)
             End If
 
             If endMinute > nightMinutesStart Then
-                temp_primes.p1TNU += endMinute - nightMinutesStart
-                endMinute = nightMinutesStart
+                temp_primes.p1TNU += endMinute - Math.Max(startMinute, nightMinutesStart)
+                endMinute = Math.Max(startMinute, nightMinutesStart)
             End If
 
             If daytypeExit = clsShiftPlanDay.dayTypeEnum.dayType_Saturday Then
@@ -827,6 +827,7 @@ Public Class clsPrimes
             Me.cet = anotherclass.cet
             Me.cet_count = anotherclass.cet_count
             Me.cet_Capped = anotherclass.cet_Capped
+            Me.cet_Conge = anotherclass.cet_Conge
             Me.agentSick = anotherclass.agentSick
 
             Me.p1TSA = anotherclass.p1TSA
@@ -848,6 +849,8 @@ Public Class clsPrimes
             Me.dinClockShift = anotherclass.dinClockShift
             Me.comment = anotherclass.comment
             Me.dinClockDataMissing = anotherclass.dinClockDataMissing
+            Me.dinClockDurationCapped = anotherclass.dinClockDurationCapped
+            Me.listIndex = anotherclass.listIndex
 
         End Sub
 
