@@ -151,7 +151,7 @@ Public Class clsProject
     End Function
     ''' <summary>
     ''' Unknown attributes are logged and skipped without failing the load. Only an exception, such
-    ''' as CDate rejecting a date, makes this return False.
+    ''' as a date not in dd.MM.yyyy form, makes this return False.
     ''' </summary>
     Private Function loadfromXMLnode(ByVal node As Xml.XmlNode) As Boolean
         Try
@@ -170,9 +170,9 @@ Public Class clsProject
                         Me.agents = getListOfStringFromString(node.Attributes(i).InnerText)
                     Case "created"
                         ' If this attribute is absent, created keeps the default DateTime value.
-                        Me.created = CDate(node.Attributes(i).InnerText)
+                        Me.created = DateTime.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     Case "deadline"
-                        Me.deadline = CDate(node.Attributes(i).InnerText)
+                        Me.deadline = DateTime.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                         Me.hasDeadLine = True
                     Case Else
                         MyLog.NewError("clsProjectActionPoint.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(i).Name)
