@@ -16,7 +16,7 @@ Public Class clsProjectList
     ''' </summary>
     Sub New(ByVal fileName As String)
         Me.New()
-        hasError = Not loadfromXMLfile(fileName)
+        If Not loadfromXMLfile(fileName) Then hasError = True
         If hasError Then
             hasError = True
             MyLog.NewError("Error reading from projects file: " & fileName)
@@ -62,11 +62,11 @@ Public Class clsProjectList
             xmlWriter.Formatting = Xml.Formatting.Indented
             xmlWriter.Indentation = 4
 
-            saveAsXMLnode(xmlWriter)
+            Dim saved As Boolean = saveAsXMLnode(xmlWriter)
 
             xmlWriter.Close()
 
-            Return True
+            Return saved
         Catch ex As Exception
             MyLog.NewError("Function: clsProjectList.saveToFile" & vbNewLine & "Parameter fileName = " & fileName & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
             Return False
@@ -107,7 +107,7 @@ Public Class clsProjectList
                     Case Is = "projects"
                         ' Projects are appended to the list already held, which is not cleared
                         ' first.
-                        hasError = Not loadfromXMLnode(node)
+                        If Not loadfromXMLnode(node) Then hasError = True
                 End Select
             Next node
 
