@@ -68,9 +68,9 @@ Public Class clsProjectSheet
                     Case Is = "parentproject"
                         parentproject = node.Attributes(i).InnerText
                     Case Is = "shiftdate"
-                        ' Implicit conversion using the current culture. Text that doesn't convert
-                        ' throws and the load returns False.
-                        shiftDate = node.Attributes(i).InnerText
+                        ' Parsed with the same day-first pattern that saveAsXMLnode writes. Text that
+                        ' doesn't convert throws and the load returns False.
+                        shiftDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     Case Is = "agents"
                         agents = getListOfStringFromString(node.Attributes(i).InnerText)
                     Case Is = "treatedactionpoints"
