@@ -73,14 +73,13 @@ Public Class clsWorkingPeriod
                     ' periodType and periodDate.
                     Case "start"
                         periodType = WorkingPeriodTypeEnum.Working_Period_Start
-                        ' Goes through VB's String-to-Date conversion in the current culture,
-                        ' while saving writes dd.MM.yyyy, so a round trip relies on that culture
-                        ' reading this pattern. A text that cannot be converted throws and the
+                        ' Parsed with the same dd.MM.yyyy pattern that saving writes, independent
+                        ' of the current culture. A text that cannot be converted throws and the
                         ' whole load fails.
-                        periodDate = node.Attributes(i).InnerText
+                        periodDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     Case "end"
                         periodType = WorkingPeriodTypeEnum.Working_Period_End
-                        periodDate = node.Attributes(i).InnerText
+                        periodDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     Case "hours_per_week"
                         ' Converted implicitly; text that is not a number throws and the load
                         ' returns False.
@@ -213,9 +212,10 @@ Public Class clsWorkingPeriodList
             periodEnd = Nothing
             ' Periods are read in list order as if sorted by start date; each one runs until the
             ' day before the next one starts. The last period has no successor, so here it is
-            ' capped at the current moment, while the single-day overload caps it one year ahead.
+            ' treated as open-ended up to a far date, while the single-day overload caps it one
+            ' year ahead.
             If i = workingPeriod.Count - 1 Then
-                periodEnd = Date.Now
+                periodEnd = New Date(2099, 12, 31)
             Else
                 periodEnd = DateAdd(DateInterval.Day, -1, workingPeriod(i + 1).periodDate)
             End If
@@ -265,10 +265,9 @@ Public Class clsWorkingPeriodList
                 ' The last period is treated as open-ended up to this far date.
                 periodEnd = New Date(2099, 12, 31)
             Else
-                ' Unlike getWorkingPeriodIndex, the end here is the next period's start date
-                ' itself, not the day before. Because the loop returns the first match, a day
-                ' matched by two periods is answered by the earlier one.
-                periodEnd = workingPeriod(i + 1).periodDate
+                ' Like getWorkingPeriodIndex, the end here is the day before the next period's
+                ' start date, so the new period answers for its own start day.
+                periodEnd = DateAdd(DateInterval.Day, -1, workingPeriod(i + 1).periodDate)
             End If
             If isdayInPeriod(queryDay, periodStart, periodEnd) Then
                 Return workingPeriod(i).possibleOfficeTypes.isOfficePossible(queryOfficeAbbr)
@@ -286,7 +285,7 @@ Public Class clsWorkingPeriodList
             If i = workingPeriod.Count - 1 Then
                 periodEnd = New Date(2099, 12, 31)
             Else
-                periodEnd = workingPeriod(i + 1).periodDate
+                periodEnd = DateAdd(DateInterval.Day, -1, workingPeriod(i + 1).periodDate)
             End If
             If isdayInPeriod(queryDay, periodStart, periodEnd) Then
                 Return workingPeriod(i).hasHoraireMobile
@@ -373,7 +372,7 @@ Public Class clsWorkingWishList
                         For i As Integer = 0 To childnode.Attributes.Count - 1
                             Select Case childnode.Attributes(i).Name
                                 Case "date"
-                                    temp_agentshift.shiftDate = childnode.Attributes(i).InnerText
+                                    temp_agentshift.shiftDate = Date.ParseExact(childnode.Attributes(i).InnerText, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture)
                                 Case "agent"
                                     temp_agentshift.agentAbbr = childnode.Attributes(i).InnerText
                                 Case "office"
