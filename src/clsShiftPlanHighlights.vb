@@ -68,7 +68,7 @@ Public Class clsShiftPlanHighlights
                                         If sp(c).Trim <> "" Then shiftplanbars.Add(CInt(sp(c)))
                                     Next
                                 Case Else
-                                    MyLog.NewError("clsShiftPlanHighlights.loadfromXMLnode: Invalid node name found:" & curxmlnode.Name)
+                                    MyLog.NewError("clsShiftPlanHighlights.loadfromXMLnode: Invalid attribute name found:" & curXMLattribute.Name)
                             End Select
                         Next
                     Case Else
