@@ -110,13 +110,13 @@ Public Class clsShiftPlanList
             xmlWriter.Formatting = System.Xml.Formatting.Indented
             xmlWriter.Indentation = 4
 
-            ' Errors inside saveAsXMLnode are only logged. saveToFile still returns True if the
-            ' writer closes normally.
-            Me.saveAsXMLnode(xmlWriter)
+            ' Errors inside saveAsXMLnode are logged, and saveToFile then returns False after the
+            ' writer is closed.
+            Dim saved As Boolean = Me.saveAsXMLnode(xmlWriter)
 
             xmlWriter.Close()
 
-            Return True
+            Return saved
         Catch ex As Exception
             MyLog.NewError("Function: saveToFile" & vbCrLf & _
                               "Parameter fileName = " & fileName & vbCrLf & _
@@ -154,7 +154,7 @@ Public Class clsShiftPlanList
             Dim xmlDoc As New System.Xml.XmlDocument()
             ' With no resolver, external DTDs and entities in the file are not fetched.
             xmlDoc.XmlResolver = Nothing
-            Dim fstream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
+            Using fstream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
             xmlDoc.Load(fstream)
             ' Set as soon as the document parses, so a later saveToFile() without a name writes
             ' back to this file.
@@ -165,12 +165,14 @@ Public Class clsShiftPlanList
             For Each mainnode As Xml.XmlNode In xmlDoc.ChildNodes
                 Select Case mainnode.Name
                     Case "shift_plans"
-                        Me.loadfromXMLnode(mainnode)
+                        If Me.loadfromXMLnode(mainnode) = False Then
+                            Me.hasError = True
+                            Return False
+                        End If
                 End Select
             Next
 
-            fstream.Close()
-            fstream.Dispose()
+            End Using
             Return True
         Catch ex As Exception
             MyLog.NewError("Function: loadfromXMLfile" & vbCrLf & _
