@@ -420,7 +420,7 @@ Partial Public Class clsShiftSelector
                             If displayAllShifts Then hasContent = True Else hasContent = True
                         End If
                     Else
-                        officeShownOnResticted.Add(False)
+                        If displayAllShifts Then officeShownOnResticted.Add(False)
                         If displayAllShifts Then hasContent = True Else hasContent = False
                     End If
 
@@ -858,13 +858,8 @@ Partial Public Class clsShiftSelector
     End Sub
 
     Private Sub formClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
-        ' Only the placeholder is written back to the first input shift; any other comment reaches
-        ' the caller only through outAgentShifts.
-        If comment = noCommentString Then
-            If agentShifts.Count > 0 Then
-                agentShifts(0).comment = comment
-            End If
-        End If
+        ' The input shifts are left as they are; a comment reaches the caller only through
+        ' outAgentShifts.
         ' A form shown with ShowDialog is not disposed on close, so it is disposed here.
         MyForm.Dispose()
     End Sub
