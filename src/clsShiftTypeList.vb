@@ -106,17 +106,17 @@ Public Class clsShiftTypeList
                 End If
             End If
 
-            Dim xmlWriter As XmlTextWriter
-            xmlWriter = New XmlTextWriter(fileName, System.Text.Encoding.UTF8)
+            Using xmlWriter As New XmlTextWriter(fileName, System.Text.Encoding.UTF8)
             ' True writes standalone="yes" in the XML declaration.
             xmlWriter.WriteStartDocument(True)
             xmlWriter.Formatting = Formatting.Indented
             xmlWriter.Indentation = 4
 
-            Me.saveAsXMLnode(xmlWriter)
+            If Not Me.saveAsXMLnode(xmlWriter) Then Return False
 
             ' Close flushes the written XML to the file.
             xmlWriter.Close()
+            End Using
             Return True
         Catch ex As Exception
             MyLog.NewError("Function: saveToFile" & vbNewLine &
@@ -170,7 +170,7 @@ Public Class clsShiftTypeList
             Dim doc As New XmlDocument
             ' Stops external resources such as DTDs from being resolved while the document loads.
             doc.XmlResolver = Nothing
-            Dim fs As New System.IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            Using fs As New System.IO.FileStream(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
             doc.Load(fs)
 
@@ -179,12 +179,16 @@ Public Class clsShiftTypeList
             For Each mainNode As XmlNode In doc.ChildNodes
                 Select Case mainNode.Name
                     Case "shifttypes"
-                        loadfromXMLnode(node:=mainNode)
+                        If Not loadfromXMLnode(node:=mainNode) Then
+                            hasError = True
+                            Return False
+                        End If
                 End Select
             Next
 
             fs.Close()
             fs.Dispose()
+            End Using
 
             ' Set only after the document has parsed, so a later saveToFile() with no name writes
             ' back to this file.
