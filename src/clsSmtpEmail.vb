@@ -548,7 +548,7 @@ Public Class clsSmtpEmail
                         & "        <font color=""#808080""<left>Example Agency <br> <br>" & vbCrLf _
                         & "        1, Example Street . 00000 Example City <br>" & vbCrLf _
                         & "        Tél. (+000) 555-0151 <br> Fax. (+000) 555-0199 <br>" & vbCrLf _
-                        & "        Email: </font> </left> <a href=""climate.staff@agency.example"">climate.staff@agency.example</a> <br>" & vbCrLf _
+                        & "        Email: </font> </left> <a href=""mailto:climate.staff@agency.example"">climate.staff@agency.example</a> <br>" & vbCrLf _
                         & "        <a href=""http://www.weather.example/"">www.weather.example</a> <br>" & vbCrLf _
                         & "        <a href=""http://www.agency.example/"">www.agency.example</a> <br>" & vbCrLf _
                         & "    </body>" & vbCrLf _
@@ -562,7 +562,7 @@ Public Class clsSmtpEmail
                         & "        <font color=""#808080""<left>Example Agency <br> <br>" & vbCrLf _
                         & "        1, Example Street . 00000 Example City <br>" & vbCrLf _
                         & "        Tél. (+000) 555-0101 <br> Fax. (+000) 555-0199 <br>" & vbCrLf _
-                        & "        Email: </font> </left> <a href=""service.head@agency.example"">service.head@agency.example</a> <br>" & vbCrLf _
+                        & "        Email: </font> </left> <a href=""mailto:service.head@agency.example"">service.head@agency.example</a> <br>" & vbCrLf _
                         & "        <a href=""http://www.weather.example/"">www.weather.example</a> <br>" & vbCrLf _
                         & "        <a href=""http://www.agency.example/"">www.agency.example</a> <br>" & vbCrLf _
                         & "    </body>" & vbCrLf _
@@ -575,7 +575,7 @@ Public Class clsSmtpEmail
                         & "        <font color=""#808080""<left>Example Agency <br> <br>" & vbCrLf _
                         & "        1, Example Street . 00000 Example City <br>" & vbCrLf _
                         & "        Tél. (+000) 555-0111 <br> Fax. (+000) 555-0190 <br>" & vbCrLf _
-                        & "        Email: </font> </left> <a href=""Forecast@agency.example"">Forecast@agency.example</a> <br>" & vbCrLf _
+                        & "        Email: </font> </left> <a href=""mailto:Forecast@agency.example"">Forecast@agency.example</a> <br>" & vbCrLf _
                         & "        <a href=""http://www.weather.example/"">www.weather.example</a> <br>" & vbCrLf _
                         & "        <a href=""http://www.agency.example/"">www.agency.example</a> <br>" & vbCrLf _
                         & "    </body>" & vbCrLf _
@@ -683,7 +683,7 @@ Public Class clsSmtpEmail
             If System.IO.File.Exists(outputFolder & "\" & fileName) Then
                 fileName = Replace(fileName, ".txt", "_2.txt", Compare:=vbBinaryCompare)
             End If
-            Dim sw As New StreamWriter(outputFolder & "\" & fileName)
+            Using sw As New StreamWriter(outputFolder & "\" & fileName)
             With Me.MyEmail
                 sw.WriteLine("<..To..>")
                 For i = 0 To Me.To_Recipients.Count - 1
@@ -710,6 +710,7 @@ Public Class clsSmtpEmail
             End With
             sw.Close()
             sw.Dispose()
+            End Using
 
             Return True
         Catch ex As Exception
@@ -764,6 +765,7 @@ Public Class clsSmtpEmail
                 .EnableSsl = False
             End With
             myLog.NewEvent("Point 2")
+            RemoveHandler MySmtpServer.SendCompleted, AddressOf SendCompleted_Callback
             AddHandler MySmtpServer.SendCompleted, AddressOf SendCompleted_Callback
             myLog.NewEvent("Point 3")
             MyEmail.BodyEncoding = System.Text.Encoding.UTF8
@@ -851,6 +853,7 @@ Public Class clsSmtpEmail
                         MySmtpServer.Send(MyEmail)
                     Catch ex As Exception
                         myLog.NewEvent("Point 12.1: Exception while sending...")
+                        Return False
                     End Try
                     myLog.NewEvent("Point 12.2")
                     ' After a final partial batch, MyEmail is disposed and set to Nothing. Any
@@ -866,6 +869,7 @@ Public Class clsSmtpEmail
             End If
             myLog.NewEvent("Point 14")
 
+            Me.sentSucessfully = True
             Return True
         Catch ex As Exception
             myLog.NewError("Function: SendEmail (Exception)" & vbCrLf _
