@@ -191,12 +191,12 @@ Public Class clsSpecialOccurrence
                     Case "type"
                         Me.soType = node.Attributes(j).InnerText
                     Case "startdate"
-                        ' CDate parses with the current culture. The dd.MM.yyyy text written by
-                        ' saveAsXMLnode reads back only where that culture accepts it, and an
-                        ' unparsable date makes the whole load return False.
-                        Me.startDate = CDate(node.Attributes(j).InnerText)
+                        ' The dd.MM.yyyy text written by saveAsXMLnode is parsed with that exact
+                        ' format, whatever the current culture, and an unparsable date makes the
+                        ' whole load return False.
+                        Me.startDate = Date.ParseExact(node.Attributes(j).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "enddate"
-                        Me.endDate = CDate(node.Attributes(j).InnerText)
+                        Me.endDate = Date.ParseExact(node.Attributes(j).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case Else
                         MyLog.NewError("clsSpecialOccurrence.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(j).Name)
                 End Select
@@ -213,12 +213,14 @@ Public Class clsSpecialOccurrence
                         For Each attr In childnode.Attributes
                             If attr.Name = "agentnames" Then
                                 ' Splitting on commas and trimming undoes the ", " join of
-                                ' getAgentString. An empty agentnames attribute yields one empty
-                                ' name. A name containing a comma comes back as two names.
-                                splitagent = attr.InnerText.Split(",")
-                                For i = 0 To splitagent.Count - 1
-                                    Me.agentList.Add(Trim(splitagent(i)))
-                                Next
+                                ' getAgentString. An empty agentnames attribute yields no
+                                ' names. A name containing a comma comes back as two names.
+                                If attr.InnerText.Length > 0 Then
+                                    splitagent = attr.InnerText.Split(",")
+                                    For i = 0 To splitagent.Count - 1
+                                        Me.agentList.Add(Trim(splitagent(i)))
+                                    Next
+                                End If
                             Else
                                 MyLog.NewError("clsSpecialOccurrence.loadfromXMLnode: Invalid attribute name found:" & attr.Name)
                             End If
