@@ -17,7 +17,7 @@ Public Class clsSpecialOccurrenceList
     Public Sub New(ByVal fileName As String)
         Me.New()
 
-        Me.hasError = Not loadfromXMLfile(fileName)
+        Me.hasError = Not loadfromXMLfile(fileName) OrElse Me.hasError
         If Me.hasError Then
             MyLog.NewError("Error reading from special occurrences file: " & fileName)
         Else
@@ -60,7 +60,9 @@ Public Class clsSpecialOccurrenceList
             For Each myCategory As XmlNode In myXMLdoc.SelectNodes("*")
                 Select Case myCategory.Name
                     Case "specialoccurrences"
-                        Me.hasError = Not loadfromXMLnode(myCategory)
+                        If Not loadfromXMLnode(myCategory) Then
+                            Me.hasError = True
+                        End If
                 End Select
             Next
 
@@ -525,6 +527,8 @@ Public Class clsUserSoldesList
             Dim newuser As New clsUserSoldes
             newuser.agentAbbr = agentAbbr
             newuser.soldes.Add(New clsSoldeDetail)
+            If soldeType <> clsSoldeDetail.SoldeType.SoldeType_Cet Then newuser.soldes.Add(New clsSoldeDetail(soldeType))
+            Call newuser.setSolde(soldeType, soldeAmountType, newValue)
             usersoldes.Add(newuser)
         End If
     End Sub
@@ -601,11 +605,11 @@ Public Class clsVakanz
                     Case "name"
                         name = Trim(node.Attributes(i).InnerText)
                     Case "startdate"
-                        ' CDate parses with the current culture. Reading back therefore depends on
-                        ' that culture accepting the dd.MM.yyyy form written by saveAsXMLnode.
-                        startDate = CDate(node.Attributes(i).InnerText)
+                        ' The dd.MM.yyyy form written by saveAsXMLnode is read independently of the
+                        ' current culture. Other forms are still parsed with CDate.
+                        startDate = parseStoredDate(node.Attributes(i).InnerText)
                     Case "enddate"
-                        endDate = CDate(node.Attributes(i).InnerText)
+                        endDate = parseStoredDate(node.Attributes(i).InnerText)
                     Case Else
                         MyLog.NewError("clsVakanz.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(i).Name)
                 End Select
@@ -616,6 +620,14 @@ Public Class clsVakanz
             MyLog.NewError("Function: clsVakanz.loadfromXMLnode" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
             Return False
         End Try
+    End Function
+
+    Private Function parseStoredDate(ByVal text As String) As Date
+        Dim result As Date
+        If Date.TryParseExact(text, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, result) Then
+            Return result
+        End If
+        Return CDate(text)
     End Function
 
     Public Function isDateInHoliday(queryDate As Date) As Boolean
