@@ -86,9 +86,9 @@ Public Class clsWish
                     Case "agent"
                         Me.agent = node.Attributes(a).InnerText
                     Case "wishDate"
-                        Me.wishDate = CDate(node.Attributes(a).InnerText)
+                        Me.wishDate = Date.ParseExact(node.Attributes(a).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "entryDate"
-                        Me.entryDate = CDate(node.Attributes(a).InnerText)
+                        Me.entryDate = Date.ParseExact(node.Attributes(a).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "comment"
                         Me.comment = node.Attributes(a).InnerText
                     Case "availhours"
@@ -204,7 +204,7 @@ Public Class clsWish
             ' starts and odd positions are ends (the first unavailable hour). For example, hours 6
             ' to 11 and 14 to 19 available gives 6,12,14,20, printed as "06-12" and "14-20" on two
             ' lines.
-            If Me.availHours(a) = available Then
+            If Me.availHours(a) <> available Then
                 availStartEndlist.Add(a)
                 available = Not available
             End If
