@@ -12,6 +12,7 @@ Public Class clsWishList
         Me.New()
         If Not Me.loadfromXMLfile(fileName) Then
             MyLog.NewError("Error reading from conge file: " & fileName)
+            hasError = True
         End If
     End Sub
     Public Sub New(ByVal node As Xml.XmlNode)
@@ -37,7 +38,7 @@ Public Class clsWishList
             ' Entities or schemas referenced by the file are not fetched while loading.
             file.XmlResolver = Nothing
 
-            Dim objFileStreamToLoadFrom As New System.IO.FileStream(fileName, IO.FileMode.Open, System.IO.FileAccess.Read)
+            Using objFileStreamToLoadFrom As New System.IO.FileStream(fileName, IO.FileMode.Open, System.IO.FileAccess.Read)
             file.Load(objFileStreamToLoadFrom)
 
             ' On a document, "*" selects just the root element. Only a root named "wishList" is
@@ -45,12 +46,13 @@ Public Class clsWishList
             For Each node As Xml.XmlNode In file.SelectNodes("*")
                 Select Case node.Name
                     Case "wishList"
-                        Me.hasError = Not loadfromXMLnode(node)
+                        If Not loadfromXMLnode(node) Then Me.hasError = True
                 End Select
             Next
 
             objFileStreamToLoadFrom.Close()
             objFileStreamToLoadFrom.Dispose()
+            End Using
             Return True
         Catch ex As Exception
             MyLog.NewError("Function: clsWishList.loadfromXMLfile" & vbNewLine _
