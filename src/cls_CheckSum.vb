@@ -19,11 +19,12 @@ Public Class cls_Checksum
         Get
             Dim res As Long
             ' The result is determined by modulus it with maxValue (=0x1 0000 0000)
-            res = _tempChecksum Mod maxValue
+            res = ((_tempChecksum Mod maxValue) + maxValue) Mod maxValue
             Return res
         End Get
         Set(value As UInt32)
             _checksum = value
+            _tempChecksum = value
         End Set
     End Property
     Public ReadOnly Property checksumHex As String
