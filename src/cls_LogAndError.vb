@@ -217,10 +217,13 @@ Public Class cls_LogAndError
             End If
 
             sw = New StreamWriter(currentEventFileName, True)
-            emptyBuffer(sw)
-            sw.Write(TextToAdd & vbCrLf)
-            sw.Close()
-            sw.Dispose()
+            Try
+                emptyBuffer(sw)
+                sw.Write(TextToAdd & vbCrLf)
+            Finally
+                sw.Close()
+                sw.Dispose()
+            End Try
         Catch ex As Exception
             logBuffer = logBuffer & TextToAdd & vbCrLf
         End Try
@@ -249,9 +252,12 @@ Public Class cls_LogAndError
                 Exit Sub
             End If
             Dim sw As New StreamWriter(GeneralLogFile, True)
-            sw.Write(TextToAdd & vbCrLf)
-            sw.Close()
-            sw.Dispose()
+            Try
+                sw.Write(TextToAdd & vbCrLf)
+            Finally
+                sw.Close()
+                sw.Dispose()
+            End Try
         Catch ex As Exception
 
         End Try
