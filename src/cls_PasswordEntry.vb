@@ -39,6 +39,7 @@ Partial Public Class cls_PasswordEntry
     End Sub
     Private Sub createPasswordBitmap()
         Dim bigFont As Font = New Font("Tahoma", 12, FontStyle.Bold)
+        Dim smallFont As Font = New Font("Tahoma", 7)
         Dim myBrush As New SolidBrush(Color.FromArgb(230, 230, 230))
         Dim myBrush2 As New SolidBrush(Color.FromArgb(200, 200, 200))
         Dim curBrush As SolidBrush = Nothing
@@ -57,7 +58,7 @@ Partial Public Class cls_PasswordEntry
                 End If
                 g.FillRectangle(curBrush, New Rectangle(x * 32, y * 32, 31, 31))
                 curChar = y * 16 + x
-                g.DrawString(curChar, New Font("Tahoma", 7), Brushes.Gray, New Point(x * 32, y * 32))
+                g.DrawString(curChar, smallFont, Brushes.Gray, New Point(x * 32, y * 32))
                 ' Codes below 32 are control characters and show only their number, but selecting
                 ' them still appends them.
                 If curChar >= 32 Then
@@ -68,6 +69,11 @@ Partial Public Class cls_PasswordEntry
 
             Next
         Next
+        g.Dispose()
+        smallFont.Dispose()
+        bigFont.Dispose()
+        myBrush.Dispose()
+        myBrush2.Dispose()
         g = Nothing
         picDisplay.Image = passwordBitmap
     End Sub
