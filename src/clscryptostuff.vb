@@ -293,12 +293,15 @@ Public Class clsCryptoStuff
             Dim fstream As IO.FileStream
             fstream = System.IO.File.Open(filename, IO.FileMode.Open, IO.FileAccess.Read)
 
-            inbyte = New Byte(CInt(fstream.Length) - 1) {}
-            If fstream.Length > 0 Then
-                fstream.Read(inbyte, 0, CInt(fstream.Length))
+            Try
+                inbyte = New Byte(CInt(fstream.Length) - 1) {}
+                If fstream.Length > 0 Then
+                    fstream.Read(inbyte, 0, CInt(fstream.Length))
+                End If
+            Finally
                 fstream.Close()
                 fstream = Nothing
-            End If
+            End Try
         End If
 
         Return inbyte
@@ -332,7 +335,7 @@ Public Class clsCryptoStuff
         Array.Copy(data, 4, data, 0, data.Length - 4)
 
         ''set new redim
-        ReDim Preserve data(data.Length - 5)
+        ReDim Preserve data(length - 1)
     End Sub
     Private Sub sp_decryptBytes(ByRef data As Byte(), ByVal key As Byte())
         decryptBytes(data, key)
@@ -342,7 +345,7 @@ Public Class clsCryptoStuff
         Array.Copy(data, 4, data, 0, data.Length - 4)
 
         ''set new redim
-        ReDim Preserve data(data.Length - 5)
+        ReDim Preserve data(length - 1)
     End Sub
 
     ''get filesize in bytes
@@ -415,6 +418,9 @@ Public Class clsCryptoStuff
 
             csWriter.Write(bytes, 0, bytes.Length)
             bytes = msOutput.ToArray
+            csWriter.Dispose()
+            encryptor.Dispose()
+            rijAlg.Clear()
             msOutput.Close()
 
             Return True
@@ -438,7 +444,7 @@ Public Class clsCryptoStuff
 
             ''crypt bytes
             getArrayMultipleof(bytData, 32)
-            encryptBytes(bytData, key)
+            If Not encryptBytes(bytData, key) Then Return False
 
             ''write bytes
             Dim writer As New BinaryWriter(IO.File.Open(destinationFileName, FileMode.Create))
