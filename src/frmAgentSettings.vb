@@ -224,8 +224,11 @@ Public Class frmAgentSettings
     Private Sub btnDrawConge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDrawConge.Click
         Dim inYear As Integer
 
-        ' Non-numeric text makes CInt throw. The box accepts at most 4 characters.
-        inYear = CInt(tbCongeYear.Text)
+        ' Non-numeric text is reported as invalid. The box accepts at most 4 characters.
+        If Not Integer.TryParse(tbCongeYear.Text, inYear) Then
+            myMessage = New frmMessage("e", "Invalid data", "Invalid year", Nothing)
+            Return
+        End If
         drawCongeDiagram(pbConge, loginIndex, inYear)
 
 
@@ -264,17 +267,21 @@ Public Class frmAgentSettings
             ' Each band is filled from its month's start to the right, so the next month paints
             ' over the overflow. Keep the months in calendar order or the bands will overlap
             ' wrongly.
-            g.FillRectangle(New SolidBrush(monthColor), New Rectangle(dayCount, 0, dayCount + (daysInMonth * 2), 300))
+            Using monthBrush As New SolidBrush(monthColor)
+                g.FillRectangle(monthBrush, New Rectangle(dayCount, 0, dayCount + (daysInMonth * 2), 300))
+            End Using
             dayCount += daysInMonth * 2
 
         Next
         g.DrawRectangle(Pens.Gray, New Rectangle(0, 0, 729, 299))
+        Dim gridFont As New Font("Tahoma", 10)
+        Dim boldFont As New Font("Tahoma", 10, FontStyle.Bold)
         'Draw horizontal lines
         For m = 5 To 40 Step 5
             ' Gridline y for m days is 300 - m * 8; for example, 25 days sits at y = 100.
             g.DrawLine(Pens.Gray, New Point(17, CInt(300 - (m * yFactor))), New Point(712, CInt(300 - (m * yFactor))))
-            g.DrawString(m, New Font("Tahoma", 10), Brushes.Gray, New Point(0, CInt(292 - (m * yFactor))))
-            g.DrawString(m, New Font("Tahoma", 10), Brushes.Gray, New Point(713, CInt(292 - (m * yFactor))))
+            g.DrawString(m, gridFont, Brushes.Gray, New Point(0, CInt(292 - (m * yFactor))))
+            g.DrawString(m, gridFont, Brushes.Gray, New Point(713, CInt(292 - (m * yFactor))))
         Next
 
 
@@ -291,10 +298,10 @@ Public Class frmAgentSettings
 
         g.DrawLine(penSingle, New Point(xHelp, CInt(300 - (yVal * yFactor))), New Point(729 - xHelp, CInt(300 - (yVal * yFactor))))
 
-        g.DrawString(yLimit, New Font("Tahoma", 10, FontStyle.Bold), Brushes.Red, New Point(0, CInt(300 - (yLimit * yFactor)) - 8))
-        g.DrawString(yLimit, New Font("Tahoma", 10, FontStyle.Bold), Brushes.Red, New Point(713, CInt(300 - (yLimit * yFactor)) - 8))
-        g.DrawString(yVal, New Font("Tahoma", 10, FontStyle.Bold), Brushes.Green, New Point(0, CInt(300 - (yVal * yFactor)) - 8))
-        g.DrawString(yVal, New Font("Tahoma", 10, FontStyle.Bold), Brushes.Green, New Point(713, CInt(300 - (yVal * yFactor)) - 8))
+        g.DrawString(yLimit, boldFont, Brushes.Red, New Point(0, CInt(300 - (yLimit * yFactor)) - 8))
+        g.DrawString(yLimit, boldFont, Brushes.Red, New Point(713, CInt(300 - (yLimit * yFactor)) - 8))
+        g.DrawString(yVal, boldFont, Brushes.Green, New Point(0, CInt(300 - (yVal * yFactor)) - 8))
+        g.DrawString(yVal, boldFont, Brushes.Green, New Point(713, CInt(300 - (yVal * yFactor)) - 8))
 
         'initialize a complete year in Conge days:
         ReDim congeSummaryByWeek(DateTime.DaysInMonth(inYear, 2) + 336)
@@ -332,6 +339,14 @@ Public Class frmAgentSettings
         Dim bluePen = New Pen(Brushes.Blue, 2)
 
         g.DrawPath(bluePen, bp)
+
+        bluePen.Dispose()
+        bp.Dispose()
+        penDouble.Dispose()
+        penSingle.Dispose()
+        gridFont.Dispose()
+        boldFont.Dispose()
+        g.Dispose()
 
     End Sub
 
@@ -658,7 +673,7 @@ Public Class frmAgentSettings
                 datums.Add(stopDate)
             End If
 
-        Loop Until lastOfMonth >= stopDate
+        Loop Until lastOfMonth >= stopDate AndAlso datums.Count Mod 2 = 0
         ' The last pair covers the whole period and is printed as the total line.
         datums.Add(startDate)
         datums.Add(stopDate)
@@ -793,11 +808,11 @@ Public Class frmAgentSettings
             For inx As Integer = 0 To .conge.Count - 1
                 With .conge(inx)
                     cgStr = .agent
-                    ' Short abbreviations are replaced by full ones. When no match is found, Stop
-                    ' breaks into the debugger and the entry keeps its old value.
+                    ' Short abbreviations are replaced by full ones. When no match is found, an
+                    ' attached debugger breaks and the entry keeps its old value.
                     fnAgent = mysett.agents.getAgentAbbrFromShortAbbr(cgStr)
                     If fnAgent = "" Then
-                        Stop
+                        If Diagnostics.Debugger.IsAttached Then Diagnostics.Debugger.Break()
                     Else
                         .agent = fnAgent
                     End If
@@ -815,7 +830,7 @@ Public Class frmAgentSettings
                     cgStr = .agent
                     fnAgent = mysett.agents.getAgentAbbrFromShortAbbr(cgStr)
                     If fnAgent = "" Then
-                        Stop
+                        If Diagnostics.Debugger.IsAttached Then Diagnostics.Debugger.Break()
                     Else
                         .agent = fnAgent
                     End If
