@@ -109,7 +109,7 @@ Public Class frmAutoShiftPlan
                 al.Add(New List(Of Integer)(agntLinkedList(i)))
             Next
             Dim agentList As List(Of Integer) = getAgentConstellation(al, offset)
-            If Not IsNothing(agentList) Then
+            If Not IsNothing(agentList) AndAlso agentList.Count > 0 Then
                 l += 1
             End If
         Loop Until modifyOffset(offset, offsetmax)
@@ -120,12 +120,15 @@ Public Class frmAutoShiftPlan
     ''' <summary>
     ''' Advances offset like an odometer. The last entry is the lowest digit and carries into the
     ''' entry before it. Example with offsetmax {1,2}: {0,2} becomes {1,0}, and {1,2} becomes {1,3},
-    ''' then {2,0}, then True. offset must hold at least one entry. An entry whose offsetmax is -1
+    ''' then {2,0}, then True. An empty offset returns True at once. An entry whose offsetmax is -1
     ''' (empty list) overflows on every pass and always carries.
     ''' </summary>
     Private Function modifyOffset(ByRef offset As List(Of Integer), offsetmax As List(Of Integer)) As Boolean
         'increment lowest offset
         Dim i As Integer
+        If offset.Count = 0 Then
+            Return True
+        End If
         offset(offset.Count - 1) += 1
         'cycle each offset; starting from low
         For i = offset.Count - 1 To 0 Step -1
