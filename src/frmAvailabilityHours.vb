@@ -96,21 +96,28 @@ Public Class frmAvailabilityHours
         'hours
         For i = 0 To 23
             If availability(i) Then
-                gr.FillRectangle(New SolidBrush(lblAvail.BackColor), 10 + (i) * 22, graphStart + 1, 21, 20)
+                Using br As New SolidBrush(lblAvail.BackColor)
+                    gr.FillRectangle(br, 10 + (i) * 22, graphStart + 1, 21, 20)
+                End Using
             Else
-                gr.FillRectangle(New SolidBrush(lblUnavail.BackColor), 10 + (i) * 22, graphStart + 1, 21, 20)
+                Using br As New SolidBrush(lblUnavail.BackColor)
+                    gr.FillRectangle(br, 10 + (i) * 22, graphStart + 1, 21, 20)
+                End Using
             End If
         Next
 
         'times
-        For i = 0 To 24
-            gr.DrawString(i.ToString("00"), New Font("Tahoma", 8), Brushes.Black, 2 + (i) * 22, graphStart + 21)
-        Next
+        Using fnt As New Font("Tahoma", 8)
+            For i = 0 To 24
+                gr.DrawString(i.ToString("00"), fnt, Brushes.Black, 2 + (i) * 22, graphStart + 21)
+            Next
+        End Using
 
         'mouse cursor
         If cursorHour >= 0 And cursorHour <= 23 Then
             gr.DrawRectangle(Pens.Black, 9 + (cursorHour) * 22, graphStart + 0, 22, 21)
         End If
+        gr.Dispose()
     End Sub
 
     Private Sub doAvailabilityCheck()
