@@ -73,20 +73,22 @@ Public Class frmColorsSelect
     End Sub
 
     Private Sub btnForeColor_Click(sender As System.Object, e As System.EventArgs) Handles btnForeColor.Click
-        Dim d As New ColorDialog
+        Using d As New ColorDialog
         ' Any result other than Cancel takes the picked colour.
         If d.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
             ' update the color, which will automatically update the label
             Me.fColor = d.Color
         End If
+        End Using
     End Sub
 
     Private Sub btnBackColor_Click(sender As System.Object, e As System.EventArgs) Handles btnBackColor.Click
-        Dim d As New ColorDialog
+        Using d As New ColorDialog
         If d.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
             ' update the color, which will automatically update the label
             Me.bColor = d.Color
         End If
+        End Using
     End Sub
 
     Private Sub btnReset_Click(sender As System.Object, e As System.EventArgs) Handles btnReset.Click
