@@ -20,7 +20,9 @@ Public Class frmCompetenceAssessments
         If e.Index <> -1 Then
             ' agentBackColor is indexed in parallel with the list items, so reloadAgentList must
             ' always fill both in the same order.
-            e.Graphics.FillRectangle(New SolidBrush(Me.agentBackColor.Item(e.Index)), e.Bounds)
+            Using backBrush As New SolidBrush(Me.agentBackColor.Item(e.Index))
+                e.Graphics.FillRectangle(backBrush, e.Bounds)
+            End Using
             Dim font As Font
             If Me.lbCA_Agents.SelectedIndex = e.Index Then
                 font = New Font(e.Font.Name, e.Font.Size, FontStyle.Bold)
@@ -29,9 +31,10 @@ Public Class frmCompetenceAssessments
             End If
             e.Graphics.DrawString(Me.lbCA_Agents.Items(e.Index).ToString(), _
                                   font, _
-                                  New SolidBrush(Color.Black), _
+                                  Brushes.Black, _
                                   e.Bounds, _
                                   StringFormat.GenericDefault)
+            font.Dispose()
             e.DrawFocusRectangle()
         End If
     End Sub
@@ -237,7 +240,9 @@ Public Class frmCompetenceAssessments
         Me.lbCA_Assessments.Visible = True
         ' Must run before displayAgentDetails, which reads agentCaExpiries by index and would
         ' otherwise show stale or missing day counts.
+        Dim agentIndex As Integer = Me.selCAAgent
         reloadAgentList()
+        Me.lbCA_Agents.SelectedIndex = agentIndex
         displayAgentDetails(Me.selCAAgent)
     End Sub
 
