@@ -172,6 +172,7 @@ Public Class frmEmailShiftPlan
     '############################################################################################################
     Private Sub btnRecreate_Click(sender As System.Object, e As System.EventArgs) Handles btnRecreate.Click
         recreateCompleteList()
+        displayAllAgentsInList()
     End Sub
 
     ''' <summary>
