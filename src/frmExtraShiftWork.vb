@@ -101,14 +101,22 @@ Public Class frmExtraShiftWork
     Private Sub displayESWDetails(ByRef esw As clsExtraShiftWork)
         Dim agent_index As Integer
         Dim shift_index As Integer
+        Dim wasUnsaved As Boolean = unsavedChanges
         agent_index = mysett.agents.getAgentIndex(esw.agentAbbr)
         ' Setting the agent and then the date raises their change handlers, which rebuild the
         ' shift list for this agent and date.
         cbAgentSelect.SelectedIndex = agent_index
 
         datWorkDate.Value = esw.shiftDate
+        For shift_index = 0 To cbShiftSelect.Items.Count - 1
+            If displayed_agentshifts(shift_index).officetype = esw.officeAbbr AndAlso displayed_agentshifts(shift_index).shifttype = esw.shiftAbbr Then
+                cbShiftSelect.SelectedIndex = shift_index
+                Exit For
+            End If
+        Next
         tbWorkMinutes.Text = esw.durationMinutes
         tbComment.Text = esw.comment
+        unsavedChanges = wasUnsaved
     End Sub
 
     Private Sub clearFields()
