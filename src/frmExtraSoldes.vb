@@ -45,7 +45,7 @@ Public Class frmExtraSoldes
         myExtraSoldes = New clsExtraSoldeList(shown_ExtraSoldesList)
         showSaveMessage(myExtraSoldes.saveToFile(""))
         displayPendingExtraSoldes()
-        changesNotSaved = False
+        madeChanges(False)
         ' Tells the caller that something was saved during this session.
         didChanges = True
     End Sub
@@ -184,6 +184,7 @@ Public Class frmExtraSoldes
         changeData()
     End Sub
     Private Sub btnExtraSoldeUpdateData(sender As Object, e As EventArgs) Handles btnExtraSoldeUpdate.Click
+        If shown_ExtraSoldeIndex = -1 Then Return
         ' isMasterUse (with "Shift", personal approval)
         ' isExtraSoldeApprover ("Shift", personal approval), i.e. Ashramanager, Meditation Coordinator
         If Not isMasterUser And shown_ExtraSoldesList.extraSolde(shown_ExtraSoldeIndex).hodApproval <> clsExtraSolde.clsExtraSoldeHodApproval.extraSolde_HodApp_Pending Then
