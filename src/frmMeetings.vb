@@ -425,6 +425,11 @@ Public Class frmMeetings
                 pnlMeetingDetails.Visible = False
                 displayMeetingsCount()  'update # elements in each entry (node)
                 tvMeetings.SelectedNode = Nothing
+                selectedMeetingIndex = -1
+                selectedMeetingNode = Nothing
+                btnMeetingsChange.Enabled = False
+                btnMeetingsDelete.Enabled = False
+                madeChanges(True)
             End If
         End If
     End Sub
