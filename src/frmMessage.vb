@@ -233,10 +233,12 @@
             bodyPos.Y = (((messageGrid.GetGridCell(1, 1).Y1 + messageGrid.GetGridCell(1, 1).Y2) - bodySize.Height) / 2)
 
             ' Fills are inset 2 pixels so the frames drawn below stay visible.
-            .FillRectangle(New SolidBrush(titleBackGround), 2, 2, messageGrid.GetGridRight - 5, midY - 3)
-            .FillRectangle(New SolidBrush(bodyBackground), 2, midY + 2 _
-                      , messageGrid.GetGridRight - 5,
-                      messageGrid.GetGridBottom - midY - 5)
+            Using titleBrush As New SolidBrush(titleBackGround), bodyBrush As New SolidBrush(bodyBackground)
+                .FillRectangle(titleBrush, 2, 2, messageGrid.GetGridRight - 5, midY - 3)
+                .FillRectangle(bodyBrush, 2, midY + 2 _
+                          , messageGrid.GetGridRight - 5,
+                          messageGrid.GetGridBottom - midY - 5)
+            End Using
 
             .DrawString(messageTitle, messagetitleFont, Brushes.Black, titlePos)
             .DrawString(messageBody, messagebodyFont, Brushes.Black, bodyPos)
@@ -247,13 +249,15 @@
             .DrawImage(imgIcon.Images(messageType), CSng(messageGrid.GetGridRight - ((minIconSize.Width + imgIcon.Images(0).Width) / 2)),
                        CSng(((messageGrid.cellStartY(1) + messageGrid.cellStartY(2)) - imgIcon.Images(0).Height) / 2), 48, 48)
 
-            .DrawRectangle(New Pen(Color.Gray), 0, 0, messageGrid.GetGridRight - 1, messageGrid.GetGridBottom - 1)
+            Using grayPen As New Pen(Color.Gray), borderPen As New Pen(bordercol)
+                .DrawRectangle(grayPen, 0, 0, messageGrid.GetGridRight - 1, messageGrid.GetGridBottom - 1)
 
-            .DrawRectangle(New Pen(bordercol), 1, 1, messageGrid.GetGridRight - 3, midY - 1)
-            .DrawRectangle(New Pen(bordercol), 1, midY, messageGrid.GetGridRight - 3, messageGrid.GetGridBottom - midY - 2)
+                .DrawRectangle(borderPen, 1, 1, messageGrid.GetGridRight - 3, midY - 1)
+                .DrawRectangle(borderPen, 1, midY, messageGrid.GetGridRight - 3, messageGrid.GetGridBottom - midY - 2)
 
-            .DrawRectangle(New Pen(Color.Gray), 2, midY + 1, messageGrid.GetGridRight - 5, messageGrid.GetGridBottom - midY - 4)
-            .DrawRectangle(New Pen(Color.Gray), 2, 2, messageGrid.GetGridRight - 5, midY - 3)
+                .DrawRectangle(grayPen, 2, midY + 1, messageGrid.GetGridRight - 5, messageGrid.GetGridBottom - midY - 4)
+                .DrawRectangle(grayPen, 2, 2, messageGrid.GetGridRight - 5, midY - 3)
+            End Using
         End With
     End Sub
 
