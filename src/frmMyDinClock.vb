@@ -502,7 +502,7 @@ Public Class frmMyDinClock
                                               "Ex: 21:02 06:59", "Modifyfing Din Clock Entries", myTimesString)
         ' The entry is changed only when the text differs from what was offered. Unchanged text
         ' does not mark the data as modified.
-        If Not myTimesString = response Then
+        If response <> "" AndAlso Not myTimesString = response Then
             temp_LoadedDinEntries(dgvDinQuery.SelectedCells(0).RowIndex).readTimesFromString(response)
             modifiedData(True)
             refreshDisplay()
