@@ -80,9 +80,11 @@ Public Class frmMyDinClockMaster
     Private Sub btnImportData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportData.Click
         Dim importCount As Integer
 
-        ' Import relies only on the flag from the most recent read.
+        ' Import relies on the flag and data from the most recent read.
         If dataHasError Then
             myMessage = New frmMessage("e", "Unable to import", "No way I'm importing data with error.", Nothing)
+        ElseIf IsNothing(addedDinData) Then
+            myMessage = New frmMessage("e", "Unable to import", "No data has been read yet.", Nothing)
         Else
             Dim comment As String = ""
             Dim overwrite As Boolean = cbOverwrite.Checked
