@@ -50,10 +50,12 @@ Public Class frmMyDinClockValues
     Private Sub tbOut_KeyDown(sender As Object, e As KeyEventArgs) Handles tbOut.KeyDown
         'RETURN
         If e.KeyCode = Keys.Enter Then
-            addData()
-            ' After a pair is added, the date moves one day ahead and both fields are cleared for
-            ' the next entry.
-            jumpTonextEntry(1)
+            If getTimeMinutes(tbIn.Text) <> -1 And getTimeMinutes(tbOut.Text) <> -1 Then
+                addData()
+                ' After a pair is added, the date moves one day ahead and both fields are cleared for
+                ' the next entry.
+                jumpTonextEntry(1)
+            End If
         End If
 
         'MODIFY DATE
