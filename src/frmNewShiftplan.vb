@@ -101,6 +101,10 @@ Public Class frmNewShiftplan
     ''' <remarks></remarks>
     Private Sub btnCreate_Click(sender As Object, e As System.EventArgs) Handles btnCreate.Click
 
+        If cbMonth.SelectedIndex = -1 Or cbYear.SelectedIndex = -1 Or shiftplanFullName = "" Then
+            lblError.Visible = True
+            Return
+        End If
         precedingShiftplan = precedingshiftplans(cmbPrecedingShiftPlans.SelectedIndex)
 
         Dim errorExists As Boolean = False
@@ -255,6 +259,9 @@ Public Class frmNewShiftplan
         End If
         ' This is set only after the suggestions, so the handlers fired above return early.
         formReady = True
+        If (latest_i <> -1) And (latest_j <> -1) Then
+            GUIuserValidityChanges(Me, EventArgs.Empty)
+        End If
 
     End Sub
 
