@@ -52,8 +52,8 @@ Public Class frmProjectManager
             lblCode.Text = .code
             tbName.Text = .name
             tbDescription.Text = .description
-            ' Dates are shown as dd.MM.yyyy. savechanges reads them back with CDate, which parses
-            ' using the current culture.
+            ' Dates are shown as dd.MM.yyyy. savechanges reads them back in the same day.month.year
+            ' form, independent of the current culture.
             tbCreated.Text = .created.ToString("dd.MM.yyyy")
             cbDeadLine.Checked = .hasDeadLine
             If .hasDeadLine Then
@@ -67,10 +67,10 @@ Public Class frmProjectManager
             ' Clearing it afterwards makes a freshly loaded project count as unchanged.
             dataChanged = False
         End With
-        ' ShowDialog blocks until the form closes, so the next line runs only after the user has
-        ' left the window.
-        ShowDialog()
+        ' ShowDialog blocks until the form closes, so the selection is cleared before the window
+        ' is shown.
         tbDescription.SelectionLength = 0
+        ShowDialog()
     End Sub
     '_____________________________________________________________________________
     Private Sub showDocuments()
@@ -89,7 +89,7 @@ Public Class frmProjectManager
             extension = IO.Path.GetExtension(loadedProject.document(counter).filename)
             ' Image indices follow the key order of imaFileTypes: 0 word, 1 excel, 2 pdf, 3 text,
             ' 4 image, 5 unknown.
-            Select Case extension
+            Select Case LCase(extension)
                 Case ".doc", ".docx" : imageIndex = 0
                 Case ".xls", ".xlsx" : imageIndex = 1
                 Case ".pdf" : imageIndex = 2
@@ -109,15 +109,20 @@ Public Class frmProjectManager
     End Sub
     '_____________________________________________________________________________
     Private Sub savechanges()
+        ' Both dates are parsed before any field is written, so a failed parse leaves the
+        ' project as it was.
+        Dim newCreated As Date = parseDate(tbCreated.Text)
+        Dim newDeadline As Date
+        If cbDeadLine.Checked Then newDeadline = parseDate(tbDeadLine.Text)
         With loadedProject
             .name = tbName.Text
             .description = tbDescription.Text
-            .created = CDate(tbCreated.Text)
+            .created = newCreated
             .hasDeadLine = cbDeadLine.Checked
             ' With no deadline checked, .deadline is not written, so the earlier deadline stays
             ' stored on the project.
             If .hasDeadLine Then
-                .deadline = CDate(tbDeadLine.Text)
+                .deadline = newDeadline
             End If
             .agents = getListOfStringFromString(tbAgents.Text)
         End With
@@ -127,6 +132,14 @@ Public Class frmProjectManager
         saveAfterQuit = True
 
     End Sub
+
+    Private Function parseDate(ByVal s As String) As Date
+        Dim d As Date
+        If Date.TryParseExact(s, "d.M.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then
+            Return d
+        End If
+        Return CDate(s)
+    End Function
     '_____________________________________________________________________________
     Private Sub btnReturn_Click(sender As Object, e As EventArgs) Handles btnReturn.Click
         If dataChanged Then
@@ -143,7 +156,7 @@ Public Class frmProjectManager
         Me.Close()
     End Sub
     '_____________________________________________________________________________
-    Private Sub tb_TextChanged(sender As Object, e As EventArgs) Handles tbName.TextChanged, tbDescription.TextChanged, tbDeadLine.TextChanged, tbCreated.TextChanged
+    Private Sub tb_TextChanged(sender As Object, e As EventArgs) Handles tbName.TextChanged, tbDescription.TextChanged, tbDeadLine.TextChanged, tbCreated.TextChanged, tbAgents.TextChanged
         dataChanged = True
     End Sub
     '_____________________________________________________________________________
@@ -213,8 +226,10 @@ Public Class frmProjectManager
         If e.Index <> -1 Then
             ' This uses the list box index directly as the actionPoints index. It relies on
             ' loadActionPoints having built a one-to-one mapping.
-            e.Graphics.FillRectangle(New SolidBrush(getComboBoxStateColor(loadedProject.actionPoints(e.Index).state)), e.Bounds)
-            e.Graphics.DrawString(lbActionPoints.Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), e.Bounds, StringFormat.GenericDefault)
+            Using backBrush As New SolidBrush(getComboBoxStateColor(loadedProject.actionPoints(e.Index).state)), foreBrush As New SolidBrush(e.ForeColor)
+                e.Graphics.FillRectangle(backBrush, e.Bounds)
+                e.Graphics.DrawString(lbActionPoints.Items(e.Index).ToString, e.Font, foreBrush, e.Bounds, StringFormat.GenericDefault)
+            End Using
             e.DrawFocusRectangle()
         End If
     End Sub
@@ -265,11 +280,12 @@ Public Class frmProjectManager
             ' because DrawItem reads actionPoints(e.Index). The list box item is removed last
             ' because removing it changes SelectedIndex.
             loadedProject.actionPoints.RemoveAt(lbActionPoints.SelectedIndex)
-            actionPointIndices.RemoveAt(lbActionPoints.SelectedIndex)
+            actionPointIndices.RemoveAt(actionPointIndices.Count - 1)
             lbActionPoints.Items.RemoveAt(lbActionPoints.SelectedIndex)
 
             dataChanged = True
             sel_ActionPointIndex = -1
+            sel_ActionPoint = Nothing
 
             btnAP_Delete.Enabled = False
             btnAP_Save.Enabled = False
