@@ -58,13 +58,15 @@ Public Class frmProjectManagerActionPoint
     End Sub
 
     Private Sub savechanges()
+        ' Both dates are parsed before any field is written, so a failed parse leaves the
+        ' action point as it was.
+        Dim newCreated As Date = parseDate(tbCreated.Text)
+        Dim newDeadline As Date = parseDate(tbDeadLine.Text)
         With loadedActionPoint
             .name = tbName.Text
             .description = tbDescription.Text
-            ' CDate parses with the current culture; if either date fails, it throws after name
-            ' and description are already written.
-            .created = CDate(tbCreated.Text)
-            .deadline = CDate(tbDeadLine.Text)
+            .created = newCreated
+            .deadline = newDeadline
             .agents = getListOfStringFromString(tbAgents.Text)
             .state = cbState.Text
             .stateComment = tbStateComment.Text
@@ -72,12 +74,20 @@ Public Class frmProjectManagerActionPoint
         dataChanged = False
     End Sub
 
+    Private Function parseDate(ByVal s As String) As Date
+        Dim d As Date
+        If Date.TryParseExact(s, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then
+            Return d
+        End If
+        Return CDate(s)
+    End Function
+
     Private Sub btnReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReturn.Click
         cancelled = True
         Close()
     End Sub
 
-    Private Sub tbCreated_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbName.TextChanged, tbDeadLine.TextChanged, tbAgents.TextChanged, tbCreated.TextChanged, tbDescription.TextChanged
+    Private Sub tbCreated_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbName.TextChanged, tbDeadLine.TextChanged, tbAgents.TextChanged, tbCreated.TextChanged, tbDescription.TextChanged, cbState.TextChanged, tbStateComment.TextChanged
         dataChanged = True
     End Sub
 End Class
