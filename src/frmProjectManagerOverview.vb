@@ -46,7 +46,7 @@ Public Class frmProjectManagerOverview
         frmProjectManager.loadProject(proj)
         If frmProjectManager.saveAfterQuit = True Then
             myProjects.projects(loadedProjectIndex) = New clsProject(frmProjectManager.loadedProject)
-            lbProjects.Items(loadedProjectIndex) = frmProjectManager.loadedProject.name
+            lbProjects.Items(loadedProjectIndex) = myProjects.projects(loadedProjectIndex).getProjectState & " - " & myProjects.projects(loadedProjectIndex).name & " (" & getStringFromListOfString(myProjects.projects(loadedProjectIndex).agents) & ")"
             myProjects.saveToFile("")
         End If
 
@@ -70,8 +70,12 @@ Public Class frmProjectManagerOverview
             Dim textLocation As PointF = New PointF(e.Bounds.X, e.Bounds.Y + 8)
             ' e.Index is used directly as an index into myProjects.projects, so the list box rows
             ' must keep the same order and count as the projects list.
-            e.Graphics.FillRectangle(New SolidBrush(getComboBoxStateColor(myProjects.projects(e.Index).getProjectState)), e.Bounds)
-            e.Graphics.DrawString(lbProjects.Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), textLocation)
+            Using stateBrush As New SolidBrush(getComboBoxStateColor(myProjects.projects(e.Index).getProjectState))
+                e.Graphics.FillRectangle(stateBrush, e.Bounds)
+            End Using
+            Using textBrush As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(lbProjects.Items(e.Index).ToString(), e.Font, textBrush, textLocation)
+            End Using
 
             e.DrawFocusRectangle()
         End If
