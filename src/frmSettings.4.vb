@@ -268,7 +268,7 @@ Partial Public Class frmSettings
             myErrorMessage += Chr(13) & Chr(10) & "The agent's date of birth cannot be empty."
         End If
 
-        If Not tbAgentDOB.Text Like "##.##.####" Then
+        If Not tbAgentDOB.Text Like "##.##.####" OrElse Not IsDate(tbAgentDOB.Text) Then
             myErrorMessage += Chr(13) & Chr(10) & "The agent's date of birth has to be in the following format: " & _
              "dd.MM.yyyy. Ex: 02.03.1980"
         End If
@@ -282,7 +282,8 @@ Partial Public Class frmSettings
             If CBool(dgvAgentHistory.Rows(i).Cells(0).Value) Then
 
                 'If the date is entered in the correct format
-                If Not CStr(dgvAgentHistory.Rows(i).Cells(1).Value) Like "##.##.####" Then
+                If Not CStr(dgvAgentHistory.Rows(i).Cells(1).Value) Like "##.##.####" OrElse _
+                   Not IsDate(CStr(dgvAgentHistory.Rows(i).Cells(1).Value)) Then
                     myErrorMessage += Chr(13) & Chr(10) & "The agent's working period date has to be in the following format: " & _
                      "dd.MM.yyyy. Ex: 02.03.1980"
                 Else
@@ -384,6 +385,8 @@ Partial Public Class frmSettings
                 tbHolidayStartDate.Text = .startDate.ToString("dd.MM.yyyy")
                 tbHolidayEndDate.Text = .endDate.ToString("dd.MM.yyyy")
             End With
+        Else
+            btnHolidayChange.Enabled = False
         End If
     End Sub
 
@@ -620,12 +623,14 @@ Partial Public Class frmSettings
 
         ' The rectangle is inset by 1 so the 2-pixel line, centred on the rectangle edge, stays
         ' inside the label.
-        Dim rect As Rectangle = New Rectangle(e.ClipRectangle.X + 1, e.ClipRectangle.Y + 1, colorLabels(i, 2).Width - 2, colorLabels(i, 2).Height - 2)
+        Dim rect As Rectangle = New Rectangle(1, 1, colorLabels(i, 2).Width - 2, colorLabels(i, 2).Height - 2)
         ' Without a line colour no border is drawn, and colorLabelBordercolor(i) is never set for
         ' that row.
         If shown_GeneralSettings.colors.colors(i).hasLineColor Then
             e.Graphics.DrawRectangle(linepn, rect)
         End If
+        linepn.Dispose()
+        backbr.Dispose()
 
     End Sub
 
@@ -639,7 +644,7 @@ Partial Public Class frmSettings
   
     Private Sub dgvAgentHistory_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles dgvAgentHistory.CellPainting
         'Check if it is part of column and header
-        If e.RowIndex = -1 And dgvAgentHistory.Columns(e.ColumnIndex).Name Like "clm_v_*" Then
+        If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 AndAlso dgvAgentHistory.Columns(e.ColumnIndex).Name Like "clm_v_*" Then
             ' Only header cells (row -1) of columns named clm_v_* get vertical text.
             ' PaintBackground draws the background and border first.
             e.PaintBackground(e.CellBounds, True)
