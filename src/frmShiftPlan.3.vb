@@ -11,15 +11,16 @@ Partial Public Class frmShiftPlan
             ' A new clsShiftPlan instance is stored in the complete plan, not the displayed object
             ' itself.
             currentlyShownCompleteShiftPlan.shiftplans.shiftPlans(currentlyShownShiftPlan_index) = New clsShiftPlan(currentlyShownShiftPlan)
+            Dim savedOK As Boolean = currentlyShownCompleteShiftPlan.saveToFile("")
             If showMessage Then
-                Call showSaveMessage(currentlyShownCompleteShiftPlan.saveToFile(""))
+                Call showSaveMessage(savedOK)
             Else
                 ' Without a message, only a failed save is reported to the user.
-                If Not currentlyShownCompleteShiftPlan.saveToFile("") Then
+                If Not savedOK Then
                     myMessage = New frmMessage("e", "Error during save", "There was an error during the save procedure")
                 End If
             End If
-            changesNotSaved = False
+            If savedOK Then changesNotSaved = False
         End If
     End Sub
 
@@ -258,6 +259,7 @@ Partial Public Class frmShiftPlan
         Try
             If currentlyShownShiftPlan.isLocked Then Exit Sub
             If dataLoading Then Exit Sub
+            If loginIndex <> -1 AndAlso mysett.agents.agents(loginIndex).isReadOnlyAgent Then Exit Sub
 
             Dim selectedUserIndex = currentSelectedUserIndex
             Dim selectedDayIndex = currentSelectedDayIndex
@@ -344,7 +346,9 @@ Partial Public Class frmShiftPlan
                 ' otherwise any pending timer is stopped.
                 shiftplanPopupTimer.Enabled = If(newDayIndex = -1 OrElse dgvShiftPlan_Format.getCellToolTipText(e.RowIndex, e.ColumnIndex) = "", False, True)
                 'get tooltip size (get the longer string (separated by chr(10))
-                dgvShiftPlan_Format.tooltipSize = TextRenderer.MeasureText(dgvShiftPlan_Format.getCellToolTipText(e.RowIndex, e.ColumnIndex), New Font("Tahoma", 10))
+                Using tipFont As New Font("Tahoma", 10)
+                    dgvShiftPlan_Format.tooltipSize = TextRenderer.MeasureText(dgvShiftPlan_Format.getCellToolTipText(e.RowIndex, e.ColumnIndex), tipFont)
+                End Using
             End If
         Catch ex As Exception
             MyLog.NewError("handler sub: dgvShiftPlan_CellMouseEnter" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
@@ -549,19 +553,23 @@ Partial Public Class frmShiftPlan
             Dim foreGrRect As New Rectangle(e.CellBounds.Left, e.CellBounds.Top, e.CellBounds.Width - 2, e.CellBounds.Height - 2)
 
             'default cell filling (also the one for the horizontal line
-            e.Graphics.FillRectangle(New SolidBrush(dgvShiftPlan_Format.getCellBackColor(e.RowIndex, e.ColumnIndex)), backgrRect)
+            Using backBrush As New SolidBrush(dgvShiftPlan_Format.getCellBackColor(e.RowIndex, e.ColumnIndex))
+                e.Graphics.FillRectangle(backBrush, backgrRect)
+            End Using
 
             If dgvShiftPlan_Format.hasCellTTIndication(e.RowIndex, e.ColumnIndex) Then
                 Dim myFont As New Font("Tahoma", 6, FontStyle.Bold)
                 Dim gapText = "TT"
                 Dim gapTextSize As Size = TextRenderer.MeasureText(gapText, myFont)
                 e.Graphics.DrawString("TT", myFont, Brushes.Blue, foreGrRect.X + foreGrRect.Width - gapTextSize.Width, foreGrRect.Y + foreGrRect.Height / 2 - gapTextSize.Height / 2)
+                myFont.Dispose()
             End If
             If dgvShiftPlan_Format.hasCellBureauIndication(e.RowIndex, e.ColumnIndex) Then
                 Dim myFont As New Font("Tahoma", 6, FontStyle.Bold)
                 Dim gapText = "B"
                 Dim gapTextSize As Size = TextRenderer.MeasureText(gapText, myFont)
                 e.Graphics.DrawString("B", myFont, Brushes.Blue, foreGrRect.X + foreGrRect.Width - gapTextSize.Width, foreGrRect.Y + foreGrRect.Height / 2 - gapTextSize.Height / 2)
+                myFont.Dispose()
             End If
 
             Dim textSize As Size = TextRenderer.MeasureText(dgvShiftPlan_Format.getCellText(e.RowIndex, e.ColumnIndex), dgvShiftPlan_Format.getCellTextFont(e.RowIndex, e.ColumnIndex))
@@ -582,22 +590,32 @@ Partial Public Class frmShiftPlan
             If textSize.Width > e.CellBounds.Width Then whereToWrite.X = e.CellBounds.X
 
             If dgvShiftPlan_Format.hasCellWish_doc_Indication(e.RowIndex, e.ColumnIndex) Then
-                e.Graphics.DrawString("w", New Font("Tahoma", 8, FontStyle.Bold), Brushes.Red, foreGrRect.X, foreGrRect.Y)
+                Using wishFont As New Font("Tahoma", 8, FontStyle.Bold)
+                    e.Graphics.DrawString("w", wishFont, Brushes.Red, foreGrRect.X, foreGrRect.Y)
+                End Using
             End If
 
             ' When both wish markers apply, this black "w" is drawn over the red one.
             If dgvShiftPlan_Format.hasCellWishIndication(e.RowIndex, e.ColumnIndex) Then
-                e.Graphics.DrawString("w", New Font("Tahoma", 8, FontStyle.Bold), Brushes.Black, foreGrRect.X, foreGrRect.Y)
+                Using wishFont As New Font("Tahoma", 8, FontStyle.Bold)
+                    e.Graphics.DrawString("w", wishFont, Brushes.Black, foreGrRect.X, foreGrRect.Y)
+                End Using
             End If
 
             ' The text is drawn after the markers so that it lies on top of them.
-            e.Graphics.DrawString(dgvShiftPlan_Format.getCellText(e.RowIndex, e.ColumnIndex), dgvShiftPlan_Format.getCellTextFont(e.RowIndex, e.ColumnIndex), New SolidBrush(dgvShiftPlan_Format.getCellForeColor(e.RowIndex, e.ColumnIndex)), whereToWrite)
+            Using textBrush As New SolidBrush(dgvShiftPlan_Format.getCellForeColor(e.RowIndex, e.ColumnIndex))
+                e.Graphics.DrawString(dgvShiftPlan_Format.getCellText(e.RowIndex, e.ColumnIndex), dgvShiftPlan_Format.getCellTextFont(e.RowIndex, e.ColumnIndex), textBrush, whereToWrite)
+            End Using
 
             If currentCellSelected Then
-                e.Graphics.DrawRectangle(New Pen(Color.Red, 3), foreGrRect)
+                Using selPen As New Pen(Color.Red, 3)
+                    e.Graphics.DrawRectangle(selPen, foreGrRect)
+                End Using
             End If
 
-            e.Graphics.DrawRectangle(New Pen(dgvShiftPlan.GridColor), backgrRect)
+            Using gridPen As New Pen(dgvShiftPlan.GridColor)
+                e.Graphics.DrawRectangle(gridPen, backgrRect)
+            End Using
             ' Setting Handled stops the default painting. After an exception it stays unset and
             ' the grid paints the cell itself.
             e.Handled = True
@@ -610,11 +628,17 @@ Partial Public Class frmShiftPlan
         Dim thisDGV_format = dgvShiftPlan_Format
         ' The tooltip is drawn in the grid's Paint, after the cells, so it lies above them.
         If thisDGV_format.tooltipVisible Then
-            e.Graphics.FillRectangle(New SolidBrush(thisDGV_format.tooltipBackColor), thisDGV_format.tooltipPosition.X, thisDGV_format.tooltipPosition.Y, thisDGV_format.tooltipSize.Width, thisDGV_format.tooltipSize.Height)
+            Using tipBrush As New SolidBrush(thisDGV_format.tooltipBackColor)
+                e.Graphics.FillRectangle(tipBrush, thisDGV_format.tooltipPosition.X, thisDGV_format.tooltipPosition.Y, thisDGV_format.tooltipSize.Width, thisDGV_format.tooltipSize.Height)
+            End Using
             ' The outline is 1 px smaller because DrawRectangle covers one pixel more than the
             ' given width and height.
-            e.Graphics.DrawRectangle(New Pen(Color.Black), thisDGV_format.tooltipPosition.X, thisDGV_format.tooltipPosition.Y, thisDGV_format.tooltipSize.Width - 1, thisDGV_format.tooltipSize.Height - 1)
-            e.Graphics.DrawString(thisDGV_format.tooltipText, New Font("Tahoma", 10), Brushes.Black, thisDGV_format.tooltipPosition.X, thisDGV_format.tooltipPosition.Y)
+            Using tipPen As New Pen(Color.Black)
+                e.Graphics.DrawRectangle(tipPen, thisDGV_format.tooltipPosition.X, thisDGV_format.tooltipPosition.Y, thisDGV_format.tooltipSize.Width - 1, thisDGV_format.tooltipSize.Height - 1)
+            End Using
+            Using tipFont As New Font("Tahoma", 10)
+                e.Graphics.DrawString(thisDGV_format.tooltipText, tipFont, Brushes.Black, thisDGV_format.tooltipPosition.X, thisDGV_format.tooltipPosition.Y)
+            End Using
         End If
     End Sub
 End Class
