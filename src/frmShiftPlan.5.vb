@@ -477,10 +477,11 @@ Partial Public Class frmShiftPlan
         Dim saveFileDialog1 As New SaveFileDialog()
         saveFileDialog1.InitialDirectory() = tempFolder
         saveFileDialog1.FileName = System.IO.Path.GetFileName(pdfFileName)
-        ' Cancelling the dialog does not abort. The generated name from getShiftPlanPDFfilename is
-        ' kept and the PDF is still created.
+        ' Cancelling the dialog aborts without creating the PDF.
         If saveFileDialog1.ShowDialog() = DialogResult.OK Then
             pdfFileName = saveFileDialog1.FileName
+        Else
+            Exit Sub
         End If
 
         pdfCreated = createPDFshiftplan(currentlyShownShiftPlan, "MASTER", pdfFileName)
