@@ -18,7 +18,7 @@ Public Class frmSpecialOccurrences
     ''' Index into shownSoList.specialOccurrences, taken from the selected node's key. The code
     ''' treats -1 as no selection.
     ''' </summary>
-    Private selectedSoIndex As Int32
+    Private selectedSoIndex As Int32 = -1
     Private shownSo As clsSpecialOccurrence
     Private killAgentShifts As List(Of clsAgentShift)
     Private changesNotSaved As Boolean
@@ -51,6 +51,11 @@ Public Class frmSpecialOccurrences
     ''' </summary>
     Private Sub saveChanges()
         removeKilledSO()
+        displaySOList(tvSO, shownSoList)
+        selectedSoIndex = -1
+        btnSOChange.Enabled = False
+        btnSODelete.Enabled = False
+        pnlSODetails.Visible = False
         mySpecialOccurrences = New clsSpecialOccurrenceList(shownSoList)
         showSaveMessage(mySpecialOccurrences.saveToFile(""))
         For i = 0 To myShiftPlans.Count - 1
@@ -133,7 +138,9 @@ Public Class frmSpecialOccurrences
             Dim mainNode As TreeNode = soTreeView.Nodes.Add("special occurrences", _
                                                 "Special occurrences")
             For indexSO = 0 To sol.specialOccurrences.Count - 1
-                addSOToTreeView(mainNode, sol.specialOccurrences(indexSO), indexSO)
+                If Not sol.specialOccurrences(indexSO).killed Then
+                    addSOToTreeView(mainNode, sol.specialOccurrences(indexSO), indexSO)
+                End If
             Next
             displaySOCount()
             dataLoading = False
@@ -520,6 +527,7 @@ Public Class frmSpecialOccurrences
 
             displaySOCount()
             tvSO.SelectedNode = Nothing
+            btnSODelete.Enabled = False
             madeChanges()
         End If
     End Sub
@@ -583,6 +591,8 @@ Public Class frmSpecialOccurrences
     End Sub
 
     Private Sub btnCreateNewSO_Click(sender As Object, e As EventArgs) Handles btnCreateNewSO.Click
+        selectedSoIndex = -1
+        btnSOChange.Enabled = False
         clearSoData()
         pnlSODetails.Visible = True
     End Sub
