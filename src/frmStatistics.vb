@@ -7,6 +7,8 @@ Imports Shift_plan.modDatabase
 ''' </summary>
 Public Class frmStatistics
 
+    Private totalRowFont As Font
+
     ''' <summary>
     ''' Gathers bonuses, conges, wishes and sick shifts per agent and then fills the grid in the
     ''' layout chosen in cbDisplayType.
@@ -167,8 +169,8 @@ Public Class frmStatistics
 
                 ' This gives the share of the period's Saturdays (or Sundays) on which the agent
                 ' has a conge. For example, 3 of 12 is 0.25, shown as 25.00%.
-                SaturdayPerc = CSng(conges_SAMEDI_cnt / noOfSaturdays)
-                SundayPerc = CSng(conges_DIMANCHE_cnt / noOfSundays)
+                If noOfSaturdays > 0 Then SaturdayPerc = CSng(conges_SAMEDI_cnt / noOfSaturdays)
+                If noOfSundays > 0 Then SundayPerc = CSng(conges_DIMANCHE_cnt / noOfSundays)
 
 
                 Select Case cbDisplayType.SelectedIndex
@@ -223,12 +225,12 @@ Public Class frmStatistics
                                 With .specialOccurrences(soIndex)
                                     ' Inside this With, the dotted startDate and endDate belong to
                                     ' the occurrence, and the bare ones are the chosen range. The
-                                    ' minutes subtracted are taken over the occurrence's own
-                                    ' dates.
+                                    ' minutes subtracted are taken over the part of the
+                                    ' occurrence's dates that lies inside the chosen range.
                                     If doPeriodsInterfere(.startDate, .endDate, startDate, endDate) Then
                                         If .soType = "con_par" Then
                                             If .agentList.Contains(mysett.agents.agents(currentAgentIndex).abbreviation) Then
-                                                congeParDuration = congeParDuration + mysett.agents.agents(currentAgentIndex).getToDoMinutes(.startDate, .endDate, False)
+                                                congeParDuration = congeParDuration + mysett.agents.agents(currentAgentIndex).getToDoMinutes(If(.startDate > startDate, .startDate, startDate), If(.endDate < endDate, .endDate, endDate), False)
                                             End If
                                         End If
                                     End If
@@ -510,9 +512,10 @@ Public Class frmStatistics
                     ' set te totals description in FIRST column
                     With grid.Rows(totalRow)
                         .Cells(0).Value = "TOTAL:"
+                        If totalRowFont Is Nothing Then totalRowFont = New Font(grid.Font.Name, grid.Font.Size, FontStyle.Bold)
                         For i = 0 To .Cells.Count - 1
                             .Cells(i).Style.BackColor = Color.Yellow
-                            .Cells(i).Style.Font = New Font(grid.Font.Name, grid.Font.Size, FontStyle.Bold)
+                            .Cells(i).Style.Font = totalRowFont
                             .Cells(i).Style.Alignment = Windows.Forms.DataGridViewContentAlignment.MiddleRight
                         Next
 
