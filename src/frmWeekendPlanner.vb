@@ -291,7 +291,9 @@ Public Class frmWeekendPlanner
                 For j = 0 To noWeekends - 1
                     agentWeekendList(i, 0).workingPercent += agentWeekendList(i, j + 1).workingPercent
                 Next j
-                agentWeekendList(i, 0).workingPercent /= noWeekends
+                If noWeekends > 0 Then
+                    agentWeekendList(i, 0).workingPercent /= noWeekends
+                End If
             Next i
             '
             '   Now write data into the cells
@@ -340,7 +342,9 @@ Public Class frmWeekendPlanner
             tbOutput.Text &= "Leftover per capita: " & excessPerCap.ToString("##.00") & vbNewLine
             ' This is the share of weekends each agent works after the surplus is removed, for
             ' example (52 - 13.6) / 52 * 100 ≈ 73.8%.
-            tbOutput.Text &= "Weekends to work for each agent: " & ((noWeekends - excessPerCap) / noWeekends) * 100 & "%" & vbNewLine
+            If noWeekends > 0 Then
+                tbOutput.Text &= "Weekends to work for each agent: " & ((noWeekends - excessPerCap) / noWeekends) * 100 & "%" & vbNewLine
+            End If
 
         End If		    ' not a valid date
     End Sub
