@@ -1,3 +1,5 @@
+Imports System.Linq
+
 Public Class frmWorkingWishes
 
     Dim displayedYear As Integer
@@ -67,6 +69,14 @@ Public Class frmWorkingWishes
         lblMainTitle.Text = "End of Year " & inyear & " Working Wishes"
 
         With flpDays
+            For Each oldDay As Control In .Controls.Cast(Of Control)().ToList()
+                For Each oldItem As Control In oldDay.Controls.Cast(Of Control)().ToList()
+                    Dim oldFont As Font = oldItem.Font
+                    oldItem.Dispose()
+                    oldFont.Dispose()
+                Next
+                oldDay.Dispose()
+            Next
             .Controls.Clear()
 
             For counter As Integer = 0 To workingwishesDays.Count - 1
