@@ -1014,7 +1014,9 @@ Module modDisplay
                         dgvShiftPlan_Format.setCellToolTipText(dayIndex, agentColIndex, formatDate)
                         ' The size is measured on the finished tooltip, so every part must be
                         ' appended before this line.
-                        dgvShiftPlan_Format.setCellPopupSize(dayIndex, agentColIndex, TextRenderer.MeasureText(formatDate, New Font("Tahoma", 10)))
+                        Using measureFont As New Font("Tahoma", 10)
+                            dgvShiftPlan_Format.setCellPopupSize(dayIndex, agentColIndex, TextRenderer.MeasureText(formatDate, measureFont))
+                        End Using
                     Else
                         If hasWorkedShift Then
                             dgvLastShiftPlan_Format.setCellForeColor(dayIndex, agentColIndex, backColor)
@@ -1985,9 +1987,9 @@ Module modDisplay
             ' per day of the plan. Each stays -1 until createShiftPlanRows gives its day a row.
             ReDim gridRowIndexForDay(numberOfDays)
             ' One slot per grid row: every day takes a row and each Sunday adds a separator row.
-            ' For a 31-day month numberOfDays is 30, so the upper bound is 30 + (29 \ 7) + 1 = 35,
+            ' For a 31-day month numberOfDays is 30, so the upper bound is 30 + (30 \ 7) + 1 = 35,
             ' which gives 36 rows: 31 days plus 5 Sundays.
-            ReDim dayIndexForRow(numberOfDays + ((numberOfDays - 1) \ 7) + 1)
+            ReDim dayIndexForRow(numberOfDays + (numberOfDays \ 7) + 1)
             For i = 0 To gridRowIndexForDay.GetUpperBound(0)
                 gridRowIndexForDay(i) = -1
             Next
@@ -2375,7 +2377,9 @@ Module modDisplay
                 End If
 
                 ' The popup size is measured even when dayStr is empty.
-                dgvShiftPlan_Format.setCellPopupSize(gridRow, dgvShiftPlan_req_ColIndex, TextRenderer.MeasureText(dayStr, New Font("Tahoma", 10)))
+                Using measureFont As New Font("Tahoma", 10)
+                    dgvShiftPlan_Format.setCellPopupSize(gridRow, dgvShiftPlan_req_ColIndex, TextRenderer.MeasureText(dayStr, measureFont))
+                End Using
 
                 If dayStr <> "" Then
                     dgvShiftPlan_Format.setCellToolTipText(gridRow, dgvShiftPlan_req_ColIndex, sp.days.days(dayIndex).validity.ToString("dd.MM.yyyy") & ":" & dayStr)
