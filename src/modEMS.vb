@@ -66,16 +66,18 @@ Module modEMS
     Public Sub UpdateLogoPicture(e As System.Windows.Forms.PaintEventArgs)
 
         'Shadow Text
-        e.Graphics.DrawString("Shift Plan", New Font("Tahoma", 12, FontStyle.Bold), New SolidBrush(Color.Gray), 1, 1)
-        e.Graphics.DrawString("Shift Plan", New Font("Tahoma", 12, FontStyle.Bold), New SolidBrush(Color.Black), 0, 0)
+        Using fntTitle As New Font("Tahoma", 12, FontStyle.Bold), fntVersion As New Font("Tahoma", 10, FontStyle.Regular), fntCopyright As New Font("Tahoma", 8, FontStyle.Bold)
+        e.Graphics.DrawString("Shift Plan", fntTitle, Brushes.Gray, 1, 1)
+        e.Graphics.DrawString("Shift Plan", fntTitle, Brushes.Black, 0, 0)
 
         'version string
-        e.Graphics.DrawString("Version " & Application.ProductVersion, New Font("Tahoma", 10, FontStyle.Regular), New SolidBrush(Color.Gray), 2, 17)
-        e.Graphics.DrawString("Version " & Application.ProductVersion, New Font("Tahoma", 10, FontStyle.Regular), New SolidBrush(Color.Black), 1, 16)
+        e.Graphics.DrawString("Version " & Application.ProductVersion, fntVersion, Brushes.Gray, 2, 17)
+        e.Graphics.DrawString("Version " & Application.ProductVersion, fntVersion, Brushes.Black, 1, 16)
 
         'Copyright
-        e.Graphics.DrawString("© Jordan Avery", New Font("Tahoma", 8, FontStyle.Bold), New SolidBrush(Color.Gray), 100, 42)
-        e.Graphics.DrawString("© Jordan Avery", New Font("Tahoma", 8, FontStyle.Bold), New SolidBrush(Color.Blue), 99, 41)
+        e.Graphics.DrawString("© Jordan Avery", fntCopyright, Brushes.Gray, 100, 42)
+        e.Graphics.DrawString("© Jordan Avery", fntCopyright, Brushes.Blue, 99, 41)
+        End Using
 
     End Sub
 
@@ -96,13 +98,17 @@ Module modEMS
             offset_x = -EMSWatermarkSize.Width + ((RowCount * EMSWatermarkOffset_X) Mod EMSWatermarkSize.Width)
             For left As Integer = offset_x To thisForm.Width Step EMSWatermarkSize.Width + EMSWatermarkSpace_X
                 'Draw Front color of watermark
-                e.Graphics.DrawString(EMSWaterMarkText, EMSWaterMarkFont, New SolidBrush(Drawing.Color.FromArgb(thisForm.BackColor.R + EMSWaterMarkColorOffset * EMSWaterMarkColor.R, thisForm.BackColor.G + EMSWaterMarkColorOffset * EMSWaterMarkColor.G, thisForm.BackColor.B + EMSWaterMarkColorOffset * EMSWaterMarkColor.B)), left, top)
+                Using brFront As New SolidBrush(Drawing.Color.FromArgb(thisForm.BackColor.R + EMSWaterMarkColorOffset * EMSWaterMarkColor.R, thisForm.BackColor.G + EMSWaterMarkColorOffset * EMSWaterMarkColor.G, thisForm.BackColor.B + EMSWaterMarkColorOffset * EMSWaterMarkColor.B))
+                    e.Graphics.DrawString(EMSWaterMarkText, EMSWaterMarkFont, brFront, left, top)
+                End Using
 
                 'Draw Edge of watermark
                 If EMSWatermarkIsRaised = True Then
                     ' The back-colour copy drawn 2 pixels up and left covers part of the front
                     ' text, leaving a raised edge.
-                    e.Graphics.DrawString(EMSWaterMarkText, EMSWaterMarkFont, New SolidBrush(thisForm.BackColor), left - 2, top - 2)
+                    Using brEdge As New SolidBrush(thisForm.BackColor)
+                        e.Graphics.DrawString(EMSWaterMarkText, EMSWaterMarkFont, brEdge, left - 2, top - 2)
+                    End Using
                 End If
 
             Next
