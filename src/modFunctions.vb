@@ -225,7 +225,7 @@ Module modFunctions
                                                 For ash As Integer = 0 To .agentshifts.agentshifts.Count - 1
                                                     If .agentshifts.agentshifts(ash).agentAbbr Like queryAgentAbbr Then
                                                         Dim stIndex As Integer = mysett.shifttypes.getShiftTypeIndex(.agentshifts.agentshifts(ash).shifttype)
-                                                        If mysett.shifttypes.shifttype(stIndex).endMin > 1440 Then
+                                                        If stIndex <> -1 AndAlso mysett.shifttypes.shifttype(stIndex).endMin > 1440 Then
                                                             agentshifts.Add(New clsAgentShift(.agentshifts.agentshifts(ash)))
                                                         End If
                                                     End If
@@ -466,7 +466,11 @@ Module modFunctions
         If startValue Like "*:*" Then HDposition = InStr(intime, ":")
         If intime Like "*h*" Then HDposition = InStr(intime, "h")
 
-        Dim Minutes As Integer = CInt(Mid(intime, 1, HDposition - 1)) * 60 + CInt(Mid(intime, HDposition + 1))
+        Dim hourPart As String = Mid(intime, 1, HDposition - 1)
+        Dim minutePart As String = Mid(intime, HDposition + 1)
+        If Not IsNumeric(hourPart) OrElse Not IsNumeric(minutePart) Then Return -1
+
+        Dim Minutes As Integer = CInt(hourPart) * 60 + CInt(minutePart)
 
         Return Minutes
     End Function
@@ -529,8 +533,9 @@ Module modFunctions
                             If .endDate > (endDate.AddDays(1)) Then
                                 spStartDate = .startDate
                                 If isdayInPeriod(endDate.AddDays(1), .startDate, .endDate) Then spStartDate = endDate.AddDays(1)
+                                If spStartDate < startDate Then spStartDate = startDate
                                 ' Workdays here include half free days.
-                                days.AddRange(getDatesFromPeriod(spStartDate, .endDate, True))
+                                days.AddRange(getDatesFromPeriod(spStartDate, If(.endDate > yearEndDate, yearEndDate, .endDate), True))
                             End If
                         End If
                     End If
@@ -1173,7 +1178,8 @@ Module modFunctions
 
         For d As Integer = 0 To voidWorkedMinutesInitial.GetUpperBound(0)
             Dim tempdate2 As Date = tempdate.AddDays(d)
-            voidWorkedMinutesInitial(d) = getAgentShift(agentabbr, tempdate2).getDuration(False)
+            Dim dayShift As clsAgentShift = getAgentShift(agentabbr, tempdate2)
+            If Not IsNothing(dayShift) Then voidWorkedMinutesInitial(d) = dayShift.getDuration(False)
         Next
 
         ReDim workedMinutesReturn(totaldays)
@@ -1216,7 +1222,8 @@ Module modFunctions
         For d As Integer = 0 To voidWorkedMinutesInitial.GetUpperBound(1)
             Dim tempdate2 As Date = tempdate.AddDays(d)
             For a As Integer = 0 To agentlist.Count - 1
-                voidWorkedMinutesInitial(a, d) = getAgentShift(agentlist(a), tempdate2).getDuration(False)
+                Dim dayShift As clsAgentShift = getAgentShift(agentlist(a), tempdate2)
+                If Not IsNothing(dayShift) Then voidWorkedMinutesInitial(a, d) = dayShift.getDuration(False)
             Next
         Next
 
@@ -2362,7 +2369,7 @@ Module modFunctions
 
     'returns the filename of the cet file for a given shiftplan
     Public Function getCETExcelFileName(ByRef sp As clsShiftPlan) As String
-        Return "Fichier CET " & monthStr(currentlyShownShiftPlan.validity.Month - 1) & " " & sp.validity.ToString("yyyy") & ".xlsx"
+        Return "Fichier CET " & monthStr(sp.validity.Month - 1) & " " & sp.validity.ToString("yyyy") & ".xlsx"
     End Function
 
     Public Function getNuitsPresteesExcelFileName(ByVal queryYear As Integer) As String
@@ -2375,7 +2382,7 @@ Module modFunctions
 
     'returns the filename of the primes file for a given shiftplan
     Public Function getPrimesExcelFileName(ByRef sp As clsShiftPlan) As String
-        Return "primes d'astreinte_ " & monthStr(currentlyShownShiftPlan.validity.Month - 1) & "_" & sp.validity.ToString("yyyy") & ".xlsx"
+        Return "primes d'astreinte_ " & monthStr(sp.validity.Month - 1) & "_" & sp.validity.ToString("yyyy") & ".xlsx"
     End Function
     'returns the filename of the primes file for a given shiftplan
     Public Function getPrimesExcelFileName(ByVal inDate As Date) As String
