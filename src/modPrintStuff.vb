@@ -74,6 +74,16 @@ Public Function printPageHeaderFooter(ByRef myPrinter As cls_XPrinter, ByVal tit
 End Function
 
 ''' <summary>
+''' Formats the whole part printed in bold, keeping the minus sign of a value between -1 and 0.
+''' </summary>
+Private Function wholePartStr(ByVal value As Double, ByVal whole As Double) As String
+    If value < 0 And whole = 0 Then
+        Return "-0"
+    End If
+    Return whole.ToString("0")
+End Function
+
+''' <summary>
 ''' Builds the whole document (grid, totals and, when closed, the shift page) and then prints or
 ''' previews it. It returns False if the PDF printer is missing or any step raises.
 ''' </summary>
@@ -1004,14 +1014,14 @@ checkRow:
                 End With
 
                 'First Row
-                .PrintTextInBox(infoGrid.GetGridCell(1, 0), stValue(0, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
-                .PrintTextInBox(infoGrid.GetGridCell(1, 1), stValue(1, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
-                .PrintTextInBox(infoGrid.GetGridCell(1, 2), stValue(2, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 0), wholePartStr(stValue(0, 0), stValue(0, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 1), wholePartStr(stValue(1, 0), stValue(1, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 2), wholePartStr(stValue(2, 0), stValue(2, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
 
-                .PrintTextInBox(infoGrid.GetGridCell(1, 3), stValue(3, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
-                .PrintTextInBox(infoGrid.GetGridCell(1, 4), stValue(4, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
-                .PrintTextInBox(infoGrid.GetGridCell(1, 5), stValue(5, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
-                .PrintTextInBox(infoGrid.GetGridCell(1, 6), stValue(6, 1).ToString("0"), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 3), wholePartStr(stValue(3, 0), stValue(3, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 4), wholePartStr(stValue(4, 0), stValue(4, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 5), wholePartStr(stValue(5, 0), stValue(5, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
+                .PrintTextInBox(infoGrid.GetGridCell(1, 6), wholePartStr(stValue(6, 0), stValue(6, 1)), -1, cls_XPrinter.xPrint_HorizontalAlignment.xP_HA_RIGHT, cls_XPrinter.xPrint_VerticalAlignment.xP_VA_CENTER)
 
                 .ChangeFontSettings(New Font("Tahoma", 8, FontStyle.Regular))
 
@@ -1370,8 +1380,8 @@ checkRow:
 
                 Dim extraHours As Integer = mysett.agents.agents(agentIndex)._disp_extra_Minutes
 
-                ' Used both as the width of the extra-hours table and as the wrap width for
-                ' counting comment lines.
+                ' Width of the extra-hours table. The wrap width for counting comment lines is its
+                ' description column.
                 Dim shiftListGridY As Integer = 160
 
                 'Let's draw the Table for extraHours
@@ -1394,14 +1404,14 @@ checkRow:
                     Dim TotalLinelength As Integer = 0
 
                     For i As Integer = 0 To extraLines.Count - 1
-                        sumOfAllLines.Add(myPrinter.GetTextLines(extraLines(i).agentComment, shiftListGridY, 0))
+                        sumOfAllLines.Add(myPrinter.GetTextLines(extraLines(i).agentComment, shiftListGridY - 25 - 22, 1))
                         TotalLinelength += sumOfAllLines(sumOfAllLines.Count - 1)
                     Next
 
                     exRows += extraLines.Count
 
                     ' The fixed rows take 12 + 8 + 7 = 27. Example: 6 rows give 27 + 15 = 42.
-                    height = (27 + (exRows - 3) * 5)
+                    height = (27 + (exRows - 3 - extraLines.Count + TotalLinelength) * 5)
 
                     Dim shiftListGrid_Extra As New cls_XPrinter.Grid(25, currentY + 5, shiftListGridY, height, 3, exRows)
 
@@ -1410,7 +1420,7 @@ checkRow:
                         .SetRowHeight(1, 8)
                         For i As Integer = 0 To sumOfAllLines.Count - 1
                             ' Each wrapped comment line gets 5 units of row height.
-                            .SetRowHeight(2 + i, 5 * sumOfAllLines(i))
+                            .SetRowHeight(exRows - 1 - extraLines.Count + i, 5 * sumOfAllLines(i))
                         Next
                         .SetRowHeight(shiftListGrid_Extra.CellsY - 1, 7)
 
