@@ -191,6 +191,31 @@ Public Class ScreensTests
         Assert.Equal(rows, f.dgvMonthlyPrimes.Rows.Count)
     End Sub
 
+    ' Rule (J27): a Din Clock entry inside the night counts its own minutes as night, and none as Saturday.
+    <Fact>
+    Public Sub DinClockNightEntryCountsOnlyItsOwnMinutes()
+        StartWithSampleData()
+        Dim p As clsPrimes.clsPrimesDetail = Nothing
+        Call New clsPrimes().getPrimesFor_DinClock(#1/2/2027#, 60, 200, p)
+        Assert.Equal({140, 0}, {p.p1TNU, p.p1TSA})
+    End Sub
+
+    ' J27: cancelling the edit of a day's clock times keeps them.
+    <Fact>
+    Public Sub DinClockEditCancelledKeepsTheTimes()
+        StartWithSampleData()
+        Dim f = Global.Shift_plan.My.MyProject.Forms.frmMyDinClock
+        Assert.True(tryLogin("ZXA", "master"))
+        f.cbDinClockAgent.SelectedIndex = f.cbDinClockAgent.Items.Cast(Of Object).ToList().FindIndex(Function(x) x.ToString().StartsWith("BRU:"))
+        CallPrivate(f, "btnApplyFilters_Click", f, EventArgs.Empty)
+        Dim entries = CType(Field(f, "temp_LoadedDinEntries"), List(Of clsDinClockDataLine))
+        Dim r = entries.FindIndex(Function(x) x IsNot Nothing AndAlso x.times.Count > 0)
+        Dim times = entries(r).times.ToArray()
+        f.dgvDinQuery.CurrentCell = f.dgvDinQuery(11, r)
+        Dialogs(Sub() CallPrivate(f, "dgvDinQuery_MouseClick", f.dgvDinQuery, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+        Assert.Equal(times, entries(r).times.ToArray())
+    End Sub
+
     ' J27: Din Clock data saved with a key reads back with the same key.
     <Fact>
     Public Sub DinClockDataReadsBackWithItsKey()

@@ -123,6 +123,21 @@ Public Class SettingsTests
         Assert.True(changeLogin(mysett.agents.getAgentIndex("NEU"), initialPassword))
     End Sub
 
+    ' Rule (J29): a date of birth that is no day of the calendar is refused with the data problem message.
+    <Fact>
+    Public Sub AgentBirthDateThatIsNoCalendarDayIsRefused()
+        loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        frm.tabSettings.SelectedTab = frm.TabAgents
+        frm.lbAgents.SelectedIndex = mysett.agents.getAgentIndex("BRU")
+        frm.tbAgentDOB.Text = "31.02.1980"
+        frm.btnAgentChange.PerformClick()
+        t.Stop()
+        frm.Hide()
+        Assert.Equal("Problem with data", myMessage.messageTitle)
+    End Sub
+
     ' J29: an agent's short abbreviation is shown, and a changed one is saved; Change keeps his offices.
     <Fact>
     Public Sub J29_AgentShortAbbreviationShownAndSavedOfficesKept()

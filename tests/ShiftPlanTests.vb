@@ -108,6 +108,24 @@ Public Class ShiftPlanTests
         Assert.Equal("A", ShiftOf(sp, 19, "BRU").shifttype)
     End Sub
 
+    ' J6: the keys of a read-only agent change no shift.
+    <Fact>
+    Sub J6_ReadOnlyAgentsKeysChangeNoShift()
+        Dim sp = OpenPlan()
+        Dim grid = Plan.dgvShiftPlan
+        Dim before = ShiftOf(sp, 12, "BRU").shifttype
+        grid.CurrentCell = grid(dgvShiftPlanCol_agentIndex.IndexOf(mysett.agents.getAgentIndex("BRU")), gridRowIndexForDay(12))
+        mysett.agents.agents(loginIndex).isReadOnlyAgent = True
+        Try
+            CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(Keys.Delete))
+            CallPrivate(Plan, "dgvShiftPlan_KeyDown", grid, New KeyEventArgs(If(before = "N", Keys.M, Keys.N) Or Keys.Shift))
+            CallPrivate(grid, "OnLeave", EventArgs.Empty)
+        Finally
+            mysett.agents.agents(loginIndex).isReadOnlyAgent = False
+        End Try
+        Assert.Equal(before, ShiftOf(sp, 12, "BRU").shifttype)
+    End Sub
+
     ' J7: the shift selector returns the clicked shift with the comment picked in the comment editor.
     <Fact>
     Sub J7_ShiftSelectorWithNewComment()
@@ -138,6 +156,27 @@ Public Class ShiftPlanTests
         Assert.Equal("BRU", selector.outAgentShifts(0).agentAbbr)
         Assert.Equal("Late bus", selector.outAgentShifts(0).comment)
         Assert.Contains(sp.comments, Function(c) c.name = "Late bus")
+    End Sub
+
+    ' J7: leaving the comment editor without a choice and then closing the selector keeps the
+    ' shift's stored comment.
+    <Fact>
+    Sub J7_ClosedSelectorKeepsTheStoredComment()
+        Dim sp = OpenPlan()
+        Dim agent = mysett.agents.agents(mysett.agents.getAgentIndex("BRU"))
+        ShiftOf(sp, 3, "BRU").comment = "Early train"
+        Dim commentEditorOpened As Boolean = False
+        Dim selector As clsShiftSelector = Nothing
+        Dialogs(Sub() selector = New clsShiftSelector(mysett.officetypes, mysett.shifttypes, agent, sp.days.days(3).validity, False,
+                                                      sp.days.days(3).getUserShifts("BRU"), New Point(10, 10), True),
+                Function(f)
+                    If f.Name = "frm_temp_Comments" OrElse commentEditorOpened Then Return False
+                    f.BeginInvoke(New Action(AddressOf CType(Find(f, "Change..."), Button).PerformClick))
+                    commentEditorOpened = True
+                    Return True
+                End Function)
+        Assert.True(commentEditorOpened)
+        Assert.Equal("Early train", ShiftOf(sp, 3, "BRU").comment)
     End Sub
 
     ' J8: "Select..." adds the clicked supervisor; "same as day before" copies the list.
@@ -275,6 +314,24 @@ Public Class ShiftPlanTests
                                Click("mnuTools_WorkingWishes_Click")
                            End Sub)
         Assert.Equal({"frmAutoShiftPlan", "frmWeekendPlanner", "frmMeetings", "frmExtraSoldes", "frmWorkingWishesMaster"}, seen.ToArray())
+    End Sub
+
+    ' Rule (J16, weekend planner): an agent whose work periods are two starts before the range
+    ' works every day of it.
+    <Fact>
+    Sub ActiveDaysOfAnAgentStartedTwiceBeforeTheRange()
+        OpenPlan()
+        Assert.Equal(31L, mysett.agents.agents(mysett.agents.getAgentIndex("CAR")).getActiveWorkingDays(#3/1/2027#, #3/31/2027#))
+    End Sub
+
+    ' Rule (J9, J14): balances set one after the other for an agent not yet listed are all kept.
+    <Fact>
+    Sub BalancesOfAnAgentNotYetListedAreAllKept()
+        Dim soldes As New clsUserSoldesList
+        soldes.setSolde("NEU", clsSoldeDetail.SoldeType.SoldeType_Conge, clsSoldeDetail.SoldeAmountType.SoldeAmountType_New, 80)
+        soldes.setSolde("NEU", clsSoldeDetail.SoldeType.SoldeType_Cet, clsSoldeDetail.SoldeAmountType.SoldeAmountType_New, 30)
+        Assert.Equal({80, 30}, {soldes.getSolde("NEU", clsSoldeDetail.SoldeType.SoldeType_Conge, clsSoldeDetail.SoldeAmountType.SoldeAmountType_New),
+                                soldes.getSolde("NEU", clsSoldeDetail.SoldeType.SoldeType_Cet, clsSoldeDetail.SoldeAmountType.SoldeAmountType_New)})
     End Sub
 
     ' Rule (J6): a change refused for another date must not leave dataLoading set, which would stop
