@@ -1,4 +1,0 @@
-Partial Class frmShiftPlan
-    Inherits System.Windows.Forms.Form
-
-End Class
