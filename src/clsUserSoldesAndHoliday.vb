@@ -607,9 +607,9 @@ Public Class clsVakanz
                     Case "startdate"
                         ' The dd.MM.yyyy form written by saveAsXMLnode is read independently of the
                         ' current culture. Other forms are still parsed with CDate.
-                        startDate = parseStoredDate(node.Attributes(i).InnerText)
+                        startDate = parseDate(node.Attributes(i).InnerText)
                     Case "enddate"
-                        endDate = parseStoredDate(node.Attributes(i).InnerText)
+                        endDate = parseDate(node.Attributes(i).InnerText)
                     Case Else
                         MyLog.NewError("clsVakanz.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(i).Name)
                 End Select
@@ -620,14 +620,6 @@ Public Class clsVakanz
             MyLog.NewError("Function: clsVakanz.loadfromXMLnode" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
             Return False
         End Try
-    End Function
-
-    Private Function parseStoredDate(ByVal text As String) As Date
-        Dim result As Date
-        If Date.TryParseExact(text, "dd.MM.yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, result) Then
-            Return result
-        End If
-        Return CDate(text)
     End Function
 
     Public Function isDateInHoliday(queryDate As Date) As Boolean

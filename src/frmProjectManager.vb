@@ -132,14 +132,6 @@ Public Class frmProjectManager
         saveAfterQuit = True
 
     End Sub
-
-    Private Function parseDate(ByVal s As String) As Date
-        Dim d As Date
-        If Date.TryParseExact(s, "d.M.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then
-            Return d
-        End If
-        Return CDate(s)
-    End Function
     '_____________________________________________________________________________
     Private Sub btnReturn_Click(sender As Object, e As EventArgs) Handles btnReturn.Click
         If dataChanged Then

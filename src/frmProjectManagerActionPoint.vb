@@ -74,14 +74,6 @@ Public Class frmProjectManagerActionPoint
         dataChanged = False
     End Sub
 
-    Private Function parseDate(ByVal s As String) As Date
-        Dim d As Date
-        If Date.TryParseExact(s, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then
-            Return d
-        End If
-        Return CDate(s)
-    End Function
-
     Private Sub btnReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReturn.Click
         cancelled = True
         Close()

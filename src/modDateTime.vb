@@ -30,6 +30,18 @@ Module modDateTime
                                      "M. de pentecôte", "Ascension", "Veillé de noël", "Noël", _
                                      "St. Etienne"}
 
+    ''' <summary>
+    ''' Reads a date in the day.month.year form that the program writes, whatever the culture. Any
+    ''' other text is read with CDate, which follows the current culture.
+    ''' </summary>
+    Public Function parseDate(ByVal text As String) As Date
+        Dim d As Date
+        If Date.TryParseExact(text, "d.M.yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then
+            Return d
+        End If
+        Return CDate(text)
+    End Function
+
     Public Function getFreeDay(ByVal freeDayType As FreeDayEnum, ByVal inyear As Integer) As Date
 
         Select Case freeDayType
