@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports System.IO
 Imports System.Text
 Imports System.Xml
@@ -185,9 +184,9 @@ Public Class clsCompleteShiftPlan
             For attNum = 0 To node.Attributes.Count - 1
                 Select Case node.Attributes(attNum).Name
                     Case "validityStart"
-                        validityStart = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                        validityStart = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "validityEnd"
-                        validityEnd = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                        validityEnd = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case Else
                         MyLog.NewError("clsCompleteShiftPlan.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(attNum).Name)
                 End Select

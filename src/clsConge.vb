@@ -1,5 +1,4 @@
 Imports System.Xml
-Imports System.Globalization
 
 Public Class clsConge
 
@@ -208,11 +207,11 @@ Public Class clsConge
                     Case "cet"
                         isCetConge = node.Attributes(attNum).InnerText = "True"
                     Case "startDate"
-                        startDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                        startDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "endDate"
-                        endDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                        endDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "entryDate"
-                        entryDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                        entryDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "comment"
                         comment = node.Attributes(attNum).InnerText
                     Case "hod_approval"

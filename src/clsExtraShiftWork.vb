@@ -1,6 +1,5 @@
 Imports Shift_plan.modGeneral
 Imports System.Xml
-Imports System.Globalization
 
 ''' <summary>
 ''' One extra shift work record for an agent, stored as a single "extrashiftwork" element whose
@@ -64,7 +63,7 @@ Public Class clsExtraShiftWork
                         ' Parsed as dd.MM.yyyy independent of the current culture. Text it
                         ' cannot parse throws, and the whole load returns
                         ' False.
-                        shiftDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", CultureInfo.InvariantCulture)
+                        shiftDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "officeabbr"
                         officeAbbr = node.Attributes(i).InnerText
                     Case "shiftabbr"
