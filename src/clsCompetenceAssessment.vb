@@ -52,9 +52,8 @@ Public Class clsCompetenceAssessment
         Try
             xmlWriter.WriteStartElement("competenceassessment")
             xmlWriter.WriteAttributeString("office", office)
-            ' The date is written day-first as dd.MM.yyyy. The loader reads it back with CDate,
-            ' which parses with the current culture, so the round trip relies on that culture
-            ' accepting day-first dates.
+            ' The date is written day-first as dd.MM.yyyy, and the loader reads it back in that
+            ' format, whatever the current culture.
             xmlWriter.WriteAttributeString("validdate", validDate.ToString("dd.MM.yyyy"))
             xmlWriter.WriteEndElement()
 
@@ -75,7 +74,7 @@ Public Class clsCompetenceAssessment
                     Case "office"
                         office = node.Attributes(attNum).InnerText
                     Case "validdate"
-                        validDate = CDate(node.Attributes(attNum).InnerText)
+                        validDate = Date.ParseExact(node.Attributes(attNum).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case Else
                         MyLog.NewError("clsCompetenceAssessment.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(attNum).Name)
                 End Select

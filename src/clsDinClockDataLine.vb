@@ -137,7 +137,7 @@ Public Class clsDinClockDataLine
          For i = 0 To node.Attributes.Count - 1
             Select Case node.Attributes(i).Name
                Case "entrydate"
-                  entryDate = CDate(node.Attributes(i).InnerText)
+                  entryDate = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                Case "agentabbr"
                   agentAbbr = node.Attributes(i).InnerText
                Case "shift"

@@ -91,9 +91,9 @@ Public Class clsProjectActionPoint
                     Case Is = "parentproject"
                         parentProject = node.Attributes(i).InnerText
                     Case Is = "created"
-                        ' VB's implicit conversion turns the text into a Date using the current
-                        ' culture. Text that doesn't convert throws, and the load returns False.
-                        created = node.Attributes(i).InnerText
+                        ' Read in the dd.MM.yyyy format it is written in. Text that doesn't
+                        ' convert throws, and the load returns False.
+                        created = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case Is = "creator"
                         creator = node.Attributes(i).InnerText
                     Case Is = "agents"
@@ -103,7 +103,7 @@ Public Class clsProjectActionPoint
                     Case Is = "statecomment"
                         stateComment = node.Attributes(i).InnerText
                     Case Is = "deadline"
-                        deadline = node.Attributes(i).InnerText
+                        deadline = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
 
                     Case Else
                         MyLog.NewError("clsProjectActionPoint.loadfromXMLnode: Invalid attribute name found:" & node.Attributes(i).Name)

@@ -159,9 +159,8 @@ Public Class clsShiftPlanDay
             For i As Integer = 0 To node.Attributes.Count - 1
                 Select Case node.Attributes(i).Name
                     Case "date"
-                        ' Written as dd.MM.yyyy and parsed here with CDate under the current
-                        ' culture. Both must agree for the date to round-trip.
-                        Me.validity = CDate(node.Attributes(i).InnerText)
+                        ' Written and read as dd.MM.yyyy, whatever the current culture.
+                        Me.validity = Date.ParseExact(node.Attributes(i).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture)
                     Case "daytype"
                         Select Case node.Attributes(i).InnerText
                             Case "Workday"

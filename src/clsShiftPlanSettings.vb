@@ -66,7 +66,7 @@ Public Class clsShiftPlanSettings
             For i As Integer = 0 To Me.meetings.Count - 1
                 xmlWriter.WriteStartElement("meeting")
                 ' .Date drops any time part; only the day is stored, as dd.MM.yyyy, and read back
-                ' with CDate.
+                ' in that format.
                 xmlWriter.WriteAttributeString("date", Me.meetings.Item(i).Date.ToString("dd.MM.yyyy"))
                 xmlWriter.WriteEndElement()
             Next
@@ -99,7 +99,7 @@ Public Class clsShiftPlanSettings
                                     ' Takes the first attribute whatever its name, so the date
                                     ' must be the first attribute. A meeting without attributes
                                     ' throws, and the load returns False.
-                                    Me.meetings.Add(CDate(meetingNode.Attributes(0).InnerText))
+                                    Me.meetings.Add(Date.ParseExact(meetingNode.Attributes(0).InnerText, "dd.MM.yyyy", Globalization.CultureInfo.InvariantCulture))
                                 Case Else
                                     MyLog.NewError("clsShiftPlanSettings.loadfromXMLnode: Invalid node name found:" & subnode.Name)
                             End Select
