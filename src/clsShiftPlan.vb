@@ -14,7 +14,7 @@ Public Class clsShiftPlan
 
     ''' <summary>
     ''' Column 0 is the full name saved in the "type" attribute. loadfromXMLnode maps only "Release"
-    ''' and "Final" back and reads anything else, "Project" included, as Undef.
+    ''' and "Final" back and reads anything else, "Project" included, as Undef, which takes row 0.
     ''' </summary>
     Public shiftplanType_Str(,) As String = {{"Project", "Pro"}, {"Release", "Rel"}, {"Final", "Fin"}}
 
@@ -380,7 +380,7 @@ Public Class clsShiftPlan
     Public Function saveAsXMLnode(ByRef xmlWriter As XmlTextWriter) As Boolean
         Try
             xmlWriter.WriteStartElement("shift_plan")
-            xmlWriter.WriteAttributeString("type", shiftplanType_Str(shiftPlanType, 0))
+            xmlWriter.WriteAttributeString("type", shiftplanType_Str(If(shiftPlanType < 0, 0, shiftPlanType), 0))
             xmlWriter.WriteAttributeString("name", name)
             xmlWriter.WriteAttributeString("precedingplanname", precedingPlanName)
             If Me.isHidden Then
@@ -424,10 +424,10 @@ Public Class clsShiftPlan
             xmlWriter.Formatting = Formatting.Indented
             xmlWriter.Indentation = 4
 
-            MyClass.saveAsXMLnode(xmlWriter)
+            Dim saved As Boolean = MyClass.saveAsXMLnode(xmlWriter)
             xmlWriter.Close()
 
-            Return True
+            Return saved
 
         Catch ex As Exception
             MyLog.NewError("Function: saveToFile" & vbCrLf & _
@@ -459,7 +459,7 @@ Public Class clsShiftPlan
     End Function
 
     Public Overrides Function toString() As String
-        Return "Shift plan month: " & validity.ToString("MM.yyyy") & ", type: " & Me.shiftplanType_Str(shiftPlanType, 0)
+        Return "Shift plan month: " & validity.ToString("MM.yyyy") & ", type: " & Me.shiftplanType_Str(If(shiftPlanType < 0, 0, shiftPlanType), 0)
     End Function
 
     Public Function getCommentBody(commentName As String) As String
