@@ -138,9 +138,10 @@ Module modInputOutput
     'use the "addCompleteShiftPlanToTreeview" function to add the shift plan to the treeview
     Public Function createNewCompleteShiftPlan(ByVal newValidityStart As Date, newValidityEnd As Date) As clsCompleteShiftPlan
         Dim csp As New clsCompleteShiftPlan(newValidityStart, newValidityEnd)
-        ' The name matches the loader's range pattern, but the path is in the archive root,
-        ' outside the four-digit year folders the loader scans.
-        csp.currentFileName = shiftPlanArchiveFolder & "\" & "Shiftplan " & newValidityStart.ToString("dd.MM.yyyy") & " - " & newValidityEnd.ToString("dd.MM.yyyy") & ".xml"
+        ' The name matches the loader's range pattern, in the year folder of the start, where the
+        ' loader looks.
+        Directory.CreateDirectory(shiftPlanArchiveFolder & "\" & newValidityStart.ToString("yyyy"))
+        csp.currentFileName = shiftPlanArchiveFolder & "\" & newValidityStart.ToString("yyyy") & "\" & "Shiftplan " & newValidityStart.ToString("dd.MM.yyyy") & " - " & newValidityEnd.ToString("dd.MM.yyyy") & ".xml"
         Return csp
     End Function
 
@@ -172,9 +173,9 @@ Module modInputOutput
         Dim validityEndDay As New Date(inyear, inMonth, DateTime.DaysInMonth(inyear, inMonth))
 
         Dim csp As New clsCompleteShiftPlan(validityStartDay, validityEndDay)
-        ' The name matches the loader's monthly pattern, but the path is in the archive root, not
-        ' in a year folder.
-        csp.currentFileName = shiftPlanArchiveFolder & "\" & "Shiftplan " & inyear.ToString("0000") & "." & inMonth.ToString("00") & ".xml"
+        ' The name matches the loader's monthly pattern, in the year folder, where the loader looks.
+        Directory.CreateDirectory(shiftPlanArchiveFolder & "\" & inyear.ToString("0000"))
+        csp.currentFileName = shiftPlanArchiveFolder & "\" & inyear.ToString("0000") & "\" & "Shiftplan " & inyear.ToString("0000") & "." & inMonth.ToString("00") & ".xml"
         Return csp
     End Function
 
