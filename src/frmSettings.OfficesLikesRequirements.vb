@@ -148,8 +148,7 @@ Partial Public Class frmSettings
         Dim newOffice As New clsOfficeType
         newOffice = getOfficeTypeFromForm()
 
-        ' getOfficeTypeFromForm always returns a new instance, so an invalid months value surfaces
-        ' as an exception from it rather than as Nothing here.
+        ' getOfficeTypeFromForm returns Nothing when the months value is not a number.
         If Not IsNothing(newOffice) Then
             shown_OfficeTypeList.officetype.Add(newOffice)
             office_ChangesNotSaved = False
@@ -170,8 +169,12 @@ Partial Public Class frmSettings
             .abbreviation = tbOfficeTypeAbbreviation.Text
             .isRestricted = cbOfficeTypeRestr.Checked
             .requiresCompetenceAssessment = cbOfficeType_reqCA.Checked
-            ' CInt throws on empty or non-numeric text, so the validity box must hold a number
-            ' even when competence assessment is unchecked.
+            ' The validity box must hold a number even when competence assessment is unchecked.
+            ' Otherwise the office is rejected and Nothing is returned.
+            If Not IsNumeric(tbCA_ValidMonths.Text) Then
+                myMessage = New frmMessage("e", "Error in format.", "The validity (months) must be a number.", Nothing)
+                Return Nothing
+            End If
             .caValidity = CInt(tbCA_ValidMonths.Text)
             .isOperational = cbOfficeOperational.Checked
             .isWorkingOffice = cbOfficeWorking.Checked
@@ -391,6 +394,8 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub dgvRequirements_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvRequirements.CellClick
+        ' A click on a column header (row -1) names no requirement.
+        If e.RowIndex = -1 Then Exit Sub
         selected_Requirement = e.RowIndex
 
         Dim officeIndex As Integer = -1

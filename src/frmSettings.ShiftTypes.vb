@@ -103,6 +103,13 @@ Partial Public Class frmSettings
     ''' Writes the vakanz list, the pass list, the settings and every shift plan, in that order.
     ''' </summary>
     Private Sub saveChanges()
+        ' The leave-wish limits are checked first, so that a bad box leaves every file unwritten.
+        For Each limitBox As TextBox In {tb_max_agentwishes_per_year, tb_max_agentwishes_per_month, tb_max_totalwishes_per_month, tb_max_agentconge_granted, tb_max_agentconge_possible}
+            If Not IsNumeric(limitBox.Text) Then
+                myMessage = New frmMessage("e", "Error in format.", "The leave-wish limits must be numbers. Nothing was saved.", Nothing)
+                Exit Sub
+            End If
+        Next
 
         ' The vakanz list is assigned from the shown list as it is, while the settings lists below
         ' are each replaced by a new instance constructed from the shown list.
@@ -120,8 +127,8 @@ Partial Public Class frmSettings
             .shiftplanagentorder = New clsShiftPlanAgentOrder(shown_shiftPlanAgentOrder)
             .dailyrequirements = New clsDailyRequirementsList(shown_DailyRequirementsList)
             With .congeWishLimiter
-                ' CInt throws on empty or non-numeric text, so all five limit boxes must hold
-                ' whole numbers when saving.
+                ' The five limit boxes hold numbers: saveChanges checks them before any file is
+                ' written.
                 mysett.congeWishLimiter.max_agentwishes_per_year = CInt(Me.tb_max_agentwishes_per_year.Text)
                 mysett.congeWishLimiter.max_agentwishes_per_month = CInt(Me.tb_max_agentwishes_per_month.Text)
                 mysett.congeWishLimiter.max_totalwishes_per_month = CInt(Me.tb_max_totalwishes_per_month.Text)
@@ -237,8 +244,8 @@ Partial Public Class frmSettings
 
                 tbShiftTypeStart.Text = getTimeFromMinutes(.startMin)
                 tbShiftTypeEnd.Text = getTimeFromMinutes(.endMin)
-                ' Only end values past 1440 (one day in minutes) count as ending the next day.
-                chkShiftTypeNextDay.Checked = (.endMin > 1440)
+                ' End values from 1440 (one day in minutes, 24:00) on count as ending the next day.
+                chkShiftTypeNextDay.Checked = (.endMin >= 1440)
 
                 cbShiftTypePasDe.Checked = .isPasDeWish
                 cbShiftTypeHiddenInSelector.Checked = .isHiddenInShiftSelector
