@@ -100,6 +100,10 @@ Public Class frmExcelImport
         End If
 
         ' get vars
+        If Not (IsNumeric(tbAgentRow.Text) And IsNumeric(tbAgentStartCol.Text) And IsNumeric(tbAgentEndCol.Text)) Then
+            myMessage = New frmMessage("e", "Error in format.", "The row and the columns must be numbers.", Nothing)
+            Exit Sub
+        End If
         agentRow = tbAgentRow.Text
         agentStartCol = tbAgentStartCol.Text
         agentEndCol = tbAgentEndCol.Text
@@ -141,6 +145,10 @@ Public Class frmExcelImport
 
         ' get vars
         Dim isDateOutOfBounds As Boolean = False
+        If Not (IsNumeric(tbDateRow.Text) And IsNumeric(tbDateCol.Text)) Then
+            myMessage = New frmMessage("e", "Error in format.", "The row and the column must be numbers.", Nothing)
+            Exit Sub
+        End If
         dateStartRow = tbDateRow.Text
         dateCol = tbDateCol.Text
 
@@ -330,8 +338,14 @@ Public Class frmExcelImport
                                 newAgentShift.isTrainee = Traineeshift
                             End If
 
-                            ' add created shift to plan
-                            currentlyShownShiftPlan.days.days(day).agentshifts.agentshifts.Add(newAgentShift)
+                            ' add created shift to the plan day of its date; a date outside the plan is
+                            ' logged and skipped
+                            Dim planDay As Integer = DateDiff(DateInterval.Day, currentlyShownShiftPlan.validityStart, curDate)
+                            If planDay >= 0 And planDay < currentlyShownShiftPlan.days.days.Count Then
+                                currentlyShownShiftPlan.days.days(planDay).agentshifts.agentshifts.Add(newAgentShift)
+                            Else
+                                tbExcelImportLog.Text &= vbCrLf & "Date: " & curDate.ToString("dd.MM.yyyy") & ", Agent: " & agent & ": Date outside the plan, not imported."
+                            End If
                         End If 'adding shift
                     End If
                 Next 'x dates
@@ -345,7 +359,15 @@ Public Class frmExcelImport
 
 
     Private Sub btnTestSoldes_Click(sender As Object, e As EventArgs) Handles btnTestSoldes.Click
+        If selectedWorkSheetIndex = -1 Then
+            Exit Sub
+        End If
+
         ' collect conge values
+        If Not (IsNumeric(tbancienSolde.Text) And IsNumeric(tbCongeLast.Text) And IsNumeric(tbCongeThis.Text)) Then
+            myMessage = New frmMessage("e", "Error in format.", "The rows must be numbers.", Nothing)
+            Exit Sub
+        End If
         anciensoldeRow = tbancienSolde.Text
         congeLastRow = tbCongeLast.Text
         congeThisRow = tbCongeThis.Text
