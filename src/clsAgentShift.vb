@@ -228,11 +228,13 @@ Public Class clsAgentShift
 
         Dim shiftTypeIndex As Integer
         shiftTypeIndex = mysett.shifttypes.getShiftTypeIndex(Me.shifttype)
+        ' A shift type unknown to the settings lasts 0 minutes.
+        If shiftTypeIndex = -1 Then Return 0
 
         ' From a fixed cutoff date on, an "A+" shift in office "Obs" lasts 15 minutes longer than
         ' its configured duration. getEndMin adds the same 15 minutes, so the duration and the end
         ' minute stay consistent.
-        If shiftDate >= CDate("01.07.2023") And officetype = "Obs" And shifttype = "A+" Then
+        If shiftDate >= New Date(2023, 7, 1) And officetype = "Obs" And shifttype = "A+" Then
             Return mysett.shifttypes.shifttype(shiftTypeIndex).duration + 15
         Else
             Return mysett.shifttypes.shifttype(shiftTypeIndex).duration
@@ -281,7 +283,7 @@ Public Class clsAgentShift
             Return -1
         End If
 
-        If Me.shiftDate >= CDate("01.07.2023") And Me.officetype = "Obs" And Me.shifttype = "A+" Then
+        If Me.shiftDate >= New Date(2023, 7, 1) And Me.officetype = "Obs" And Me.shifttype = "A+" Then
             Return mysett.shifttypes.shifttype(shiftTypeIndex).endMin + 15
         Else
             Return mysett.shifttypes.shifttype(shiftTypeIndex).endMin

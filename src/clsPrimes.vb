@@ -184,8 +184,8 @@ Public Class clsPrimes
                 Dim endTime As Integer = dinClockDl.times(idx + 1)
 
                 If agentHorMob Then
-                    ' Clock-in before horMob_EarliestLogin is moved to that time, and the minutes
-                    ' cut off are later deducted from cet.
+                    ' Clock-in before horMob_EarliestLogin is moved to that time, so the minutes
+                    ' cut off don't count in cet.
                     earlyDuration = horMob_EarliestLogin - startTime
                     If earlyDuration > 0 Then
                         startTime += earlyDuration
@@ -248,8 +248,6 @@ Public Class clsPrimes
                 If minutesFromNextLunch > 0 Then
                     getPrimes.cet -= minutesFromNextLunch
                 End If
-
-                If earlyDuration > 0 Then getPrimes.cet -= earlyDuration
 
             End If
 
