@@ -878,7 +878,9 @@ Public Class clsAgent
 
             Dim iOffice As Integer = mysett.officetypes.getOfficeTypeIndex(Me.competenceAssessments(iCa).office)
 
-            Dim expiryDate As Date = Me.competenceAssessments(iCa).validDate.AddMonths(mysett.officetypes.officetype(iOffice).caValidity)
+            ' An office no longer in the settings has no validity, so the assessment expires on
+            ' its valid date.
+            Dim expiryDate As Date = Me.competenceAssessments(iCa).validDate.AddMonths(If(iOffice = -1, 0, mysett.officetypes.officetype(iOffice).caValidity))
             Dim expiryInXDays As Long = DateDiff(DateInterval.Day, Date.Today, expiryDate)
             expiryDates.Add(expiryInXDays)
         Next
