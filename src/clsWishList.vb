@@ -41,11 +41,12 @@ Public Class clsWishList
             Using objFileStreamToLoadFrom As New System.IO.FileStream(fileName, IO.FileMode.Open, System.IO.FileAccess.Read)
             file.Load(objFileStreamToLoadFrom)
 
-            ' On a document, "*" selects just the root element. Only a root named "wishList" is
-            ' read; any other root is ignored and the function still returns True.
+            ' On a document, "*" selects just the root element. Only a root named "wishlist", as
+            ' saveAsXMLnode writes it, is read; any other root is ignored and the function still
+            ' returns True.
             For Each node As Xml.XmlNode In file.SelectNodes("*")
                 Select Case node.Name
-                    Case "wishList"
+                    Case "wishlist"
                         If Not loadfromXMLnode(node) Then Me.hasError = True
                 End Select
             Next
