@@ -442,7 +442,9 @@ Public Class clsCryptoStuff
             reader.Dispose()
 
 
-            ''crypt bytes
+            ''crypt bytes, the length first, as sp_encryptBytes does,
+            ''so that decryptFile can drop the padding
+            bytData = BitConverter.GetBytes(bytData.Length).Concat(bytData).ToArray
             getArrayMultipleof(bytData, 32)
             If Not encryptBytes(bytData, key) Then Return False
 
@@ -473,7 +475,9 @@ Public Class clsCryptoStuff
             reader.Dispose()
 
 
-            ''crypt bytes
+            ''crypt bytes, the length first, as sp_encryptBytes does,
+            ''so that decryptFile can drop the padding
+            bytData = BitConverter.GetBytes(bytData.Length).Concat(bytData).ToArray
             getArrayMultipleof(bytData, 32)
             encryptBytes(bytData, key)
 
@@ -504,9 +508,9 @@ Public Class clsCryptoStuff
             reader.Dispose()
 
 
-            ''crypt bytes
+            ''crypt bytes; sp_decryptBytes reads the length and drops the padding
             getArrayMultipleof(bytData, 32)
-            decryptBytes(bytData, key)
+            sp_decryptBytes(bytData, key)
 
 
             Dim writer As New BinaryWriter(IO.File.Open(destinationFileName, FileMode.Create))
@@ -535,9 +539,9 @@ Public Class clsCryptoStuff
             reader.Dispose()
 
 
-            ''crypt bytes
+            ''crypt bytes; sp_decryptBytes reads the length and drops the padding
             getArrayMultipleof(bytData, 32)
-            decryptBytes(bytData, key)
+            sp_decryptBytes(bytData, key)
 
 
             Dim writer As New BinaryWriter(IO.File.Open(fileName, FileMode.Create))
