@@ -81,7 +81,7 @@ Partial Public Class frmSettings
         End If
     End Sub
 
-    Private Function createInitialPassword() As String
+    Friend Shared Function createInitialPassword() As String
         Const passwordChars As String = "ABCDEFGHJKLMNPQRSTUVWXYZabcdefghijkmnopqrstuvwxyz23456789"
         ' Twelve random bytes give a twelve-character password. passwordChars has 57 characters,
         ' and each byte picks one by its remainder. For example, byte 200 Mod 57 = 29 selects the

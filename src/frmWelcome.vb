@@ -247,12 +247,18 @@ Public Class frmWelcome
     Private Sub createNewPasswordFile(ByVal fileName As String)
         Dim newPasswordList As New clsPasswordList
         Dim i As Integer
+        Dim initialPasswords As String = ""
 
+        ' Each agent gets a random initial password, shown once, as an agent added in the
+        ' settings does.
         For i = 0 To mysett.agents.agents.Count - 1
-            newPasswordList.passwords.Add(New clsPassword(mysett.agents.agents(i).abbreviation, "cirrus" & mysett.agents.agents(i).abbreviation))
+            Dim initialPassword As String = frmSettings.createInitialPassword()
+            newPasswordList.passwords.Add(New clsPassword(mysett.agents.agents(i).abbreviation, initialPassword))
+            initialPasswords &= mysett.agents.agents(i).abbreviation & ": " & initialPassword & vbCrLf
         Next
 
         newPasswordList.saveToFile(fileName)
+        myMessage = New frmMessage("i", "Initial passwords", "The initial passwords are:" & vb2CrLf & initialPasswords, Nothing)
     End Sub
 
     ''' <summary>
