@@ -176,4 +176,47 @@ Public Class ExcelTests
         Assert.Empty(sp.days.days(2).agentshifts.agentshifts)
     End Sub
 
+    ' Rules (J15): each imported shift goes to the plan day of its date, and a date outside the plan is
+    ' skipped; a row or column that is no number, or a test before a sheet is chosen, reads nothing.
+    <Fact>
+    Sub ExcelImportPlacesShiftsByDateAndRefusesBadBoxes()
+        StartWithSampleData()
+        Dim sp = emptyPlan(#5/1/2030#)
+        currentlyShownShiftPlan = sp
+        Dim agent = mysett.agents.agents(mysett.agents.getAgentIndex(createShiftPlanAgentStringList(sp, False)(0)))
+        Dim shift = mysett.officetypes.officetype(1).possibleShiftTypes.possibleShiftTypes(0)
+
+        ' the sheet's dates start the day before the plan
+        Dim fileName As String = Path.Combine(Path.GetTempPath(), "ExcelTests", "import_april.xlsx")
+        Directory.CreateDirectory(Path.GetDirectoryName(fileName))
+        Using wb As New XLWorkbook
+            Dim ws = wb.AddWorksheet("Apr")
+            ws.Cell("B1").Value = agent.getFullName()
+            For d = 0 To 29
+                ws.Cell(2 + d, 1).Value = #4/30/2030#.AddDays(d)
+            Next
+            ws.Cell("B2").Value = shift.displayed
+            ws.Cell("B3").Value = shift.displayed
+            wb.SaveAs(fileName)
+        End Using
+
+        Dim f As New frmExcelImport
+        CallPrivate(f, "btnTestSoldes_Click", Nothing, EventArgs.Empty)
+        f.tbFileName.Text = fileName
+        CallPrivate(f, "btnLoadExcelFile_Click", Nothing, EventArgs.Empty)
+        f.lbSheets.SelectedIndex = 0
+        f.tbAgentRow.Text = "x" : f.tbAgentStartCol.Text = "2" : f.tbAgentEndCol.Text = "2"
+        Assert.Contains("Error in format.", Dialogs(Sub() CallPrivate(f, "btnNameTest_Click", Nothing, EventArgs.Empty)))
+        f.tbAgentRow.Text = "1"
+        CallPrivate(f, "btnNameTest_Click", Nothing, EventArgs.Empty)
+        f.tbDateRow.Text = "2" : f.tbDateCol.Text = "1"
+        CallPrivate(f, "btnDateTest_Click", Nothing, EventArgs.Empty)
+        Dialogs(Sub() CallPrivate(f, "btnExcelImport_Click", Nothing, EventArgs.Empty))
+        CallPrivate(f, "freeMemory")
+
+        Dim imported = sp.days.days(0).agentshifts.agentshifts.Single()
+        Assert.Equal(#5/1/2030#, imported.shiftDate)
+        Assert.Single(sp.days.days.SelectMany(Function(d) d.agentshifts.agentshifts))
+    End Sub
+
 End Class

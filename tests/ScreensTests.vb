@@ -230,4 +230,87 @@ Public Class ScreensTests
         Assert.Equal("BRU", back.dinAgentShift.Single().agentAbbr)
     End Sub
 
+    ' Writes one element with the class's own saveAsXMLnode and gives it back as a node.
+    Private Shared Function saved(write As Func(Of Xml.XmlTextWriter, Boolean)) As Xml.XmlNode
+        Dim sw As New StringWriter
+        Dim w As New Xml.XmlTextWriter(sw)
+        Assert.True(write(w))
+        w.Flush()
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml(sw.ToString())
+        Return doc.DocumentElement
+    End Function
+
+    ' Rule (J6, J23, J25, J27): dates written day first read back the same under a culture that puts the month first.
+    <Fact>
+    Public Sub DatesWrittenDayFirstReadBackUnderAMonthFirstCulture()
+        StartWithSampleData()
+        Dim ap As New clsProjectActionPoint With {.created = #3/20/2026#, .deadline = #4/25/2026#, .agents = New List(Of String)}
+        Dim ps As New clsShiftPlanSettings
+        ps.meetings.Add(#4/25/2026#)
+        Dim dl As New clsDinClockDataLine With {.agentAbbr = "BRU", .entryDate = #3/20/2026#, .times = New List(Of Integer)}
+        Dim nodes = {saved(Function(w) ap.saveAsXMLnode(w)), saved(Function(w) New clsShiftPlanDay(#3/20/2026#).saveAsXMLnode(w)), saved(Function(w) ps.saveAsXMLnode(w)),
+                     saved(Function(w) New clsCompetenceAssessment("Obs", #3/20/2026#).saveAsXMLnode(w)), saved(Function(w) dl.saveAsXMLnode(w))}
+        Dim kept = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Dim ap2 As New clsProjectActionPoint(nodes(0))
+            Assert.Equal({#3/20/2026#, #4/25/2026#}, {ap2.created, ap2.deadline})
+            Assert.Equal(#3/20/2026#, New clsShiftPlanDay(nodes(1)).validity)
+            Assert.Equal(#4/25/2026#, New clsShiftPlanSettings(nodes(2)).meetings.Single())
+            Assert.Equal(#3/20/2026#, New clsCompetenceAssessment(nodes(3)).validDate)
+            Assert.Equal(#3/20/2026#, New clsDinClockDataLine(nodes(4)).entryDate)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kept
+        End Try
+    End Sub
+
+    ' J25: an assessment of an office no longer in the settings expires on its valid date.
+    <Fact>
+    Public Sub CompetenceOfARemovedOfficeExpiresOnItsValidDate()
+        StartWithSampleData()
+        Dim a As New clsAgent
+        a.competenceAssessments.Add(New clsCompetenceAssessment("Gone", Date.Today.AddDays(-3)))
+        Assert.Equal(-3L, a.getCaExpiries().Single())
+    End Sub
+
+    ' Rule (J27): the minutes a flexible-hours agent clocks before the earliest login are cut off once.
+    <Fact>
+    Public Sub DinClockEarlyLoginOfFlexibleHoursIsCutOnce()
+        StartWithSampleData()
+        Dim office = mysett.officetypes.officetype.First(Function(o) Not o.isOperational AndAlso o.possibleShiftTypes.possibleShiftTypes.Count > 0)
+        Dim agent = mysett.agents.agents.First(Function(a) a.getWorkingPeriod(#3/18/2027#) IsNot Nothing AndAlso a.getWorkingPeriod(#3/18/2027#).hoursPerWeek > 0)
+        Dim wp = agent.getWorkingPeriod(#3/18/2027#)
+        Dim flexible = wp.hasHoraireMobile
+        wp.hasHoraireMobile = True
+        Dim line As New clsDinClockDataLine With {.agentAbbr = agent.abbreviation, .entryDate = #3/18/2027#, .times = New List(Of Integer) From {360, 960}}
+        myDinData.dinAgentShift.Add(line)
+        Try
+            Dim shift As New clsAgentShift(agent.abbreviation, office.abbreviation, office.possibleShiftTypes.possibleShiftTypes(0).name, #3/18/2027#)
+            Assert.Equal(960 - horMob_EarliestLogin, New clsPrimes().getPrimes(shift, line).cet)
+        Finally
+            myDinData.dinAgentShift.Remove(line)
+            wp.hasHoraireMobile = flexible
+        End Try
+    End Sub
+
+    ' J27: a shift in the plan that matches no shift type lasts 0 minutes, and the filter still fills the grid.
+    <Fact>
+    Public Sub DinClockFilterWithAShiftOfNoKnownType()
+        StartWithSampleData()
+        If getShiftPlan("rel_12.2026_Release", 0) Is Nothing Then loadShiftPlansFromArchive(shiftPlanArchiveFolder)
+        Dim unknown As New clsAgentShift("BRU", "Obs", "ZZ", #12/9/2026#)
+        Dim shifts = getShiftPlan("rel_12.2026_Release", 0).days.days(8).agentshifts.agentshifts
+        shifts.Add(unknown)
+        Try
+            Assert.Equal(0, unknown.getDuration())
+            Dim f = Global.Shift_plan.My.MyProject.Forms.frmMyDinClock
+            Assert.True(tryLogin("BRU", "ben"))
+            CallPrivate(f, "btnApplyFilters_Click", f, EventArgs.Empty)
+            Assert.NotEqual(0, f.dgvDinQuery.Rows.Count)
+        Finally
+            shifts.Remove(unknown)
+        End Try
+    End Sub
+
 End Class

@@ -205,6 +205,55 @@ Public Class SettingsTests
         Assert.Equal(count, frm.lbShiftType.Items.Count)
     End Sub
 
+    ' J29: a shift type that ends at midnight of the next day keeps its end when it is changed.
+    <Fact>
+    Public Sub ShiftTypeEndingAtMidnightKeepsItsEndWhenChanged()
+        loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        frm.tabSettings.SelectedTab = frm.tabShiftTypes
+        frm.tbShiftTypeName.Text = "Test TM"
+        frm.tbShiftTypeAbbreviation.Text = "TM"
+        frm.tbShiftTypeStart.Text = "16:00"
+        frm.tbShiftTypeEnd.Text = "00:00"
+        frm.chkShiftTypeNextDay.Checked = True
+        frm.btnShiftTypeAdd.PerformClick()
+        Dim index = frm.shown_ShiftTypeList.getShiftTypeIndex("TM")
+        frm.lbShiftType.SelectedIndex = index
+        frm.btnShiftTypeChange.PerformClick()
+        frm.Hide()
+        t.Stop()
+
+        Assert.Equal(1440, frm.shown_ShiftTypeList.shifttype(index).endMin)
+    End Sub
+
+    ' Rules (J29): a box that must hold a number refuses other text with a message, changing and saving
+    ' nothing; a click on a header of the requirements grid selects no requirement.
+    <Fact>
+    Public Sub BadNumbersAndHeaderClicksAreRefused()
+        Dim dir = loadSampleCopy()
+        Dim t = closeMessages()
+        Dim frm = openSettings()
+        frm.tabSettings.SelectedTab = frm.tabOfficeTypes
+        Dim offices = frm.shown_OfficeTypeList.officetype.Count
+        frm.tbCA_ValidMonths.Text = ""
+        frm.btnOfficeTypeAdd.PerformClick()
+        Assert.Equal(offices, frm.shown_OfficeTypeList.officetype.Count)
+        Assert.Equal("Error in format.", myMessage.messageTitle)
+        frm.tabSettings.SelectedTab = frm.tabRequirements
+        frm.lbRequirements.SelectedIndex = 0
+        CallPrivate(frm, "dgvRequirements_CellClick", frm.dgvRequirements, New DataGridViewCellEventArgs(1, -1))
+        enterShiftType(frm, "TN", "14:00")
+        frm.tabSettings.SelectedTab = frm.tabOther
+        frm.tb_max_agentwishes_per_year.Text = ""
+        myMessage = Nothing
+        saveAndClose(frm)
+        t.Stop()
+
+        Assert.Equal("Error in format.", myMessage.messageTitle)
+        Assert.Equal(-1, New clsSettings(Path.Combine(dir, "settings.xml")).shifttypes.getShiftTypeIndex("TN"))
+    End Sub
+
     <Fact>
     Public Sub J30_ResetThenChangedOwnPasswordLogsIn()
         Dim dir = loadSampleCopy()

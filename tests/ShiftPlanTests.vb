@@ -251,6 +251,26 @@ Public Class ShiftPlanTests
         Assert.Equal(#2/28/2027#, sp.days.days(27).validity)
     End Sub
 
+    ' J9: a plan of an unknown type (read as Undef) is saved whole and named Project; plans made for a
+    ' year and month, or for a range, go to their year folder, where the archive loader looks.
+    <Fact>
+    Sub J9_PlanOfUnknownTypeIsSavedInItsYearFolder()
+        OpenPlan()
+        Dim csp = createNewCompleteShiftPlan(2031, 2)
+        Dim sp As New clsShiftPlan(#2/1/2031#, "pro_02.2031_Test", Nothing) With {.shiftPlanType = clsShiftPlan.shiftPlanTypeEnum.shiftplanType_Undef}
+        csp.shiftplans.shiftPlans.Add(sp)
+        Try
+            Assert.True(csp.saveToFile(""))
+            Assert.Equal(28, New clsCompleteShiftPlan(csp.currentFileName).shiftplans.shiftPlans(0).days.days.Count)
+            Assert.Contains("type: Project", sp.toString())
+            Assert.Equal("2031", Path.GetFileName(Path.GetDirectoryName(csp.currentFileName.Replace("\", "/"))))
+            Dim range = createNewCompleteShiftPlan(#3/1/2031#, #3/15/2031#)
+            Assert.Equal("2031", Path.GetFileName(Path.GetDirectoryName(range.currentFileName.Replace("\", "/"))))
+        Finally
+            File.Delete(csp.currentFileName)
+        End Try
+    End Sub
+
     ' J10: each display mode is set, the panels toggle and the counter settings open.
     <Fact>
     Sub J10_DisplayModesPanelsAndSettings()
