@@ -115,6 +115,15 @@ Public Class clsShiftPlan
         End Set
     End Property
 
+    ''' <summary>
+    ''' The type's full name from shiftplanType_Str; Undef takes row 0, "Project".
+    ''' </summary>
+    Public ReadOnly Property shiftPlanTypeName As String
+        Get
+            Return shiftplanType_Str(If(shiftPlanType < 0, 0, shiftPlanType), 0)
+        End Get
+    End Property
+
     Public Property version As Integer
         Set(value As Integer)
             _version = value
@@ -380,7 +389,7 @@ Public Class clsShiftPlan
     Public Function saveAsXMLnode(ByRef xmlWriter As XmlTextWriter) As Boolean
         Try
             xmlWriter.WriteStartElement("shift_plan")
-            xmlWriter.WriteAttributeString("type", shiftplanType_Str(If(shiftPlanType < 0, 0, shiftPlanType), 0))
+            xmlWriter.WriteAttributeString("type", shiftPlanTypeName)
             xmlWriter.WriteAttributeString("name", name)
             xmlWriter.WriteAttributeString("precedingplanname", precedingPlanName)
             If Me.isHidden Then
@@ -459,7 +468,7 @@ Public Class clsShiftPlan
     End Function
 
     Public Overrides Function toString() As String
-        Return "Shift plan month: " & validity.ToString("MM.yyyy") & ", type: " & Me.shiftplanType_Str(If(shiftPlanType < 0, 0, shiftPlanType), 0)
+        Return "Shift plan month: " & validity.ToString("MM.yyyy") & ", type: " & Me.shiftPlanTypeName
     End Function
 
     Public Function getCommentBody(commentName As String) As String

@@ -163,7 +163,7 @@ Public Class frmNewShiftplan
             For j = 0 To currentCompleteShiftPlan.shiftplans.shiftPlans.Count - 1
                 precedingshiftplans.Add(currentCompleteShiftPlan.shiftplans.shiftPlans(j))
                 With currentCompleteShiftPlan.shiftplans.shiftPlans(j)
-                    cmbPrecedingShiftPlans.Items.Add(.shiftplanType_Str(If(.shiftPlanType < 0, 0, .shiftPlanType), 0) & ": " & .name)
+                    cmbPrecedingShiftPlans.Items.Add(.shiftPlanTypeName & ": " & .name)
                 End With
             Next
         Next

@@ -1069,7 +1069,7 @@ Module modDisplay
         Try
             title = "Shiftplan for "
             title = title & "the month " & sp.validityStart.ToString("MM.yyyy")
-            title = title & " (" & sp.shiftplanType_Str(If(sp.shiftPlanType < 0, 0, sp.shiftPlanType), 0)
+            title = title & " (" & sp.shiftPlanTypeName
             If sp.isLocked Then
                 title = title & ", locked"
             End If
