@@ -475,11 +475,8 @@ Public Class clsCryptoStuff
             reader.Dispose()
 
 
-            ''crypt bytes, the length first, as sp_encryptBytes does,
-            ''so that decryptFile can drop the padding
-            bytData = BitConverter.GetBytes(bytData.Length).Concat(bytData).ToArray
-            getArrayMultipleof(bytData, 32)
-            encryptBytes(bytData, key)
+            ''crypt bytes, the length first, so that decryptFile can drop the padding
+            sp_encryptBytes(bytData, key)
 
 
             Dim writer As New BinaryWriter(IO.File.Open(fileName, FileMode.Create))
