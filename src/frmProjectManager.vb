@@ -127,8 +127,8 @@ Public Class frmProjectManager
             .agents = getListOfStringFromString(tbAgents.Text)
         End With
         dataChanged = False
-        ' This is set True on every save. btnReturn_Click clears it only when the user picks
-        ' Cancel.
+        ' This is set True on every save, and stays True when the user later picks Cancel on
+        ' return, so that the earlier save is still kept.
         saveAfterQuit = True
 
     End Sub
@@ -141,7 +141,6 @@ Public Class frmProjectManager
                 savechanges()
             End If
             If myMessage.answer = "Cancel" Then
-                saveAfterQuit = False
                 Exit Sub
             End If
         End If

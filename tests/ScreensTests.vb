@@ -110,6 +110,22 @@ Public Class ScreensTests
         Assert.False(f.cancelled)
     End Sub
 
+    ' J23: Cancel on return after an earlier save still hands that save back to the overview.
+    <Fact>
+    Public Sub ProjectSavedThenCancelOnReturnIsStillSaved()
+        Dim f As New frmProjectManager With {.loadedProject = New clsProject}
+        f.tbCreated.Text = "01.12.2026"
+        f.cbDeadLine.Checked = False
+        CallPrivate(f, "savechanges")
+        f.tbAgents.Text = "BRU,CAR"
+        Dialogs(Sub() CallPrivate(f, "btnReturn_Click", f, EventArgs.Empty),
+                Function(d)
+                    CType(d.Controls.Find("btn_Answer_2_Cancel", True)(0), Button).PerformClick()
+                    Return True
+                End Function)
+        Assert.True(f.saveAfterQuit)
+    End Sub
+
     ' J24: a ticked end-of-year shift is kept as the agent's working wish.
     <Fact>
     Public Sub WorkingWishTickedIsStored()
