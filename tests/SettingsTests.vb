@@ -71,12 +71,13 @@ Public Class SettingsTests
         Return t
     End Function
 
-    Private Shared Sub enterShiftType(frm As frmSettings, abbr As String, startTime As String)
+    Private Shared Sub enterShiftType(frm As frmSettings, abbr As String, startTime As String, Optional endTime As String = "22:00", Optional nextDay As Boolean = False)
         frm.tabSettings.SelectedTab = frm.tabShiftTypes
         frm.tbShiftTypeName.Text = "Test " & abbr
         frm.tbShiftTypeAbbreviation.Text = abbr
         frm.tbShiftTypeStart.Text = startTime
-        frm.tbShiftTypeEnd.Text = "22:00"
+        frm.tbShiftTypeEnd.Text = endTime
+        frm.chkShiftTypeNextDay.Checked = nextDay
         frm.btnShiftTypeAdd.PerformClick()
     End Sub
 
@@ -211,13 +212,7 @@ Public Class SettingsTests
         loadSampleCopy()
         Dim t = closeMessages()
         Dim frm = openSettings()
-        frm.tabSettings.SelectedTab = frm.tabShiftTypes
-        frm.tbShiftTypeName.Text = "Test TM"
-        frm.tbShiftTypeAbbreviation.Text = "TM"
-        frm.tbShiftTypeStart.Text = "16:00"
-        frm.tbShiftTypeEnd.Text = "00:00"
-        frm.chkShiftTypeNextDay.Checked = True
-        frm.btnShiftTypeAdd.PerformClick()
+        enterShiftType(frm, "TM", "16:00", "00:00", True)
         Dim index = frm.shown_ShiftTypeList.getShiftTypeIndex("TM")
         frm.lbShiftType.SelectedIndex = index
         frm.btnShiftTypeChange.PerformClick()
